@@ -1,0 +1,42 @@
+''' <summary>
+''' 主選單: 每個盒型表單一個按鈕,加上開數模數換算機與兩個子選單。
+''' </summary>
+Public Class A000_IconMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TitlePicture As New PictureBox
+    Friend WithEvents MenuPanel As New FlowLayoutPanel
+
+    Public Sub New()
+        Me.Text = "DrawMakerEx"
+        Me.ClientSize = New Size(640, 480)
+        Me.StartPosition = FormStartPosition.CenterScreen
+        TitlePicture.Image = New Bitmap(1, 1) '標題圖 (空白)
+        TitlePicture.SizeMode = PictureBoxSizeMode.StretchImage
+        TitlePicture.Dock = DockStyle.Top
+        TitlePicture.Height = 60
+        MenuPanel.Dock = DockStyle.Fill
+        MenuPanel.AutoScroll = True
+        MenuPanel.Padding = New Padding(8)
+        Me.Controls.Add(MenuPanel)
+        Me.Controls.Add(TitlePicture)
+
+        AddEntry(Me, MenuPanel, "開數模數換算機", Sub() S002_開數模數換算機.Show())
+        AddEntry(Me, MenuPanel, "外箱", Sub() BA001_外箱.Show(), False)
+        AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
+    End Sub
+
+    ''' <summary>
+    ''' 加一個選單按鈕: 按下時 (盒型表單) 先設 SoftTitle,再開表單並藏起這個選單。
+    ''' </summary>
+    Friend Shared Sub AddEntry(ByVal menu As Form, ByVal panel As FlowLayoutPanel, ByVal title As String, ByVal showForm As Action, Optional ByVal setTitle As Boolean = True)
+        Dim btn As New Button With {.Text = title, .AutoSize = True, .MinimumSize = New Size(140, 40)}
+        AddHandler btn.Click, Sub()
+                                  If setTitle Then SoftTitle = title
+                                  showForm()
+                                  menu.Hide()
+                              End Sub
+        panel.Controls.Add(btn)
+    End Sub
+
+End Class

@@ -1,0 +1,23 @@
+''' <summary>
+''' 外箱子選單。
+''' </summary>
+Public Class BA001_外箱
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuPanel As New FlowLayoutPanel
+
+    Public Sub New()
+        Me.Text = "外箱"
+        Me.ClientSize = New Size(480, 300)
+        Me.StartPosition = FormStartPosition.CenterScreen
+        MenuPanel.Dock = DockStyle.Fill
+        MenuPanel.Padding = New Padding(8)
+        Me.Controls.Add(MenuPanel)
+        A000_IconMain.AddEntry(Me, MenuPanel, "回主選單", Sub() A000_IconMain.Show(), False)
+    End Sub
+
+    Private Sub SubMenu_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        A000_IconMain.Show()
+    End Sub
+
+End Class

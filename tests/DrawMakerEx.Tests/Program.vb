@@ -1,0 +1,51 @@
+' 表單測試: 一次只開一個視窗,訊息框由 MsgBoxWatch 關掉。
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' 像使用者一樣從選單開表單,並關掉測試途中跳出的訊息框。
+''' </summary>
+Friend Module Ui
+
+    ''' <summary>在選單上按標題為 title 的按鈕,傳回它開出的視窗。</summary>
+    Function OpenEntry(ByVal menu As Form, ByVal title As String) As Form
+        menu.Show()
+        Application.DoEvents()
+        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+        FindButton(menu, title).PerformClick()
+        Application.DoEvents()
+        Return Application.OpenForms.Cast(Of Form)().First(Function(f) Not before.Contains(f) OrElse (f IsNot menu AndAlso f.Visible AndAlso f.Text = title))
+    End Function
+
+    Function FindButton(ByVal parent As Control, ByVal title As String) As Button
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = title Then Return c
+            Dim inner = FindButton(c, title)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>跑 action,期間出現的訊息框記下文字後關掉。</summary>
+    Function Messages(ByVal action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim watch As New Timer With {.Interval = 100}
+        AddHandler watch.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                           seen.Add(CStr(field.GetValue(f)))
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        watch.Start()
+        Try
+            action()
+        Finally
+            watch.Stop()
+            watch.Dispose()
+        End Try
+        Return seen
+    End Function
+
+End Module
