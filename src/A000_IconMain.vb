@@ -22,6 +22,7 @@ Public Class A000_IconMain
         Me.Controls.Add(TitlePicture)
 
         AddEntry(Me, MenuPanel, "開數模數換算機", Sub() S002_開數模數換算機.Show())
+        AddEntry(Me, MenuPanel, "格板襯底", Sub() G013格板襯底frm.Show())
         AddEntry(Me, MenuPanel, "外箱", Sub() BA001_外箱.Show(), False)
         AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
     End Sub

@@ -12,4 +12,11 @@ Module mod_DrawStar1
     Public A_Size, B_Size As Single          '變頭、緄邊
     Public Kline_X(10), Kline_Y(10) As Single '零件留下的折線端點
 
+    ''' <summary>
+    ''' 以全螢幕顯示畫好的稿件。
+    ''' </summary>
+    Public Sub 全螢幕預覽()
+        Draw.ActiveWindow.FullScreen = True
+    End Sub
+
 End Module

@@ -628,3 +628,8 @@ Namespace CorelDRAW
     End Class
 
 End Namespace
+
+''' <summary>The unit constant as the program names it bare, without the enum's name.</summary>
+Public Module CorelDrawConstants
+    Public Const cdrCentimeter As CorelDRAW.cdrUnit = CorelDRAW.cdrUnit.cdrCentimeter
+End Module
