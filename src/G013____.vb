@@ -780,8 +780,8 @@ Public Class G013格板襯底frm
                                 Totalmod = modl
                                 Me.ListBox1.Text = tmp
                                 errs = total1
+                                totals = po
                             End If
-                            totals = po
                         Else
                             If total1 < errs Then
                                 Totalmod = modl

@@ -28,7 +28,7 @@ Friend Module Ui
     ''' <summary>跑 action,期間出現的訊息框記下文字後關掉。</summary>
     Function Messages(ByVal action As Action) As List(Of String)
         Dim seen As New List(Of String)
-        Dim watch As New Timer With {.Interval = 100}
+        Dim watch As New Timer With {.Interval = 20}
         AddHandler watch.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                        If f.GetType().Name = "MessageBoxForm" Then
@@ -46,6 +46,20 @@ Friend Module Ui
             watch.Dispose()
         End Try
         Return seen
+    End Function
+
+End Module
+
+''' <summary>從 CorelDraw 替身讀出最後畫好的頁面。</summary>
+Friend Module Drawing
+
+    Function LastPage() As CorelDRAW.Page
+        Return CorelDRAW.Application.Last.ActiveDocument.ActivePage
+    End Function
+
+    ''' <summary>圖層上名為 name 的最上層圖形。</summary>
+    Function Named(ByVal layer As CorelDRAW.Layer, ByVal name As String) As List(Of CorelDRAW.Shape)
+        Return layer.ShapeList.Where(Function(s) s.Name.StartsWith(name)).ToList()
     End Function
 
 End Module
