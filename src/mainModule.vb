@@ -1,5 +1,5 @@
 ''' <summary>
-''' 開啟 CorelDraw、紙張尺寸的單位顯示與紙張費用。
+''' 開啟 CorelDraw、紙張尺寸的單位顯示、紙張與印工費用、糊邊。
 ''' </summary>
 Module mainModule
 
@@ -33,6 +33,41 @@ Module mainModule
     Public Function 取得紙張費用(ByVal w As Single, ByVal h As Single, ByVal unit As String, ByVal sheets As Double) As Double
         Return 換算單位(w, unit, My.Resources.公分) * 換算單位(h, unit, My.Resources.公分) / 10000 * 紙張每平方公尺單價 * sheets
     End Function
+
+    ''' <summary>
+    ''' 印 sheets 張的印工: 每千張的價格 (查印工價格表) × 張數 / 1000 × 4,不到 1000 張以 1000 張計。
+    ''' </summary>
+    Public Function 取得印工價格(ByVal sheets As Double) As Double
+        If sheets < 1000 Then sheets = 1000
+        Dim price As Nullable(Of Decimal) = New DrawMakerDataSetTableAdapters.印工TableAdapter().GetPrintNumberDoll(sheets, sheets)
+        Return Val(price.ToString) * (sheets / 1000) * 4
+    End Function
+
+    ''' <summary>
+    ''' 盒子尺寸 size (公分) 的糊邊寬: 15 以上 3,超過 5 為 2,3 到 5 為 1.5,2 到不滿 3 為 1,不到 2 為一半。
+    ''' </summary>
+    Public Function 取得糊邊尺寸(ByVal size As Single) As Single
+        Select Case size
+            Case Is >= 15 : Return 3
+            Case Is > 5 : Return 2
+            Case Is >= 3 : Return 1.5
+            Case Is >= 2 : Return 1
+            Case Else : Return size / 2
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' 糊邊: 從 (x, y) 往下長 length 的邊,"R" 在右、"L" 在左畫出寬 width 的梯形,兩端各斜進
+    ''' width / 2;以一段子路徑加進 crv (邊本身是折線,不在這段裡)。
+    ''' </summary>
+    Public Sub PastSide(ByVal x As Single, ByVal y As Single, ByVal length As Single, ByVal width As Single, ByVal side As String)
+        Dim w As Single = width
+        If side = "L" Then w = -width
+        Dim path As Object = crv.CreateSubPath(x, y)
+        path.AppendLineSegment(x + w, y - width / 2)
+        path.AppendLineSegment(x + w, y - length + width / 2)
+        path.AppendLineSegment(x, y - length)
+    End Sub
 
     Private Function 換算單位(ByVal size As Single, ByVal fromUnit As String, ByVal toUnit As String) As Double
         If fromUnit = toUnit Then Return RoundA(size, 2)
