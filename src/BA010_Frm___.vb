@@ -152,6 +152,7 @@ Public Class BA010_Frm_袖套
 
         sX.Curve.CopyAssign(crv)
         sX.Fill.ApplyNoFill()
+        SetOutLineColor(1, sX)
         sX.Name = "Dstr_Boxk_Line"
 
     End Sub
@@ -278,7 +279,7 @@ Public Class BA010_Frm_袖套
         ' gap gives 63.3. Outer margins are added after any swap.
         Wid_size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1)
         Heig_Size = SL * Model_H + Gap_H * (Model_H - 1)
-        If PastRight_Check.Checked = True Then movey = -1 - Paper_Gap Else movey = (-InsertSize) - Paper_Gap
+        If PastRight_Check.Checked = True Then movey = -Paper_Gap Else movey = (-InsertSize) - Paper_Gap
         movex = SL + Paper_Gap
         Dim W As Single
         ' Puts the longer side on Wid_size. TurnTo_Flage then makes 開始繪製 use the rotated layout,
