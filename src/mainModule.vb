@@ -82,4 +82,30 @@ Module mainModule
         End Select
     End Function
 
+    ''' <summary>
+    ''' 插孔: 左下角 (x, y)、寬 w、高 h 的長孔,自成一個名為 name 的刀線圖形 (不加進 crv) 並傳回。
+    ''' dir 0 為直孔,上下兩端是直徑 w 的半圓;1 為橫孔,左右兩端是直徑 h 的半圓。
+    ''' </summary>
+    Public Function 插孔(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal dir As Integer, ByVal name As String) As Object
+        Dim c As Object = Draw.ActiveDocument.CreateCurve
+        Dim r As Single, k As Single
+        If dir = 0 Then
+            r = w / 2 : k = r * 4 / 3
+            c.CreateSubPath(x, y + r).AppendLineSegment(x, y + h - r) _
+                .AppendCurveSegment2(x + w, y + h - r, x, y + h - r + k, x + w, y + h - r + k) _
+                .AppendLineSegment(x + w, y + r) _
+                .AppendCurveSegment2(x, y + r, x + w, y + r - k, x, y + r - k)
+        Else
+            r = h / 2 : k = r * 4 / 3
+            c.CreateSubPath(x + r, y).AppendLineSegment(x + w - r, y) _
+                .AppendCurveSegment2(x + w - r, y + h, x + w - r + k, y, x + w - r + k, y + h) _
+                .AppendLineSegment(x + r, y + h) _
+                .AppendCurveSegment2(x + r, y, x + r - k, y + h, x + r - k, y)
+        End If
+        插孔 = Draw.ActiveLayer.CreateLineSegment(x, y, x, y)
+        插孔.Curve.CopyAssign(c)
+        插孔.Name = name
+        SetOutLineColor(0, 插孔)
+    End Function
+
 End Module
