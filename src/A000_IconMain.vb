@@ -26,6 +26,10 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "外箱", Sub() BA001_外箱.Show(), False)
         AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
         AddEntry(Me, MenuPanel, "袖套", Sub() BA010_Frm_袖套.Show())
+        AddEntry(Me, MenuPanel, "三角盒金字塔型", Sub() BA000_金字塔三角盒.Show())
+        AddEntry(Me, MenuPanel, "三角盒開放式", Sub() BA037_三角盒開放式.Show())
+        AddEntry(Me, MenuPanel, "立方盒", Sub() BA039_立方盒.Show())
+        AddEntry(Me, MenuPanel, "錐形盒", Sub() BA040_錐形盒.Show())
     End Sub
 
     ''' <summary>

@@ -54,7 +54,7 @@ Public Class BA000_金字塔三角盒
 
     Private HD As Single '等邊正六邊形 半高度 
 
-    Private Sub BA000_金字塔三角盒_Load(sender As Object, e As System.EventArgs)
+    Private Sub BA000_金字塔三角盒_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Me.Text = My.Resources.三角盒金字塔型
         Me.PictureBox1.Image = My.Resources.pic_三角盒金字塔型平面圖
         Me.txt_SizeRL.Text = 60
@@ -72,8 +72,8 @@ Public Class BA000_金字塔三角盒
         Me.Label3.Visible = False
 
 
-        分析()
         Me.InitFlage = True
+        分析()
 
     End Sub
 

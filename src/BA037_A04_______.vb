@@ -32,8 +32,8 @@ Public Class BA037_三角盒開放式
         txt_SizeHieght.Visible = False '高度
         Label6.Visible = False
         Label3.Visible = False
-        分析()
         InitFlage = True
+        分析()
     End Sub
 
     Public Sub 拼版()
@@ -142,7 +142,7 @@ Public Class BA037_三角盒開放式
             A_Size = 0.15
             B_Size = 0.15
 
-        ElseIf RadioButton2.Checked Then
+        ElseIf RadioButton3.Checked Then
             A_Size = 0.2
             B_Size = 0.2
 

@@ -46,8 +46,8 @@ Public Class BA040_錐形盒
         GroupBoxStyle.Visible = False
         GroupBoxTon1.Visible = False
         GroupBoxEarStyle.Visible = False
-        分析()
         InitFlage = True
+        分析()
     End Sub
     Public Overrides Function 計算A(ByVal Model_W1 As Single, ByVal Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, ByVal isPicture As Boolean) As Integer
         Dim EdgeW As Single
@@ -217,7 +217,7 @@ Public Class BA040_錐形盒
         Dim X(10), Y(10) As Single
         Dim TabW As Single = SW * 0.3
         Dim TabD As Single = SD * 0.3
-        DOC1.MasterPage.SetSize(Wid_Size, Heig_size)
+        Draw.ActiveDocument.MasterPage.SetSize(Wid_Size, Heig_size)
         Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
         Ax(0) = MoveX : Ay(0) = Movey
         Ax(1) = Ax(0) : Ay(1) = Ay(0) + SW

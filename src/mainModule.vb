@@ -108,4 +108,21 @@ Module mainModule
         SetOutLineColor(0, 插孔)
     End Function
 
+    ''' <summary>
+    ''' 耳朵R角斜邊: 從 (X, Y) 沿 X 寬 W、UpDn 0 往上 (其他往下) 深 H 的耳朵,兩邊內縮 PaperDep 後斜上,
+    ''' 頂端兩角是 R 角;DownL / DownR 時該端再往折線外落 PaperDep。以一段子路徑加進 crv。
+    ''' </summary>
+    Public Sub 耳朵R角斜邊(ByVal X As Single, ByVal Y As Single, ByVal W As Single, ByVal H As Single, ByVal PaperDep As Single, ByVal UpDn As Integer, ByVal DownL As Boolean, ByVal DownR As Boolean)
+        Dim s As Single = If(UpDn = 0, 1, -1)
+        Dim R As Single = H * Math.Cos(30), D3 As Single = H * 0.08
+        Dim D4 As Single = Math.Cos(30) * D3
+        Dim x2 As Single = X + PaperDep + (R - D4)                           '左斜邊頂
+        Dim x6 As Single = x2 + D3 + D4 + (W - PaperDep * 2 - (R + D3 - D4) * 2) '頂邊右端
+        Dim yt As Single = Y + s * H, yc As Single = Y + s * (H - D3)
+        crv.CreateSubPath(X, Y - s * If(DownL, PaperDep, 0)).AppendLineSegment(X + PaperDep, Y).AppendLineSegment(x2, yc) _
+            .AppendCurveSegment2(x2 + D3 + D4, yt, x2, yc, x2 + D4, yt).AppendLineSegment(x6, yt) _
+            .AppendCurveSegment2(x6 + D3 + D4, yc, x6, yt, x6 + D3, yt) _
+            .AppendLineSegment(X + W - PaperDep, Y).AppendLineSegment(X + W, Y - s * If(DownR, PaperDep, 0))
+    End Sub
+
 End Module

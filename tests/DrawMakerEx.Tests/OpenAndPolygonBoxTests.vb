@@ -1,0 +1,115 @@
+Imports DrawMakerEx.My
+
+''' <summary>
+''' 金字塔三角盒、開放盒、畚箕盒、屋頂盒、三角盒開放式、多邊酒盒、立方盒、錐形盒: 從選單開、以預設尺寸
+''' 分析、畫進 CorelDraw 替身;再看表單選項在零件裡選到的分支。
+''' </summary>
+Public Class OpenAndPolygonBoxTests
+
+    Private Shared Function Open(ByVal title As String) As DrawMakerEx.DrawMakerFrmBas1
+        SoftFunction = 4
+        Return OpenEntry(MyProject.Forms.A000_IconMain, title)
+    End Function
+
+    ''' <summary>按「下一步」到最後一頁再按「繪製稿件」(不得跳出訊息);傳回畫好的第一組。</summary>
+    Private Shared Function DrawFirst(ByVal f As DrawMakerEx.DrawMakerFrmBas1) As CorelDRAW.Shape
+        Assert.Empty(Messages(Sub()
+                                  While f.TabControl1.SelectedIndex < f.TabControl1.TabCount - 1
+                                      f.ButtonNext.PerformClick()
+                                  End While
+                                  f.ButtonNext.PerformClick()
+                              End Sub))
+        Return LastPage().Layers("尺寸台紙").Shapes("Dstr_BoxGroup")
+    End Function
+
+    Private Shared Function Member(ByVal g As CorelDRAW.Shape, ByVal name As String) As CorelDRAW.Shape
+        Return g.Members.Single(Function(s) s.Name = name)
+    End Function
+
+    Private Shared Function Ink(ByVal s As CorelDRAW.Shape) As Integer()
+        Return {s.Outline.Color.C, s.Outline.Color.M, s.Outline.Color.Y, s.Outline.Color.K}
+    End Function
+
+    ''' <summary>子路徑端點的寬與高,由小到大 (排版轉向時兩者對調)。</summary>
+    Private Shared Function Extent(ByVal p As CorelDRAW.SubPath) As Double()
+        Dim xs = p.Segments.Select(Function(s) s.X).Append(p.StartX), ys = p.Segments.Select(Function(s) s.Y).Append(p.StartY)
+        Return {Math.Round(xs.Max - xs.Min, 3), Math.Round(ys.Max - ys.Min, 3)}.OrderBy(Function(d) d).ToArray()
+    End Function
+
+    ''' <summary>圖形外框的寬與高,由小到大。</summary>
+    Private Shared Function Size(ByVal s As CorelDRAW.Shape) As Double()
+        Dim x0, y0, x1, y1 As Double
+        s.GetBounds(x0, y0, x1, y1)
+        Return {Math.Round(x1 - x0, 3), Math.Round(y1 - y0, 3)}.OrderBy(Function(d) d).ToArray()
+    End Function
+
+    Private Shared Function Curves(ByVal p As CorelDRAW.SubPath) As Integer
+        Return p.Segments.Where(Function(s) s.IsCurve).Count()
+    End Function
+
+    <Theory>
+    <InlineData("三角盒金字塔型")>
+    <InlineData("三角盒開放式")>
+    <InlineData("立方盒")>
+    <InlineData("錐形盒")>
+    Public Sub EachFormFromItsMenuEntryAnalysesAndDraws(ByVal title As String)
+        Dim f = Open(title)
+        Dim settings = MySettings.Default
+        Try
+            Assert.Equal(title, f.Text)
+            Dim models = Val(f.labModel_W.Text) * Val(f.labModel_H.Text)
+            Assert.True(models > 0 AndAlso f.ListBox1.SelectedIndex >= 0)
+            Dim g = DrawFirst(f)
+            Assert.Equal(models, g.Layer.ShapeList.Where(Function(s) s.Kind = "group").Count())
+            Dim cut = Member(g, "Dstr_BoxTM_Line"), crease = Member(g, "Dstr_Boxk_Line")
+            Assert.Equal({settings.Knife_C, settings.Knife_M, settings.Knife_Y, settings.Knife_K}, Ink(cut))
+            Assert.Equal({settings.KLine_C, settings.KLine_M, settings.KLine_Y, settings.KLine_K}, Ink(crease))
+            Dim paths = cut.Curve.SubPaths
+            Select Case title
+                Case "三角盒金字塔型" ' 一圈九邊的三角形展開
+                    Assert.Equal(9, paths.Single().Segments.Count)
+                Case "三角盒開放式"
+                    ' 底下 200 寬、糊邊 3 深的斜邊耳朵,兩個 R 角;蓋舌插的孔寬 200 / 8,高 2.5 倍紙厚。
+                    Dim ear = paths.Single(Function(p) Curves(p) = 2 AndAlso p.Segments.Count = 7)
+                    Assert.Equal({3.0, 20.0}, Extent(ear))
+                    Dim hole = Member(g, "DrawStarInsertHole")
+                    Assert.Equal(2, Curves(hole.Curve.SubPaths.Single()))
+                    Assert.Equal(Ink(cut), Ink(hole))
+                    Assert.Equal({0.25, 2.5}, Size(hole))
+                Case "立方盒" ' 六面與八個耳一圈
+                    Assert.Equal(24, paths.Single().Segments.Count)
+                Case "錐形盒" ' 兩側片各兩個圓角
+                    Assert.Equal(4, paths.Sum(Function(p) Curves(p)))
+            End Select
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>「厚」紙 (0.2 公分) 的三角盒開放式: 插孔高 2.5 倍紙厚。</summary>
+    <Fact>
+    Public Sub TriangleBoxSlotFollowsTheBoardChosen()
+        Dim f As DrawMakerEx.BA037_三角盒開放式 = Open("三角盒開放式")
+        Try
+            f.RadioButton3.Checked = True
+            Dim hole = Member(DrawFirst(f), "DrawStarInsertHole")
+            Assert.Equal({0.5, 2.5}, Size(hole))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>開程式後第一個畫的是錐形盒 (還沒有別的表單開過文件) 也畫得出來。</summary>
+    <Fact>
+    Public Sub ConeBoxDrawsAsTheFirstDrawing()
+        Dim f = Open("錐形盒")
+        Try
+            DOC1 = Nothing
+            Dim g = DrawFirst(f)
+            Assert.Equal(2, g.Layer.ShapeList.Where(Function(s) s.Kind = "group").Count())
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+End Class
