@@ -82,4 +82,20 @@ Module mainModule
         End Select
     End Function
 
+    ''' <summary>
+    ''' 圓角: 從 (x, y) 起的四分之一橢圓弧,加進 crv。corner 0 左上 (先往上、轉往右,到 (x + rx, y + ry))、
+    ''' 1 右上 (先往右、轉往下)、2 右下 (先往下、轉往左)、3 左下 (先往左、轉往上),即順時針繞一圈的
+    ''' 四個角。kind 1 為正圓,只用 rx;0 用 rx、ry。
+    ''' </summary>
+    Public Sub LeftRadianNew(ByVal x As Single, ByVal y As Single, ByVal rx As Single, ByVal ry As Single, ByVal corner As Integer, ByVal kind As Integer)
+        Const k As Single = 0.5523
+        If kind = 1 Then ry = rx
+        Dim dx As Single = If(corner < 2, rx, -rx), dy As Single = If(corner = 0 Or corner = 3, ry, -ry)
+        If corner Mod 2 = 0 Then
+            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x, y + dy * k, x + dx * (1 - k), y + dy)
+        Else
+            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x + dx * k, y, x + dx, y + dy * (1 - k))
+        End If
+    End Sub
+
 End Module
