@@ -82,4 +82,89 @@ Module mainModule
         End Select
     End Function
 
+    ''' <summary>圓弧以三次曲線近似時,控制點離端點的比例 (半徑的倍數)。</summary>
+    Private Const 弧 As Single = 0.5523
+
+    ''' <summary>
+    ''' 耳翼 (耳型一): 沿 (x, y) 起長 length 的面邊伸出高 earSize 的耳朵。靠蓋子的一端直立,另一端往上
+    ''' 斜進 earSize / 2。見 耳翼。
+    ''' </summary>
+    Public Sub BoxEarNew1(ByVal x As Single, ByVal y As Single, ByVal earSize As Single, ByVal length As Single, ByVal A_Size As Single, ByVal B_Size As Single, ByVal dir As Integer, ByVal type As Integer)
+        Call 耳翼(x, y, earSize, length, A_Size, B_Size, dir, type, False)
+    End Sub
+
+    ''' <summary>
+    ''' 耳翼 (耳型二): 同 BoxEarNew1,但從靠蓋子那端的頂角以四分之一橢圓弧圓到另一端。
+    ''' </summary>
+    Public Sub BoxEarNew2(ByVal x As Single, ByVal y As Single, ByVal earSize As Single, ByVal length As Single, ByVal A_Size As Single, ByVal B_Size As Single, ByVal dir As Integer, ByVal type As Integer)
+        Call 耳翼(x, y, earSize, length, A_Size, B_Size, dir, type, True)
+    End Sub
+
+    ''' <summary>
+    ''' dir 0、1、6 的耳朵向上、由 x 往右長 length;2、3 向下、由 x 往左長 length (刀線的走向)。
+    ''' 靠蓋子的一端 (0、6、3 在終點,1、2 在起點) 內縮 A_Size,另一端內縮 B_Size。折線比面邊往面裡
+    ''' 低 A_Size / 2,兩端填進 Kline_X/Kline_Y 的 1、2。刀線從面邊接到折線的高度再繞出耳朵;type 1 的
+    ''' 左端、type 2 的右端直接從折線的高度起 (接那裡同樣縮短的邊)。
+    ''' </summary>
+    Private Sub 耳翼(ByVal x As Single, ByVal y As Single, ByVal earSize As Single, ByVal length As Single, ByVal A_Size As Single, ByVal B_Size As Single, ByVal dir As Integer, ByVal type As Integer, ByVal rounded As Boolean)
+        Dim s As Integer = If(dir = 2 Or dir = 3, -1, 1)                    '向上 1、向下 -1
+        Dim sx As Integer = If(dir = 1 Or dir = 3, 1, -1)                   '由蓋子端往另一端
+        Dim xa As Single = If(dir = 1 Or dir = 2, x, x + s * length)        '蓋子端
+        Dim yb As Single = A_Size / 2
+        ' 點 (u, v): u 由蓋子端沿邊量起,v 由面邊往外量。
+        Dim PX = Function(u As Single) xa + sx * u
+        Dim PY = Function(v As Single) y + s * v
+        Dim a0 As Single = If(type > 0 And sx = 3 - 2 * type, -yb, 0)   '蓋子端是 type 所指的那一端
+        Dim b0 As Single = If(type > 0 And sx = 2 * type - 3, -yb, 0)
+        Dim ub As Single = length - B_Size
+        Dim path As Object = crv.CreateSubPath(PX(0), PY(a0)).AppendLineSegment(PX(A_Size), PY(-yb)).AppendLineSegment(PX(A_Size), PY(earSize))
+        If rounded Then
+            path.AppendCurveSegment2(PX(ub), PY(-yb), PX(A_Size + (ub - A_Size) * 弧), PY(earSize), PX(ub), PY(-yb + (earSize + yb) * 弧))
+        Else
+            path.AppendLineSegment(PX(ub - earSize / 2), PY(earSize)).AppendLineSegment(PX(ub), PY(-yb))
+        End If
+        path.AppendLineSegment(PX(length), PY(b0))
+        Kline_X(1) = PX(A_Size) : Kline_Y(1) = PY(-yb)
+        Kline_X(2) = PX(ub) : Kline_Y(2) = PY(-yb)
+    End Sub
+
+    ''' <summary>
+    ''' 舌扣: 沿 (x, y) 到 (x + width, y) 的邊畫刀線,中間凸出寬 tongueWidth、高 tongueHeight 的舌片 ("up" 向上、
+    ''' "down" 向下),舌端兩角是半徑 arc 的圓角 (不大於舌寬的一半與舌高)。舌根的折線填 Kline_X/Kline_Y 1–2,
+    ''' 圓角起處的折線 (舌片穿過蓋子的舌孔後,舌端折下扣住) 填 3–4。
+    ''' </summary>
+    Public Sub TonugLine1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueHeight As Single, ByVal tongueWidth As Single, ByVal arc As Single, ByVal side As String)
+        Dim s As Integer = If(side = "down", -1, 1)
+        Dim x1 As Single = x + (width - tongueWidth) / 2, x2 As Single = x1 + tongueWidth
+        Dim r As Single = Math.Min(arc, Math.Min(tongueWidth / 2, tongueHeight))
+        Dim yr As Single = y + s * (tongueHeight - r), yt As Single = y + s * tongueHeight
+        crv.CreateSubPath(x, y).AppendLineSegment(x1, y).AppendLineSegment(x1, yr) _
+            .AppendCurveSegment2(x1 + r, yt, x1, yr + s * r * 弧, x1 + r - r * 弧, yt).AppendLineSegment(x2 - r, yt) _
+            .AppendCurveSegment2(x2, yr, x2 - r + r * 弧, yt, x2, yr + s * r * 弧).AppendLineSegment(x2, y).AppendLineSegment(x + width, y)
+        Kline_X(1) = x1 : Kline_Y(1) = y : Kline_X(2) = x2 : Kline_Y(2) = y
+        Kline_X(3) = x1 : Kline_Y(3) = yr : Kline_X(4) = x2 : Kline_Y(4) = yr
+    End Sub
+
+    ''' <summary>
+    ''' 上蓋: 從 (x, y) 起寬 width、深 depth 的蓋子,外加高 insertSize 的插舌,插舌兩角以四分之一橢圓弧
+    ''' 內收 insertSize / 2。dir 0 向上、由左往右;1 轉半圈 (向下、由 x 往左)。蓋子與插舌間的折線填
+    ''' Kline_X/Kline_Y 1–2;有舌孔 (tongueWidth > 0) 時,折線中間斷開 tongueWidth 寬的刀口給舌扣穿過,兩段
+    ''' 折線填 1–2、3–4。傳回蓋子外框的子路徑。
+    ''' </summary>
+    Public Function UP_lid1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal depth As Single, ByVal insertSize As Single, ByVal tongueWidth As Single, ByVal dir As Integer, ByVal Kline_X() As Single, ByVal Kline_Y() As Single) As Object
+        Dim s As Integer = If(dir = 1, -1, 1)
+        Dim yd As Single = y + s * depth, yt As Single = yd + s * insertSize, h As Single = insertSize / 2
+        Dim x2 As Single = x + s * width
+        UP_lid1 = crv.CreateSubPath(x, y).AppendLineSegment(x, yd) _
+            .AppendCurveSegment2(x + s * h, yt, x, yd + s * insertSize * 弧, x + s * h * (1 - 弧), yt).AppendLineSegment(x2 - s * h, yt) _
+            .AppendCurveSegment2(x2, yd, x2 - s * h * (1 - 弧), yt, x2, yd + s * insertSize * 弧).AppendLineSegment(x2, y)
+        Kline_X(1) = x : Kline_Y(1) = yd : Kline_X(2) = x2 : Kline_Y(2) = yd
+        If tongueWidth > 0 Then
+            Dim m1 As Single = x + s * (width - tongueWidth) / 2, m2 As Single = m1 + s * tongueWidth
+            crv.CreateSubPath(m1, yd).AppendLineSegment(m2, yd)
+            Kline_X(2) = m1
+            Kline_X(3) = m2 : Kline_Y(3) = yd : Kline_X(4) = x2 : Kline_Y(4) = yd
+        End If
+    End Function
+
 End Module
