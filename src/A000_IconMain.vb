@@ -27,7 +27,12 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
         AddEntry(Me, MenuPanel, "袖套", Sub() BA010_Frm_袖套.Show())
         AddEntry(Me, MenuPanel, "三角盒金字塔型", Sub() BA000_金字塔三角盒.Show())
+        AddEntry(Me, MenuPanel, "開放盒型1", Sub() BA026_開放盒.Show())
+        AddEntry(Me, MenuPanel, "畚箕盒I", Sub() BA027_畚箕盒.Show())
+        AddEntry(Me, MenuPanel, "畚箕盒II", Sub() BA028_畚箕盒2.Show())
+        AddEntry(Me, MenuPanel, "屋頂盒", Sub() BA031_屋頂盒7.Show())
         AddEntry(Me, MenuPanel, "三角盒開放式", Sub() BA037_三角盒開放式.Show())
+        AddEntry(Me, MenuPanel, "多邊酒盒", Sub() BA038_多邊酒盒.Show())
         AddEntry(Me, MenuPanel, "立方盒", Sub() BA039_立方盒.Show())
         AddEntry(Me, MenuPanel, "錐形盒", Sub() BA040_錐形盒.Show())
     End Sub

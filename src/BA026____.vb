@@ -48,7 +48,7 @@ Public Class BA026_開放盒
     Dim SH1 As Single
     Dim EarWidth As Single
 
-    Private Sub BA026_開放盒_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BA026_開放盒_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Text = My.Resources.開放盒型1
         PictureBox1.Image = My.Resources.PIC_開放盒型平面圖
@@ -67,10 +67,10 @@ Public Class BA026_開放盒
         GroupBoxTon1.Visible = False
         GroupBoxEarStyle.Visible = False
 
-        Call 分析()
-        ' InitFlage is set only after the defaults and 分析 have run. 計算A exits at once while it is
-        ' False.
+        ' InitFlage is set only after the defaults, so 分析 runs once with them. 計算A exits at once
+        ' while it is False.
         InitFlage = True
+        Call 分析()
     End Sub
     Sub 拼版()
         Dim A As Integer
@@ -201,7 +201,7 @@ Public Class BA026_開放盒
         ElseIf RadioButton2.Checked = True Then
             A_Size = 0.15
             B_Size = 0.15
-        ElseIf RadioButton2.Checked = True Then
+        ElseIf RadioButton3.Checked = True Then
             A_Size = 0.2
             B_Size = 0.2
         ElseIf RadioButton4.Checked = True Then

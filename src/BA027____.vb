@@ -54,8 +54,8 @@ Partial Public Class BA027_畚箕盒
         GroupBoxEarStyle.Visible = False
         txt_SizeDep.Text = 60
         txt_SizeRL.Text = 200
-        分析()
         InitFlage = True
+        分析()
     End Sub
     Public Sub 拼版()
         '--------------------------------------------------------------

@@ -402,7 +402,7 @@ Public Class BA028_畚箕盒2
         txt_SizeDep.Text = 60
         txt_SizeRL.Text = 200
 
-        分析()
         InitFlage = True
+        分析()
     End Sub
 End Class

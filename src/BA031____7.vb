@@ -56,8 +56,8 @@ Public Class BA031_屋頂盒7
         GroupBoxTon1.Visible = False
         GroupBoxEarStyle.Visible = False
         '-------------------------
-        Call 分析()
         InitFlage = True
+        Call 分析()
     End Sub
     ''' <summary>
     ''' Returns the number of copies per sheet, Model_W * Model_H. It returns 0 and changes nothing

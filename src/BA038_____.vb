@@ -41,8 +41,8 @@ Partial Public Class BA038_多邊酒盒
         Me.GroupBoxStyle.Visible = False
         Me.GroupBoxTon1.Visible = False
         Me.GroupBoxEarStyle.Visible = False
-        Me.分析()
         Me.InitFlage = True
+        Me.分析()
     End Sub
     Public Overrides Function 計算A(ByVal Model_W1 As Single, ByVal Model_H1 As Single, _
                                  ByRef pmw As Single, ByRef pmh As Single, _
@@ -329,7 +329,7 @@ Partial Public Class BA038_多邊酒盒
 
     Sub 多邊酒盒繪製()
 
-        DOC1.MasterPage.SetSize(Wid_Size, Heig_size)
+        Draw.ActiveDocument.MasterPage.SetSize(Wid_Size, Heig_size)
         Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate
 
         AX(0) = MoveX

@@ -71,4 +71,48 @@ Module 零件
         p.AppendCurveSegment2(e.X, e.Y, c1.X, c1.Y, c2.X, c2.Y)
     End Sub
 
+    ''' <summary>
+    ''' 圓角半方塊: 立在 (x, y) 往下長 w 的線上、side 0 往左 (1 往右) 伸出 h 的凸片,遠端兩角是半徑
+    ''' min(w, h) / 2 的圓角,靠線的一邊不畫 (凸片與那邊相連)。以一段子路徑加進 crv。angle 是轉角,表單都傳 0。
+    ''' </summary>
+    Public Sub 圓角半方塊(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal angle As Single, ByVal side As Integer)
+        Dim s As Integer = If(side = 0, -1, 1)
+        Dim r As Single = Math.Min(w, h) / 2, k As Single = r * 弧K
+        Dim xe As Single = x + s * h, xr As Single = xe - s * r
+        crv.CreateSubPath(x, y).AppendLineSegment(xr, y) _
+            .AppendCurveSegment2(xe, y - r, xr + s * k, y, xe, y - r + k).AppendLineSegment(xe, y - w + r) _
+            .AppendCurveSegment2(xr, y - w, xe, y - w + r - k, xr + s * k, y - w).AppendLineSegment(x, y - w)
+    End Sub
+
+    ''' <summary>
+    ''' BoxEarNew3: 畚箕盒 側片上緣的耳朵,向上伸 earSize;dir 0 由 (x, y) 往右、1 往左長 length。
+    ''' 刀線從 (x, y - B_Size / 2) 起 (側片上緣落下半個紙厚),止於 (x ± length, y)。見 畚箕耳。
+    ''' </summary>
+    Public Sub BoxEarNew3(ByVal x As Single, ByVal y As Single, ByVal earSize As Single, ByVal length As Single, ByVal A_Size As Single, ByVal B_Size As Single, ByVal dir As Integer, ByVal type As Integer)
+        畚箕耳(x, y, earSize, length, B_Size, If(dir = 0, 1, -1), 0, 0, 1, -B_Size / 2)
+    End Sub
+
+    ''' <summary>
+    ''' BoxEarNew4: 畚箕盒II 後片左右邊的耳朵,由 (x, y) 往下長 length,dir 1 向右、3 向左伸 earSize;
+    ''' 刀線從 (x, y) 起,止於 (x, y - length)。見 畚箕耳。
+    ''' </summary>
+    Public Sub BoxEarNew4(ByVal x As Single, ByVal y As Single, ByVal earSize As Single, ByVal length As Single, ByVal A_Size As Single, ByVal B_Size As Single, ByVal dir As Integer, ByVal type As Integer)
+        畚箕耳(x, y, earSize, length, B_Size, 0, -1, If(dir = 1, 1, -1), 0, 0)
+    End Sub
+
+    ''' <summary>
+    ''' 畚箕耳: 沿邊 (ux, uy) 長 L、向外 (vx, vy) 伸 E 的耳朵。耳根 (折線,由呼叫端畫) 在邊內 B / 2,
+    ''' 從 u = B 到 L - 1.5B (靠盒底那端多讓半個紙厚);外端直出,盒底那端斜收 E / 4。刀線由 (0, v0) 起,
+    ''' 經耳根兩端繞出耳朵,止於 (L, 0)。
+    ''' </summary>
+    Private Sub 畚箕耳(ByVal x As Single, ByVal y As Single, ByVal E As Single, ByVal L As Single, ByVal B As Single, ByVal ux As Single, ByVal uy As Single, ByVal vx As Single, ByVal vy As Single, ByVal v0 As Single)
+        Dim u() As Single = {0, B, B, L - B * 1.5 - E / 4, L - B * 1.5, L}
+        Dim v() As Single = {v0, -B / 2, E, E, -B / 2, 0}
+        Dim px(5), py(5) As Single
+        For i As Integer = 0 To 5
+            px(i) = x + u(i) * ux + v(i) * vx : py(i) = y + u(i) * uy + v(i) * vy
+        Next
+        LineGO1(px, py, 0, 5, 0)
+    End Sub
+
 End Module

@@ -47,9 +47,41 @@ Public Class OpenAndPolygonBoxTests
         Return p.Segments.Where(Function(s) s.IsCurve).Count()
     End Function
 
+    Private Shared Function Pt(ByVal p As CorelDRAW.SubPath, ByVal i As Integer) As Double()
+        If i = 0 Then Return {p.StartX, p.StartY}
+        Return {p.Segments(i - 1).X, p.Segments(i - 1).Y}
+    End Function
+
+    Private Shared Function Dist(ByVal a As Double(), ByVal b As Double()) As Double
+        Return Math.Sqrt((a(0) - b(0)) ^ 2 + (a(1) - b(1)) ^ 2)
+    End Function
+
+    ''' <summary>
+    ''' 刀線裡五段的子路徑 (耳朵、凸片) 有 count 個: 根的兩點 (第 i、j 點) 都是折線的端點,伸出去的
+    ''' 第 k 點比根離那組的中心遠。
+    ''' </summary>
+    Private Shared Sub FlapsStandOnTheirCreases(ByVal g As CorelDRAW.Shape, ByVal count As Integer, ByVal i As Integer, ByVal j As Integer, ByVal k As Integer)
+        Dim ends = Member(g, "Dstr_Boxk_Line").Curve.SubPaths.SelectMany(Function(p) {Pt(p, 0), Pt(p, p.Segments.Count)}).ToList()
+        Dim x0, y0, x1, y1 As Double
+        g.GetBounds(x0, y0, x1, y1)
+        Dim c = {(x0 + x1) / 2, (y0 + y1) / 2}
+        Dim flaps = Member(g, "Dstr_BoxTM_Line").Curve.SubPaths.Where(Function(p) p.Segments.Count = 5).ToList()
+        Assert.Equal(count, flaps.Count)
+        For Each f In flaps
+            Assert.Contains(ends, Function(e) Dist(e, Pt(f, i)) < 0.001)
+            Assert.Contains(ends, Function(e) Dist(e, Pt(f, j)) < 0.001)
+            Assert.True(Dist(Pt(f, k), c) > Dist(Pt(f, i), c))
+        Next
+    End Sub
+
     <Theory>
     <InlineData("三角盒金字塔型")>
+    <InlineData("開放盒型1")>
+    <InlineData("畚箕盒I")>
+    <InlineData("畚箕盒II")>
+    <InlineData("屋頂盒")>
     <InlineData("三角盒開放式")>
+    <InlineData("多邊酒盒")>
     <InlineData("立方盒")>
     <InlineData("錐形盒")>
     Public Sub EachFormFromItsMenuEntryAnalysesAndDraws(ByVal title As String)
@@ -68,6 +100,17 @@ Public Class OpenAndPolygonBoxTests
             Select Case title
                 Case "三角盒金字塔型" ' 一圈九邊的三角形展開
                     Assert.Equal(9, paths.Single().Segments.Count)
+                Case "開放盒型1"
+                    ' 疊放用的圓角凸片從兩側折線往外伸 2 × 0.5;底板插孔寬 2 倍紙厚、長 250 / 4。
+                    FlapsStandOnTheirCreases(g, 2, 0, 5, 2)
+                    Assert.Equal({0.2, 6.25}, Size(Member(g, "Dstr_BoxInsertHole1")))
+                    Assert.Equal({0.2, 6.25}, Size(Member(g, "Dstr_BoxInsertHole2")))
+                Case "畚箕盒I", "畚箕盒II" ' 兩個耳朵立在自己的折線上往外伸
+                    FlapsStandOnTheirCreases(g, 2, 1, 4, 2)
+                Case "屋頂盒" ' 舌扣插孔: 舌寬 80 / 4、紙厚高的方孔
+                    Assert.Contains(paths, Function(p) p.Segments.Count = 4 AndAlso Extent(p).SequenceEqual({0.1, 2.0}))
+                Case "多邊酒盒" ' 四個圓耳、兩個蓋子的插舌各兩個圓角
+                    Assert.Equal(8, paths.Sum(Function(p) Curves(p)))
                 Case "三角盒開放式"
                     ' 底下 200 寬、糊邊 3 深的斜邊耳朵,兩個 R 角;蓋舌插的孔寬 200 / 8,高 2.5 倍紙厚。
                     Dim ear = paths.Single(Function(p) Curves(p) = 2 AndAlso p.Segments.Count = 7)
@@ -86,14 +129,15 @@ Public Class OpenAndPolygonBoxTests
         End Try
     End Sub
 
-    ''' <summary>「厚」紙 (0.2 公分) 的三角盒開放式: 插孔高 2.5 倍紙厚。</summary>
-    <Fact>
-    Public Sub TriangleBoxSlotFollowsTheBoardChosen()
-        Dim f As DrawMakerEx.BA037_三角盒開放式 = Open("三角盒開放式")
+    ''' <summary>選「厚」紙 (0.2 公分): 開放盒的插孔寬 2 倍、三角盒開放式的高 2.5 倍紙厚。</summary>
+    <Theory>
+    <InlineData("開放盒型1", "Dstr_BoxInsertHole1", 0.4, 6.25)>
+    <InlineData("三角盒開放式", "DrawStarInsertHole", 0.5, 2.5)>
+    Public Sub SlotsFollowTheThickBoard(ByVal title As String, ByVal hole As String, ByVal narrow As Double, ByVal length As Double)
+        Dim f = Open(title)
         Try
             f.RadioButton3.Checked = True
-            Dim hole = Member(DrawFirst(f), "DrawStarInsertHole")
-            Assert.Equal({0.5, 2.5}, Size(hole))
+            Assert.Equal({narrow, length}, Size(Member(DrawFirst(f), hole)))
         Finally
             f.Close()
         End Try
