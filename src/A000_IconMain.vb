@@ -26,6 +26,7 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "外箱", Sub() BA001_外箱.Show(), False)
         AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
         AddEntry(Me, MenuPanel, "袖套", Sub() BA010_Frm_袖套.Show())
+        AddEntry(Me, MenuPanel, "隔板襯底", Sub() GA003_Frm_隔板襯底.Show())
     End Sub
 
     ''' <summary>

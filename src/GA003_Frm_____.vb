@@ -330,7 +330,7 @@ Public Class GA003_Frm_隔板襯底
             Next
         Next
     End Sub
-    Public Overrides Function 計算A(Model_W1 As Single, Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, Optional isPicture As Boolean = False) As Integer
+    Public Overrides Function 計算A(Model_W1 As Single, Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, isPicture As Boolean) As Integer
         ' Before Load sets InitFlage True, this returns 0 without touching any field.
         If InitFlage = False Then Exit Function '確認 Textbox值
 
