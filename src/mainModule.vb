@@ -82,4 +82,88 @@ Module mainModule
         End Select
     End Function
 
+    ''' <summary>
+    ''' 圓角: 從 (x, y) 畫四分之一圓加進 crv。corner 0 到 (x + r, y + r)、1 到 (x + r, y - r)、2 到 (x - r, y - r)、
+    ''' 3 到 (x - r, y + r);0、2 從直的方向彎成橫的,1、3 從橫的彎成直的。
+    ''' </summary>
+    Public Sub LeftRadianaaa(ByVal x As Single, ByVal y As Single, ByVal r As Single, ByVal angle As Single, ByVal corner As Integer, ByVal kind As Integer)
+        Const k As Single = 0.5523 '四分之一圓的貝茲控制點
+        Dim dx As Single = If(corner < 2, r, -r)
+        Dim dy As Single = If(corner = 0 Or corner = 3, r, -r)
+        If corner Mod 2 = 0 Then
+            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x, y + dy * k, x + dx * (1 - k), y + dy)
+        Else
+            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x + dx * k, y, x + dx, y + dy * (1 - k))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 半個插孔 (手指孔的一半): 從耳朵尖端缺口 (x, y) 起,寬 w 的缺口往耳朵裡挖深 h 再以半圓收口,
+    ''' dir 0 往下、1 往上;加進 crv。兩個半個對起來是長 2h + w 的插孔。
+    ''' </summary>
+    Public Sub 半個插孔(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal dir As Integer)
+        Dim r As Single = w / 2, s As Single = dir * 2 - 1
+        crv.CreateSubPath(x, y).AppendLineSegment(x, y + s * h)
+        crv.CreateSubPath(x + w, y).AppendLineSegment(x + w, y + s * h)
+        If dir = 0 Then
+            LeftRadianaaa(x + r, y - h - r, r, 0, 3, 1)
+            LeftRadianaaa(x + w, y - h, r, 0, 2, 1)
+        Else
+            LeftRadianaaa(x, y + h, r, 0, 0, 1)
+            LeftRadianaaa(x + r, y + h + r, r, 0, 1, 1)
+        End If
+    End Sub
+
+    ''' <summary>裁切線記號: 從 (x, y) 往 dir (0 下、1 左、2 右、3 上) 畫 0.5 長的線,加進 crv。</summary>
+    Public Sub DrawLineArta1(ByVal x As Single, ByVal y As Single, ByVal dir As Integer)
+        Dim dx As Single = If(dir = 1, -0.5, If(dir = 2, 0.5, 0))
+        Dim dy As Single = If(dir = 0, -0.5, If(dir = 3, 0.5, 0))
+        crv.CreateSubPath(x, y).AppendLineSegment(x + dx, y + dy)
+    End Sub
+
+    ''' <summary>導線: kind 1 為 x 處的直導線,0 為 y = x 處的橫導線。</summary>
+    Public Sub GuideLine(ByVal x As Single, ByVal kind As Integer)
+        If kind = 1 Then
+            Draw.ActivePage.GuidesLayer.CreateGuideAngle(x, 0, 90)
+        Else
+            Draw.ActivePage.GuidesLayer.CreateGuideAngle(0, x, 0)
+        End If
+    End Sub
+
+    ''' <summary>橫的尺寸線: x1 到 x2 (在 y 上) 的長度,標在往上 offset 處 (負的往下)。</summary>
+    Public Sub SizelineW1(ByVal x1 As Single, ByVal y As Single, ByVal x2 As Single, ByVal offset As Single, ByVal kind As Integer)
+        尺寸線(x1, y, x2, y, 0, offset)
+    End Sub
+
+    ''' <summary>直的尺寸線: y1 到 y2 (在 x 上) 的長度,標在往右 offset 處 (負的往左)。</summary>
+    Public Sub SizelineH1(ByVal y1 As Single, ByVal x As Single, ByVal y2 As Single, ByVal offset As Single, ByVal kind As Integer, ByVal kind2 As Integer)
+        尺寸線(x, y1, x, y2, offset, 0)
+    End Sub
+
+    ''' <summary>
+    ''' 在目前圖層畫尺寸線: 兩端的引線移 (dx, dy) 後連起來,中間寫上兩點的距離 (mm)。
+    ''' </summary>
+    Private Sub 尺寸線(ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single, ByVal dx As Single, ByVal dy As Single)
+        Dim c As Object = Draw.ActiveDocument.CreateCurve
+        c.CreateSubPath(x1, y1).AppendLineSegment(x1 + dx, y1 + dy).AppendLineSegment(x2 + dx, y2 + dy).AppendLineSegment(x2, y2)
+        成形(c)
+        Draw.ActiveLayer.CreateArtisticText((x1 + x2) / 2 + dx, (y1 + y2) / 2 + dy, Format(Math.Abs(x2 - x1 + y2 - y1) * 10, "0.#"))
+    End Sub
+
+    ''' <summary>X(first)..X(last) 連成一條自己的線,線色 CMYK (c, m, yy, k);crv 不動。</summary>
+    Public Function LineGOB(ByVal X() As Single, ByVal Y() As Single, ByVal first As Integer, ByVal last As Integer, ByVal c As Integer, ByVal m As Integer, ByVal yy As Integer, ByVal k As Integer) As Object
+        Dim keep As Object = crv
+        crv = Draw.ActiveDocument.CreateCurve
+        LineGO1(X, Y, first, last, 0)
+        LineGOB = 成形(crv)
+        LineGOB.Outline.Color.CMYKAssign(c, m, yy, k)
+        crv = keep
+    End Function
+
+    ''' <summary>曲線 c 在目前圖層成為一個圖形並傳回。</summary>
+    Private Function 成形(ByVal c As Object) As Object
+        成形 = Draw.ActiveLayer.CreateLineSegment(0, 0, 0, 0)
+        成形.Curve.CopyAssign(c)
+    End Function
+
 End Module

@@ -207,6 +207,15 @@ Namespace CorelDRAW
             End Get
         End Property
 
+        ''' <summary>The page's guides layer, made (not activated) on first use.</summary>
+        Public ReadOnly Property GuidesLayer As Layer
+            Get
+                Dim l = LayerList.Find(Function(x) x.Name = "Guides")
+                If l Is Nothing Then l = New Layer(Me, "Guides") : LayerList.Add(l)
+                Return l
+            End Get
+        End Property
+
         ''' <summary>The newest top-level shape of that name on any layer, or Nothing.</summary>
         Public ReadOnly Property Shapes(name As String) As Shape
             Get
@@ -297,6 +306,14 @@ Namespace CorelDRAW
             If pie AndAlso Not whole Then sp.AppendLineSegment(cx, cy)
             sp.Closed = whole OrElse pie
             Return Add(s, True)
+        End Function
+
+        ''' <summary>A guideline through (x, y) at angle degrees, kept as a line reaching across the page.</summary>
+        Public Function CreateGuideAngle(x As Double, y As Double, angle As Double) As Shape
+            Dim d = Page.Document.Width + Page.Document.Height, r = angle * Math.PI / 180
+            Dim s As New Shape("curve")
+            s.Curve.CreateSubPath(x - d * Math.Cos(r), y - d * Math.Sin(r)).AppendLineSegment(x + d * Math.Cos(r), y + d * Math.Sin(r))
+            Return Add(s, False)
         End Function
 
         ''' <summary>Text with its baseline starting at (x, y).</summary>
