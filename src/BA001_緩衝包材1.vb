@@ -14,6 +14,7 @@ Public Class BA001_緩衝包材1
         MenuPanel.Padding = New Padding(8)
         Me.Controls.Add(MenuPanel)
         A000_IconMain.AddEntry(Me, MenuPanel, "回主選單", Sub() A000_IconMain.Show(), False)
+        A000_IconMain.AddEntry(Me, MenuPanel, "左右支架型一", Sub() GA001_Frm_左右支架型一.Show())
     End Sub
 
     Private Sub SubMenu_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing

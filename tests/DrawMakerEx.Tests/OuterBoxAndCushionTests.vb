@@ -41,4 +41,31 @@ Public Class OuterBoxAndCushionTests
         Assert.True(MyProject.Forms.A000_IconMain.Visible)
     End Sub
 
+    <Fact>
+    Public Sub SideStandFromItsSubMenuDrawsRoundedPiecesAndReturnsToTheSubMenu()
+        SoftFunction = 4
+        Dim menu As BA001_緩衝包材1 = OpenEntry(MyProject.Forms.A000_IconMain, "緩衝包材")
+        Dim f As GA001_Frm_左右支架型一 = OpenEntry(menu, "左右支架型一")
+        Try
+            Dim g = AnalyseAndDraw(f).Shapes("Dstr_BoxGroup")
+            Assert.Equal({"Dstr_BoardGroup0", "Dstr_BorarGroup1", "Dstr_BorarGroup2"}, g.Members.Select(Function(m) m.Name))
+            Dim board = g.Members(0)
+            Assert.Equal(2, board.Members.Where(Function(m) m.Name.StartsWith("Dstr_InsterHole")).Count)
+            For Each piece In g.Members
+                ' 圓角是一段一段的四分之一圓: 從起點到終點橫直各走 R (0.5)。
+                Dim arcs = Member(piece, "Dstr_BoxTM_Line").Curve.SubPaths.Where(Function(p) p.Segments.All(Function(s) s.IsCurve)).ToList()
+                Assert.NotEmpty(arcs)
+                Assert.All(arcs, Sub(p)
+                                     Assert.Equal(0.5, Math.Abs(p.Segments(0).X - p.StartX), 4)
+                                     Assert.Equal(0.5, Math.Abs(p.Segments(0).Y - p.StartY), 4)
+                                 End Sub)
+            Next
+        Finally
+            f.Close()
+        End Try
+        Assert.True(menu.Visible)
+        Assert.False(MyProject.Forms.A000_IconMain.Visible)
+        menu.Hide()
+    End Sub
+
 End Class
