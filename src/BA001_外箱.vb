@@ -14,6 +14,8 @@ Public Class BA001_外箱
         MenuPanel.Padding = New Padding(8)
         Me.Controls.Add(MenuPanel)
         A000_IconMain.AddEntry(Me, MenuPanel, "回主選單", Sub() A000_IconMain.Show(), False)
+        A000_IconMain.AddEntry(Me, MenuPanel, "外箱A1型斜邊", Sub() BA024_Frm_外箱A1斜邊.Show())
+        A000_IconMain.AddEntry(Me, MenuPanel, "外箱A1型斜邊手指孔", Sub() BA024_Frm_外箱A1斜邊.Show())
     End Sub
 
     Private Sub SubMenu_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing

@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BA024_Frm_外箱A1斜邊
-    Inherits DrawMakerEx.frmBase1
+    Inherits DrawMakerEx.frmBase
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -98,9 +98,9 @@ Public Class BA024_Frm_外箱A1斜邊
     '------------------------------------------------------------------------------------------------------------------------ 
     Public Overrides Sub Go開始繪製()
         Try
-            ' The routine returns quietly when OpenDRAW reports False. Any exception from drawing
+            ' The routine returns quietly when OpenCorelDraw reports False. Any exception from drawing
             ' or preview is shown only as its message.
-            If OpenDRAW() = False Then Return
+            If OpenCorelDraw() = False Then Return
             Me.WindowState = FormWindowState.Minimized
             A1外箱繪製()
             Me.Cursor = Cursors.Default
@@ -110,9 +110,14 @@ Public Class BA024_Frm_外箱A1斜邊
         End Try
     End Sub
     '---------------------------
-    Public Overrides Sub CloseMe()
+    Public Overrides Sub ExitSub()
         BA001_外箱.Show()
         Me.Close()
+    End Sub
+    ''' <summary>frmBase 關閉時已叫出主選單;這個表單回到外箱子選單。</summary>
+    Private Sub BA024_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        A000_IconMain.Hide()
+        BA001_外箱.Show()
     End Sub
     Public Sub A1外箱繪製()
         '----------
@@ -130,11 +135,11 @@ Public Class BA024_Frm_外箱A1斜邊
         ' Board thickness is set per flute button, labelled A, B and AB in the Load handler. Any
         ' other choice reads the custom field, scaled by 1/10 like the sizes. This value insets
         ' the flaps and creases and shortens the glue tab.
-        If RadioButtonA1A.Checked = True Then
+        If RadioButtonA1.Checked = True Then
             PaperDep = 0.5
-        ElseIf RadioButtonA2A.Checked = True Then
+        ElseIf RadioButtonA2.Checked = True Then
             PaperDep = 0.3
-        ElseIf RadioButtonA3A.Checked = True Then
+        ElseIf RadioButtonA3.Checked = True Then
             PaperDep = 0.8
         Else
             PaperDep = Val(Tex_PaperDepthA.Text / 10)
@@ -238,7 +243,7 @@ Public Class BA024_Frm_外箱A1斜邊
         If RadioA5.Checked = True Then
 
             插孔(AX(3) + (SW - FingW) / 2, AY(3) + H2 / 2 / 2 + FingH, FingW, FingH, 1, "InsterHole")
-            插孔(AX(6) + (SW - FingW) / 2, AY(6) - SL / 2 / 2, FingW, FingH, 1, "InsterHole")
+            插孔(AX(6) + (SW - FingW) / 2, AY(6) - HX, FingW, FingH, 1, "InsterHole")
 
             半個插孔(AX(0) + HX - (FingH2 - 0.3), AY(0) + SW / 2 - PaperDep, FingH2, (FingW - FingH2) / 2, 0)
             半個插孔(AX(3) - HX - 0.3, AY(3) + SW / 2 - PaperDep, FingH2, (FingW - FingH2) / 2, 0)
@@ -255,9 +260,9 @@ Public Class BA024_Frm_外箱A1斜邊
         crv = Draw.ActiveDocument.CreateCurve
         SX = Draw.ActiveLayer.CreateLineSegment(AX(0), AY(0), AX(0), AY(0))
         K線()
-        If Chk_GuideLine_A.Checked = True Then 導線()
-        If Chk_CutLine_A.Checked = True Then 裁切線()
-        If Chk_Dimension_A.Checked = True Then 標示尺寸()
+        If Chk_GuideLine.Checked = True Then 導線()
+        If Chk_CutLine.Checked = True Then 裁切線()
+        If Chk_Dimension.Checked = True Then 標示尺寸()
     End Sub
     ''' <summary>
     ''' Each horizontal crease is inset PaperDep at both ends, so an SL of 40 with PaperDep 0.5
@@ -441,7 +446,7 @@ Public Class BA024_Frm_外箱A1斜邊
     End Sub
     Private Sub 外箱frm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = SoftTitle
-        Chk_Buld_A.Visible = False
+        Chk_Buld.Visible = False
         ' The title chooses the picture and the variant. The plain title selects RadioA1 and the
         ' finger-hole title selects RadioA5. Any other title keeps the form's default, RadioA5.
         Select Case SoftTitle
@@ -452,9 +457,9 @@ Public Class BA024_Frm_外箱A1斜邊
                 PictureBox1.Image = My.Resources.PIC_外箱A1斜邊手指孔平面圖
                 RadioA5.Checked = True
         End Select
-        RadioButtonA1A.Text = "A楞"
-        RadioButtonA2A.Text = "B楞"
-        RadioButtonA3A.Text = "AB楞"
+        RadioButtonA1.Text = "A楞"
+        RadioButtonA2.Text = "B楞"
+        RadioButtonA3.Text = "AB楞"
     End Sub
     Private Sub Label23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label23.Click
 
@@ -603,7 +608,7 @@ Public Class BA024_Frm_外箱A1斜邊
         ' the width and height dimension lines respectively.
         X = heig_size / 2
         Y = wid_size / 2
-        If Chk_Dimension_A.Checked = True Then
+        If Chk_Dimension.Checked = True Then
             Draw.ActivePage.Layers(My.Resources.尺寸標示).Activate()
             SizelineW1(AX(0), AY(0), AX(1), X + 1, 0)
             SizelineW1(AX(1), AY(1), AX(2), X + 1, 0)

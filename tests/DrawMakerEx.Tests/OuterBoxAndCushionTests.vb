@@ -68,4 +68,76 @@ Public Class OuterBoxAndCushionTests
         menu.Hide()
     End Sub
 
+
+    Private Shared Function OpenOuterBox(ByVal title As String) As BA024_Frm_外箱A1斜邊
+        SoftFunction = 4
+        Return OpenEntry(OpenEntry(MyProject.Forms.A000_IconMain, "外箱"), title)
+    End Function
+
+    ''' <summary>按「開始繪製」,傳回畫好的頁面。</summary>
+    Private Shared Function Drawn(ByVal f As BA024_Frm_外箱A1斜邊) As CorelDRAW.Page
+        f.Button1.PerformClick()
+        Return LastPage()
+    End Function
+
+    ''' <summary>預設 400 × 300 × 300 mm、A 楞;頁面 145 × 62 公分,上下耳朵一樣深,頁面上下對稱。</summary>
+    <Theory>
+    <InlineData("外箱A1型斜邊", 0, 16)>
+    <InlineData("外箱A1型斜邊手指孔", 2, 24)>
+    Public Sub OuterBoxFromItsSubMenuDrawsBevelledFlapsAndReturnsToTheSubMenu(ByVal title As String, ByVal holes As Integer, ByVal arcs As Integer)
+        Dim f = OpenOuterBox(title)
+        Try
+            Dim page = Drawn(f), sheet = page.Layers(Res.尺寸台紙)
+            Assert.Equal({145.0, 62.0}, {page.Document.Width, page.Document.Height})
+            ' 八片耳朵的兩個斜角各是一段弧;手指孔款多四個半個插孔,各有兩段弧。
+            Dim outline = sheet.ShapeList.OrderBy(Function(s) s.Curve.SubPaths.Count).Last()
+            Assert.Equal(arcs, outline.Curve.SubPaths.Where(Function(p) p.Segments.All(Function(g) g.IsCurve)).Count)
+            Dim found = Named(sheet, "InsterHole")
+            Assert.Equal(holes, found.Count)
+            If holes > 0 Then
+                ' 上下兩個手指孔對頁面中線對稱,對得上兩邊耳朵的半個插孔。
+                Dim a, b, c, top, bottom As Double
+                found(0).GetBounds(a, bottom, b, c)
+                found(1).GetBounds(a, b, c, top)
+                Assert.Equal(page.Document.Height, top + bottom, 4)
+            End If
+        Finally
+            f.Close()
+        End Try
+        Assert.True(MyProject.Forms.BA001_外箱.Visible)
+        Assert.False(MyProject.Forms.A000_IconMain.Visible)
+        MyProject.Forms.BA001_外箱.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub CheckBoxesAddGuidesCutMarksAndFiguresAndTheFluteSetsTheInset()
+        Dim f = OpenOuterBox("外箱A1型斜邊")
+        Try
+            Dim page = Drawn(f)
+            ' 導線: 糊邊與五條直摺位、四條橫的;裁切線記號十八個;尺寸 (mm) 在藏起來的尺寸標示圖層。
+            Assert.Equal(10, page.GuidesLayer.ShapeList.Count)
+            Assert.Equal(18, page.Layers(Res.裁切線).ShapeList.Single().Curve.SubPaths.Count)
+            Dim figures = page.Layers(Res.尺寸標示)
+            Assert.Equal({"400", "300", "400", "300", "300", "290", "150", "150"}, figures.ShapeList.Where(Function(s) s.Kind = "text").Select(Function(s) s.Text))
+            Assert.False(figures.Visible)
+
+            f.Chk_GuideLine.Checked = False : f.Chk_CutLine.Checked = False : f.Chk_Dimension.Checked = False
+            page = Drawn(f)
+            Assert.Empty(page.GuidesLayer.ShapeList)
+            Assert.Empty(page.Layers(Res.裁切線).ShapeList)
+            Assert.Empty(page.Layers(Res.尺寸標示).ShapeList)
+
+            ' 折線從面板邊 (x = 4) 內縮紙板厚度: A 楞 0.5、B 楞 0.3、AB 楞 0.8 公分,自訂的以 mm 填。
+            Dim flutes = {f.RadioButtonA1, f.RadioButtonA2, f.RadioButtonA3, f.RadioButtonA4}
+            Dim insets = {0.5, 0.3, 0.8, 0.4}
+            f.Tex_PaperDepthA.Text = "4"
+            For i = 0 To 3
+                flutes(i).Checked = True
+                Assert.Equal(4 + insets(i), Drawn(f).Layers(Res.尺寸台紙).Shapes("Dstr_Boxk_Line").Curve.SubPaths(0).StartX, 4)
+            Next
+        Finally
+            f.Close()
+        End Try
+        MyProject.Forms.BA001_外箱.Hide()
+    End Sub
 End Class
