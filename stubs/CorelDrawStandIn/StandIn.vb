@@ -313,6 +313,7 @@ Namespace CorelDRAW
             Dim d = Page.Document.Width + Page.Document.Height, r = angle * Math.PI / 180
             Dim s As New Shape("curve")
             s.Curve.CreateSubPath(x - d * Math.Cos(r), y - d * Math.Sin(r)).AppendLineSegment(x + d * Math.Cos(r), y + d * Math.Sin(r))
+            s.Outline.Color.CMYKAssign(100, 100, 0, 0) 'blue, as guidelines show
             Return Add(s, False)
         End Function
 
