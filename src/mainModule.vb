@@ -83,18 +83,24 @@ Module mainModule
     End Function
 
     ''' <summary>
-    ''' 圓角: 從 (x, y) 畫四分之一圓加進 crv。corner 0 到 (x + r, y + r)、1 到 (x + r, y - r)、2 到 (x - r, y - r)、
-    ''' 3 到 (x - r, y + r);0、2 從直的方向彎成橫的,1、3 從橫的彎成直的。
+    ''' 圓角: 從 (x, y) 起的四分之一橢圓弧,加進 crv。corner 0 左上 (先往上、轉往右,到 (x + rx, y + ry))、
+    ''' 1 右上 (先往右、轉往下)、2 右下 (先往下、轉往左)、3 左下 (先往左、轉往上),即順時針繞一圈的
+    ''' 四個角。kind 1 為正圓,只用 rx;0 用 rx、ry。
     ''' </summary>
-    Public Sub LeftRadianaaa(ByVal x As Single, ByVal y As Single, ByVal r As Single, ByVal angle As Single, ByVal corner As Integer, ByVal kind As Integer)
-        Const k As Single = 0.5523 '四分之一圓的貝茲控制點
-        Dim dx As Single = If(corner < 2, r, -r)
-        Dim dy As Single = If(corner = 0 Or corner = 3, r, -r)
+    Public Sub LeftRadianNew(ByVal x As Single, ByVal y As Single, ByVal rx As Single, ByVal ry As Single, ByVal corner As Integer, ByVal kind As Integer)
+        Const k As Single = 0.5523
+        If kind = 1 Then ry = rx
+        Dim dx As Single = If(corner < 2, rx, -rx), dy As Single = If(corner = 0 Or corner = 3, ry, -ry)
         If corner Mod 2 = 0 Then
             crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x, y + dy * k, x + dx * (1 - k), y + dy)
         Else
             crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x + dx * k, y, x + dx, y + dy * (1 - k))
         End If
+    End Sub
+
+    ''' <summary>圓角: 從 (x, y) 起半徑 r 的四分之一圓,加進 crv;corner 同 LeftRadianNew。</summary>
+    Public Sub LeftRadianaaa(ByVal x As Single, ByVal y As Single, ByVal r As Single, ByVal angle As Single, ByVal corner As Integer, ByVal kind As Integer)
+        LeftRadianNew(x, y, r, r, corner, 1)
     End Sub
 
     ''' <summary>
