@@ -26,7 +26,6 @@ Public Class OuterBoxAndCushionTests
 
     <Fact>
     Public Sub DividerLinerFromTheMainMenuDrawsAndReturnsToIt()
-        SoftFunction = 4
         Dim f As GA003_Frm_隔板襯底 = OpenEntry(MyProject.Forms.A000_IconMain, "隔板襯底")
         Try
             Dim g = AnalyseAndDraw(f).Shapes("Dstr_BoxGroup")
@@ -43,7 +42,6 @@ Public Class OuterBoxAndCushionTests
 
     <Fact>
     Public Sub SideStandFromItsSubMenuDrawsRoundedPiecesAndReturnsToTheSubMenu()
-        SoftFunction = 4
         Dim menu As BA001_緩衝包材1 = OpenEntry(MyProject.Forms.A000_IconMain, "緩衝包材")
         Dim f As GA001_Frm_左右支架型一 = OpenEntry(menu, "左右支架型一")
         Try
@@ -70,7 +68,6 @@ Public Class OuterBoxAndCushionTests
 
 
     Private Shared Function OpenOuterBox(ByVal title As String) As BA024_Frm_外箱A1斜邊
-        SoftFunction = 4
         Return OpenEntry(OpenEntry(MyProject.Forms.A000_IconMain, "外箱"), title)
     End Function
 
