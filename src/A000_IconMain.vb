@@ -35,6 +35,7 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "多邊酒盒", Sub() BA038_多邊酒盒.Show())
         AddEntry(Me, MenuPanel, "立方盒", Sub() BA039_立方盒.Show())
         AddEntry(Me, MenuPanel, "錐形盒", Sub() BA040_錐形盒.Show())
+        AddEntry(Me, MenuPanel, "隔板襯底", Sub() GA003_Frm_隔板襯底.Show())
     End Sub
 
     ''' <summary>
