@@ -26,6 +26,17 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "外箱", Sub() BA001_外箱.Show(), False)
         AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
         AddEntry(Me, MenuPanel, "袖套", Sub() BA010_Frm_袖套.Show())
+        AddEntry(Me, MenuPanel, "雙蓋盒1", Sub() BA001_Frm_雙蓋盒.Show())
+        AddEntry(Me, MenuPanel, "雙蓋盒2", Sub() BA001_Frm_雙蓋盒.Show())
+        For Each t In {"上蓋插底盒", "上蓋勾插底盒", "上蓋糊底盒"}
+            AddEntry(Me, MenuPanel, t, Sub() BA002_Frm_插底糊底盒.Show())
+        Next
+        For Each t In {"斜蓋盒插底型", "斜蓋盒勾插底型", "斜蓋盒糊底型"}
+            AddEntry(Me, MenuPanel, t, Sub() BA009_Frm_斜蓋盒.Show())
+        Next
+        For Each t In {"展示盒插底型", "展示盒勾插底型", "展示盒糊底型"}
+            AddEntry(Me, MenuPanel, t, Sub() BA025_Frm_插底糊底展示盒.Show())
+        Next
     End Sub
 
     ''' <summary>

@@ -100,6 +100,7 @@ Public Class BA001_Frm_雙蓋盒
 
         ' InitFlage must be set before 分析 runs, because 計算A does nothing while it is False.
         InitFlage = True
+        ShowPicture() '開表單時的圖在選項依標題設好之前就換了,這裡再換一次
 
         分析()
     End Sub
@@ -554,7 +555,7 @@ Public Class BA001_Frm_雙蓋盒
             If EarRadioButton1.Checked Then
                 BoxEarNew1(Ax(38), Ay(38), EarSize, SH, A_Size, B_Size, 3, 1)
             Else
-                BoxEarNew2(Ax(38), Ay(38), EarSize, SH, A_Size, B_Size, 3, 0)
+                BoxEarNew2(Ax(38), Ay(38), EarSize, SH, A_Size, B_Size, 3, 1)
             End If
             KLineX(6) = Kline_X(1) : KLINEY(6) = Kline_Y(1) : KLineX(7) = Kline_X(2) : KLINEY(7) = Kline_Y(2)
 
@@ -726,7 +727,7 @@ Public Class BA001_Frm_雙蓋盒
             If EarRadioButton1.Checked Then
                 BoxEarNew1(Ax(38), Ay(38), EarSize, SH, A_Size, B_Size, 3, 1)
             Else
-                BoxEarNew2(Ax(38), Ay(38), EarSize, SH, A_Size, B_Size, 3, 0)
+                BoxEarNew2(Ax(38), Ay(38), EarSize, SH, A_Size, B_Size, 3, 1)
             End If
             KLineX(6) = Kline_X(1) : KLINEY(6) = Kline_Y(1) : KLineX(7) = Kline_X(2) : KLINEY(7) = Kline_Y(2)
 

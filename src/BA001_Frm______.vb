@@ -91,6 +91,7 @@ Public Class BA002_Frm_插底糊底盒
         ' An unknown title exits above, so that load never sets InitFlage here and skips the first
         ' 分析.
         InitFlage = True
+        ShowPicture() '開表單時的圖在選項依標題設好之前就換了,這裡再換一次
 
         '載入時運算一次尺寸
         分析()
@@ -1254,6 +1255,7 @@ Public Class BA002_Frm_插底糊底盒
 
         sX.Fill.ApplyNoFill() '定填色 
         sX.Name = "Dstr_Boxk_Line"
+        SetOutLineColor(1, sX)
     End Sub
 
     ''' <summary>
@@ -1336,6 +1338,7 @@ Public Class BA002_Frm_插底糊底盒
 
         sX.Fill.ApplyNoFill() '定填色 
         sX.Name = "Dstr_Boxk_Line"
+        SetOutLineColor(1, sX)
     End Sub
 #End Region
 

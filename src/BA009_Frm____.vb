@@ -25,7 +25,7 @@ Public Class BA009_Frm_斜蓋盒
     Dim Paper2(230) As Single
 
     Public Overrides Sub ShowPicture()
-        If RadioButton5.Checked Then
+        If RadioStyls1.Checked Then
             PictureBox1.Image = My.Resources.斜邊蓋盒插底左糊平面圖
         Else
             PictureBox1.Image = My.Resources.斜邊蓋盒糊底左糊平面圖
@@ -448,7 +448,7 @@ Public Class BA009_Frm_斜蓋盒
         LineGO1(KLineX, KLineY, 1, 2, 1)
 
         ' KLineX(3) to KLineX(6) are set only when the glued-bottom drawing path runs.
-        If RadioButton6.Checked Then
+        If RadioStyls2.Checked Then
             LineGO1(KLineX, KLineY, 3, 4, 1)
             LineGO1(KLineX, KLineY, 5, 6, 1)
         End If
@@ -472,6 +472,7 @@ Public Class BA009_Frm_斜蓋盒
         sX.Curve.CopyAssign(crv)
         sX.Fill.ApplyNoFill()
         sX.Name = "Dstr_Boxk_Line"
+        SetOutLineColor(1, sX)
 
 
     End Sub
@@ -557,7 +558,7 @@ Public Class BA009_Frm_斜蓋盒
         If Ksd > Ksc Then Ksd = Ksc
         ' The insert-bottom style takes the larger of Ksa and Ksd as the top allowance. The
         ' glued-bottom style always uses Ksa.
-        If RadioButton5.Checked Then
+        If RadioStyls1.Checked Then
             If Ksa > Ksd Then
                 TomSize = Ksa
             Else
@@ -715,6 +716,7 @@ Public Class BA009_Frm_斜蓋盒
         ' This is set last so that size events raised while the defaults are filled in do not
         ' recalculate.
         InitFlage = True
+        ShowPicture() '開表單時的圖在選項依標題設好之前就換了,這裡再換一次
         分析()
 
 

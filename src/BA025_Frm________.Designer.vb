@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BA025_Frm_插底糊底展示盒
-    Inherits DrawMakerFrmBas2
+    Inherits DrawMakerFrmBas1
 
     'Form 覆寫 Dispose 以清除元件清單。
     <System.Diagnostics.DebuggerNonUserCode()> _

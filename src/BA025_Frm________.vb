@@ -156,7 +156,7 @@ Public Class BA025_Frm_插底糊底展示盒
         ElseIf Me.RadioButton2.Checked = True Then
             A_Size = 0.15
             B_Size = 0.15
-        ElseIf Me.RadioButton2.Checked = True Then
+        ElseIf Me.RadioButton3.Checked = True Then
             A_Size = 0.2
             B_Size = 0.2
         ElseIf Me.RadioButton4.Checked = True Then
@@ -668,6 +668,7 @@ Public Class BA025_Frm_插底糊底展示盒
         SX.Curve.CopyAssign(crv)
         SX.Fill.ApplyNoFill()
         SX.Name = "Dstr_Boxk_Line"
+        SetOutLineColor(1, SX)
         SX = Nothing
     End Sub
 

@@ -61,12 +61,7 @@ Module mainModule
     ''' width / 2;以一段子路徑加進 crv (邊本身是折線,不在這段裡)。
     ''' </summary>
     Public Sub PastSide(ByVal x As Single, ByVal y As Single, ByVal length As Single, ByVal width As Single, ByVal side As String)
-        Dim w As Single = width
-        If side = "L" Then w = -width
-        Dim path As Object = crv.CreateSubPath(x, y)
-        path.AppendLineSegment(x + w, y - width / 2)
-        path.AppendLineSegment(x + w, y - length + width / 2)
-        path.AppendLineSegment(x, y - length)
+        Call 糊邊梯形(x, y, length, width, side, width / 2)
     End Sub
 
     Private Function 換算單位(ByVal size As Single, ByVal fromUnit As String, ByVal toUnit As String) As Double
@@ -165,6 +160,86 @@ Module mainModule
             Kline_X(2) = m1
             Kline_X(3) = m2 : Kline_Y(3) = yd : Kline_X(4) = x2 : Kline_Y(4) = yd
         End If
+    End Function
+
+    ''' <summary>
+    ''' 雙蓋盒的糊邊: 同 PastSide,但兩端只斜進 0.5。
+    ''' </summary>
+    Public Sub PastSideNew(ByVal x As Single, ByVal y As Single, ByVal length As Single, ByVal width As Single, ByVal side As String)
+        Call 糊邊梯形(x, y, length, width, side, 0.5)
+    End Sub
+
+    ''' <summary>
+    ''' 從 (x, y) 往下長 length 的邊,"R" 在右、"L" 在左畫出寬 width、兩端各斜進 slant 的梯形,以一段
+    ''' 子路徑加進 crv (邊本身是折線,不在這段裡)。
+    ''' </summary>
+    Private Sub 糊邊梯形(ByVal x As Single, ByVal y As Single, ByVal length As Single, ByVal width As Single, ByVal side As String, ByVal slant As Single)
+        Dim w As Single = width
+        If side = "L" Then w = -width
+        crv.CreateSubPath(x, y).AppendLineSegment(x + w, y - slant).AppendLineSegment(x + w, y - length + slant).AppendLineSegment(x, y - length)
+    End Sub
+
+    ''' <summary>
+    ''' 插底 (深 SL、寬 SW 的盒子,公分) 最深的底片: 深度的三分之二,與寬度四分之一 (不超過深度的一半)
+    ''' 的一倍半 (不超過寬度的一半) 取大者;各項先截到小數兩位。
+    ''' </summary>
+    Public Function 插底高度(ByVal SL As Single, ByVal SW As Single) As Single
+        Dim b As Single = Math.Min(Int(SW / 4 * 100) / 100, SL / 2)
+        Return Math.Max(Int(SL / 3 * 100) / 100 * 2, Math.Min(b * 1.5, Int(SW / 2 * 100) / 100))
+    End Function
+
+    ''' <summary>
+    ''' 插底 (一二三扣底): 從盒身底邊左端 (x, y) 往右四面的底片,面寬依序 width、depth、width、depth (angle 1 時
+    ''' 從 depth 起)。第一面 (蓋子那面) 的底片深 depth / 2,中間凸出深到 插底高度 的梯形公扣;第三面同深,
+    ''' 中間留母扣的缺口;兩側面深 depth / 2、兩端斜進。hook 為 1 (勾插底) 時兩側面各多一個倒勾。
+    ''' </summary>
+    Public Sub InsertdowA(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal width As Single, ByVal depth As Single, ByVal height As Single, ByVal B_Size As Single, ByVal hook As Integer)
+        Dim hh As Single = depth / 2, c As Single = (插底高度(depth, width) - hh) / 2, g As Single = hh / 4
+        Call 四面底片(x, y, angle, width, depth, Function(k As Integer, w1 As Single, x0 As Single) As Single()
+                                                 Dim q1 As Single = w1 / 4 + c, q3 As Single = w1 * 3 / 4 - c
+                                                 Select Case k
+                                                     Case 0 : Return {0, 0, B_Size, -hh, w1 / 4, -hh, q1, -hh - 2 * c, q3, -hh - 2 * c, w1 * 3 / 4, -hh, w1 - B_Size, -hh, w1, 0}
+                                                     Case 2 : Return {0, 0, B_Size, -hh, q1, -hh, q1, -hh + 2 * c, q3, -hh + 2 * c, q3, -hh, w1 - B_Size, -hh, w1, 0}
+                                                 End Select
+                                                 Dim p As New List(Of Single) From {0, 0, hh / 2, -hh}
+                                                 If hook = 1 Then p.AddRange({w1 / 2 - g, -hh, w1 / 2 - g, -hh - g, w1 / 2 + g, -hh})
+                                                 p.AddRange({w1 - hh / 2, -hh, w1, 0})
+                                                 Return p.ToArray()
+                                             End Function)
+    End Sub
+
+    ''' <summary>
+    ''' 糊底 (自動底): 從盒身底邊左端 (x, y) 往右四面的底片,面寬依序 width、depth、width、depth (angle 1 時
+    ''' 從 depth 起)。寬 width 的兩面底片深為深度三分之二 (截到小數兩位),從面的左角斜到底邊中點的折線
+    ''' 隔出糊片,兩條折線填 Kline_X/Kline_Y 1–2、3–4;兩側面深 depth / 2。傳回底片的子路徑。
+    ''' </summary>
+    Public Function Sdicdown(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal height As Single, ByVal depth As Single, ByVal width As Single, ByVal A_Size As Single, ByVal form As Object) As Object
+        Dim hc As Single = Int(depth / 3 * 100) / 100 * 2
+        Return 四面底片(x, y, angle, width, depth, Function(k As Integer, w1 As Single, x0 As Single) As Single()
+                                                      If k Mod 2 = 1 Then Return {0, 0, depth / 4, -depth / 2, w1 - A_Size, -depth / 2, w1, 0}
+                                                      Kline_X(k + 1) = x0 : Kline_Y(k + 1) = y
+                                                      Kline_X(k + 2) = x0 + w1 / 2 : Kline_Y(k + 2) = y - hc
+                                                      Return {0, 0, A_Size, -hc, w1 - hc / 2, -hc, w1, 0}
+                                                  End Function)
+    End Function
+
+    ''' <summary>
+    ''' 從 (x, y) 往右把四面的底片接成一條子路徑並傳回。第 i 面是第 (i - angle) Mod 4 種: 0、2 種寬 width,
+    ''' 1、3 種寬 depth。flap(種類, 面寬, 面左端 x) 傳回那面底片的點 u, v, u, v…,u 由面左端量、v 向上為正,
+    ''' 頭尾是面的兩角 (0, 0)、(面寬, 0)。
+    ''' </summary>
+    Private Function 四面底片(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal width As Single, ByVal depth As Single, ByVal flap As Func(Of Integer, Single, Single, Single())) As Object
+        Dim path As Object = crv.CreateSubPath(x, y)
+        For i As Integer = 0 To 3
+            Dim k As Integer = (i + 4 - angle) Mod 4
+            Dim w1 As Single = If(k Mod 2 = 0, width, depth)
+            Dim p() As Single = flap(k, w1, x)
+            For j As Integer = 2 To p.Length - 1 Step 2
+                path.AppendLineSegment(x + p(j), y + p(j + 1))
+            Next
+            x += w1
+        Next
+        Return path
     End Function
 
 End Module
