@@ -81,8 +81,8 @@ Module mainModule
     Private Const 弧 As Single = 0.5523
 
     ''' <summary>
-    ''' 耳翼 (耳型一): 沿 (x, y) 起長 length 的面邊伸出高 earSize 的耳朵。靠蓋子的一端直立,另一端往上
-    ''' 斜進 earSize / 2。見 耳翼。
+    ''' 耳翼 (耳型一): 沿 (x, y) 起長 length 的面邊伸出高 earSize 的耳朵。靠蓋子的一端直立,另一端約 45 度
+    ''' 斜上 (耳朵不夠長時斜到直立邊),兩列相對的耳朵才排得進蓋子的深度。見 耳翼。
     ''' </summary>
     Public Sub BoxEarNew1(ByVal x As Single, ByVal y As Single, ByVal earSize As Single, ByVal length As Single, ByVal A_Size As Single, ByVal B_Size As Single, ByVal dir As Integer, ByVal type As Integer)
         Call 耳翼(x, y, earSize, length, A_Size, B_Size, dir, type, False)
@@ -116,7 +116,7 @@ Module mainModule
         If rounded Then
             path.AppendCurveSegment2(PX(ub), PY(-yb), PX(A_Size + (ub - A_Size) * 弧), PY(earSize), PX(ub), PY(-yb + (earSize + yb) * 弧))
         Else
-            path.AppendLineSegment(PX(ub - earSize / 2), PY(earSize)).AppendLineSegment(PX(ub), PY(-yb))
+            path.AppendLineSegment(PX(Math.Max(A_Size, ub - earSize)), PY(earSize)).AppendLineSegment(PX(ub), PY(-yb))
         End If
         path.AppendLineSegment(PX(length), PY(b0))
         Kline_X(1) = PX(A_Size) : Kline_Y(1) = PY(-yb)
