@@ -298,6 +298,7 @@ Public Class BA019_Frm_三角盒
         S1.Curve.CopyAssign(crv)
         S1.Fill.ApplyNoFill()
         S1.Name = "Ton1"
+        SetOutLineColor(0, S1)
 
         S = Draw.ActiveSelectionRange
         ' RotateEx acts on the current selection, so S1 must be the selected shape. The angle
@@ -313,6 +314,7 @@ Public Class BA019_Frm_三角盒
         S1.Curve.CopyAssign(crv)
         S1.Fill.ApplyNoFill()
         S1.Name = "Ton2"
+        SetOutLineColor(0, S1)
 
         S = Draw.ActiveSelectionRange
         S.RotateEx(-60, AX(4), AY(4))
@@ -330,6 +332,7 @@ Public Class BA019_Frm_三角盒
         S1.Curve.CopyAssign(crv)
         S1.Fill.ApplyNoFill()
         S1.Name = "Ton3"
+        SetOutLineColor(0, S1)
         S1.Selected = True
 
         S = Draw.ActiveSelectionRange
@@ -345,6 +348,7 @@ Public Class BA019_Frm_三角盒
         S1.Curve.CopyAssign(crv)
         S1.Fill.ApplyNoFill()
         S1.Name = "Ton4"
+        SetOutLineColor(0, S1)
         S1.Selected = True
 
         S = Draw.ActiveSelectionRange

@@ -98,4 +98,18 @@ Module mainModule
         End If
     End Sub
 
+    ''' <summary>
+    ''' 三角形: 底從 (x, y) 往右長 size,尖角在底的正中、離底 size / 2 (dir 0 朝上、1 朝下);只有兩斜邊,
+    ''' 以一段子路徑加進 crv (底在面裡,不畫)。
+    ''' </summary>
+    Public Sub 三角形(ByVal x As Single, ByVal y As Single, ByVal size As Single, ByVal dir As Integer)
+        Dim h As Single = If(dir = 0, size / 2, -size / 2)
+        crv.CreateSubPath(x, y).AppendLineSegment(x + size / 2, y + h).AppendLineSegment(x + size, y)
+    End Sub
+
+    ''' <summary>標準圓弧: 半徑 r 的正圓角,quadrant 如 LeftRadianNew 的 corner。</summary>
+    Public Sub 標準圓弧(ByVal x As Single, ByVal y As Single, ByVal r As Single, ByVal quadrant As Integer)
+        LeftRadianNew(x, y, r, r, quadrant, 1)
+    End Sub
+
 End Module

@@ -23,11 +23,12 @@ Module 零件
     End Sub
 
     ''' <summary>
-    ''' 舌扣插孔: 舌扣插入的長方孔,從 (x, y) 起長 w、寬 h,一段封閉子路徑;dir 0 橫在線的下方,
-    ''' 1 橫在線的上方,2 從 (x, y) 往下、在線的右方。
+    ''' 舌扣插孔: 舌扣插入的長方孔,開在折線旁的面上,從 (x, y) 起沿線長 w、寬 h,一段封閉子路徑;
+    ''' dir 0 橫在線的下方,1 橫在線的上方,2 從 (x, y) 往下、在線的左方。
     ''' </summary>
     Public Sub 舌扣插孔(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal dir As Integer)
         Dim p As Object = crv.CreateSubPath(x, y)
+        If dir = 2 Then h = -h '點 的 dir 2 往右伸,孔要在左方
         線(p, x, y, dir, w, 0)
         線(p, x, y, dir, w, h)
         線(p, x, y, dir, 0, h)
