@@ -26,6 +26,8 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "外箱", Sub() BA001_外箱.Show(), False)
         AddEntry(Me, MenuPanel, "緩衝包材", Sub() BA001_緩衝包材1.Show(), False)
         AddEntry(Me, MenuPanel, "袖套", Sub() BA010_Frm_袖套.Show())
+        AddEntry(Me, MenuPanel, "開窗蓋盒", Sub() BA013_Frm_開窗蓋盒.Show())
+        AddEntry(Me, MenuPanel, "上掀式黏貼盒", Sub() BA015_Frm_上掀式黏貼盒1.Show())
         AddEntry(Me, MenuPanel, "方型中折盒", Sub() BA018_Frm_方型中折盒.Show())
         AddEntry(Me, MenuPanel, "三角盒", Sub() BA019_Frm_三角盒.Show())
         AddEntry(Me, MenuPanel, "六面盒", Sub() BA020_Frm_六面盒.Show())

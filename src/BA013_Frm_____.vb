@@ -153,7 +153,7 @@ finish:
 
         SL1 = Val(TextBoxSL.Text) / 10 '要切的小孔高
         SW1 = Val(TextBoxSW.Text) / 10 '要切的小孔寬
-        SRag = Val(TextBoxSR.Text) '小孔圓角大小
+        SRag = Val(TextBoxSR.Text) / 10 '小孔圓角大小
 
         Paper_Gap = (txtPaper_Gap.Text) / 10 '與紙邊空間
 
@@ -533,7 +533,7 @@ finish:
         sX.Curve.CopyAssign(crv)
         sX.Fill.ApplyNoFill()
         sX.Name = "Dstr_Boxk_Line"
-
+        SetOutLineColor(1, sX)
 
     End Sub
 

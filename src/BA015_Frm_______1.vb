@@ -377,6 +377,8 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
                     If i Mod 2 = 0 Then movex1 = movex1 - (Prof_Dh - Prof_Gh)
 
+                    ' The first box of row 1 is the turned original itself, as in 拼版.
+                    If i <> 1 Then
                     s2 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
 
                     s2.Name = "Dstr_BoxGroup" & j
@@ -387,6 +389,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
                     ' Once the group is turned 90 degrees, the row offset goes on x and the column
                     ' offset on y.
                     s2.Move(movey1, movex1)
+                    End If
 
                 Else
 
@@ -770,6 +773,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
         ' 取名稱Curve
         sX.Name = "Dstr_Boxk_Line"
+        SetOutLineColor(1, sX)
 
     End Sub
 

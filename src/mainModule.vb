@@ -88,13 +88,12 @@ Module mainModule
     ''' 四個角。kind 1 為正圓,只用 rx;0 用 rx、ry。
     ''' </summary>
     Public Sub LeftRadianNew(ByVal x As Single, ByVal y As Single, ByVal rx As Single, ByVal ry As Single, ByVal corner As Integer, ByVal kind As Integer)
-        Const k As Single = 0.5523
         If kind = 1 Then ry = rx
         Dim dx As Single = If(corner < 2, rx, -rx), dy As Single = If(corner = 0 Or corner = 3, ry, -ry)
         If corner Mod 2 = 0 Then
-            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x, y + dy * k, x + dx * (1 - k), y + dy)
+            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x, y + dy * 弧, x + dx * (1 - 弧), y + dy)
         Else
-            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x + dx * k, y, x + dx, y + dy * (1 - k))
+            crv.CreateSubPath(x, y).AppendCurveSegment2(x + dx, y + dy, x + dx * 弧, y, x + dx, y + dy * (1 - 弧))
         End If
     End Sub
 
@@ -196,5 +195,54 @@ Module mainModule
             Kline_X(3) = m2 : Kline_Y(3) = yd : Kline_X(4) = x2 : Kline_Y(4) = yd
         End If
     End Function
+
+    ''' <summary>
+    ''' 圓角方框: 左下角 (x, y)、寬 w、高 h、四角半徑 radius 的窗孔刀線,自成一個圖形傳回 (crv 不動)。
+    ''' </summary>
+    Public Function 圓角方框(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal radius As Single) As Object
+        Dim outline As Object = crv, r As Single = radius
+        ' 順時針一圈的八點: 左上角的弧 0→1、上邊 1→2、右上角的弧 2→3 …,下邊 7→0。
+        Dim px() As Single = {x, x + r, x + w - r, x + w, x + w, x + w - r, x + r, x}
+        Dim py() As Single = {y + h - r, y + h, y + h, y + h - r, y + r, y, y, y + r}
+        crv = Draw.ActiveDocument.CreateCurve
+        For c As Integer = 0 To 3
+            LeftRadianNew(px(c * 2), py(c * 2), r, r, c, 1)
+            crv.CreateSubPath(px(c * 2 + 1), py(c * 2 + 1)).AppendLineSegment(px((c * 2 + 2) Mod 8), py((c * 2 + 2) Mod 8))
+        Next
+        圓角方框 = Draw.ActiveLayer.CreateLineSegment(x, y, x, y)
+        圓角方框.Curve.CopyAssign(crv)
+        SetOutLineColor(0, 圓角方框)
+        crv = outline
+    End Function
+
+    ''' <summary>
+    ''' 單線插孔: 直立的長孔,從 (x, y) 往下長 length、以 x 為中線寬 width,一筆畫成的封閉刀線,加進 crv
+    ''' (angle 0 是直立,呼叫端只用 0)。
+    ''' </summary>
+    Public Sub 單線插孔(ByVal x As Single, ByVal y As Single, ByVal length As Single, ByVal width As Single, ByVal angle As Single)
+        零件.舌扣插孔(x + width / 2, y, length, width, 2)
+    End Sub
+
+    ''' <summary>
+    ''' 左右方形舌扣: 從 (x, y) 沿邊往上長 length 的方形舌扣,伸出 height,type 2 向左、1 向右;三邊一段
+    ''' 子路徑加進 crv。
+    ''' </summary>
+    Public Sub 左右方形舌扣(ByVal x As Single, ByVal y As Single, ByVal length As Single, ByVal height As Single, ByVal type As Integer)
+        Dim xo As Single = If(type = 2, x - height, x + height)
+        crv.CreateSubPath(x, y).AppendLineSegment(xo, y).AppendLineSegment(xo, y + length).AppendLineSegment(x, y + length)
+    End Sub
+
+    ''' <summary>
+    ''' 舌孔線: 從 (x, y) 沿邊長 width 的折線,正中斷開 tongueWidth 寬、B_Size 高的孔讓舌片穿過,孔開在
+    ''' 蓋片那側。"up" 由 x 往右、蓋片在上;"down" 轉半圈 (由 x 往左、蓋片在下)。兩段折線填
+    ''' Kline_X/Kline_Y 1–2、3–4。
+    ''' </summary>
+    Public Sub ToungLineHolu1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueWidth As Single, ByVal side As String)
+        Dim s As Integer = If(side = "down", -1, 1)
+        Dim m1 As Single = x + s * (width - tongueWidth) / 2, m2 As Single = m1 + s * tongueWidth
+        零件.舌扣插孔(Math.Min(m1, m2), y, tongueWidth, B_Size, If(s = 1, 1, 0))
+        Kline_X(1) = x : Kline_Y(1) = y : Kline_X(2) = m1 : Kline_Y(2) = y
+        Kline_X(3) = m2 : Kline_Y(3) = y : Kline_X(4) = x + s * width : Kline_Y(4) = y
+    End Sub
 
 End Module
