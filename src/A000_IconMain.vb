@@ -47,6 +47,11 @@ Public Class A000_IconMain
         For Each t In {"展示盒插底型", "展示盒勾插底型", "展示盒糊底型"}
             AddEntry(Me, MenuPanel, t, Sub() BA025_Frm_插底糊底展示盒.Show())
         Next
+        AddEntry(Me, MenuPanel, "開窗蓋盒", Sub() BA013_Frm_開窗蓋盒.Show())
+        AddEntry(Me, MenuPanel, "上掀式黏貼盒", Sub() BA015_Frm_上掀式黏貼盒1.Show())
+        AddEntry(Me, MenuPanel, "方型中折盒", Sub() BA018_Frm_方型中折盒.Show())
+        AddEntry(Me, MenuPanel, "三角盒", Sub() BA019_Frm_三角盒.Show())
+        AddEntry(Me, MenuPanel, "六面盒", Sub() BA020_Frm_六面盒.Show())
     End Sub
 
     ''' <summary>
