@@ -8,17 +8,11 @@ Public Class A000_IconMain
     Friend WithEvents MenuPanel As New FlowLayoutPanel
 
     Public Sub New()
-        Me.Text = "DrawMakerEx"
-        Me.ClientSize = New Size(640, 480)
-        Me.StartPosition = FormStartPosition.CenterScreen
+        選單版面(Me, MenuPanel, "DrawMakerEx", New Size(640, 480))
         TitlePicture.Image = New Bitmap(1, 1) '標題圖 (空白)
         TitlePicture.SizeMode = PictureBoxSizeMode.StretchImage
         TitlePicture.Dock = DockStyle.Top
         TitlePicture.Height = 60
-        MenuPanel.Dock = DockStyle.Fill
-        MenuPanel.AutoScroll = True
-        MenuPanel.Padding = New Padding(8)
-        Me.Controls.Add(MenuPanel)
         Me.Controls.Add(TitlePicture)
 
         AddEntry(Me, MenuPanel, "開數模數換算機", Sub() S002_開數模數換算機.Show())
@@ -52,6 +46,17 @@ Public Class A000_IconMain
         AddEntry(Me, MenuPanel, "方型中折盒", Sub() BA018_Frm_方型中折盒.Show())
         AddEntry(Me, MenuPanel, "三角盒", Sub() BA019_Frm_三角盒.Show())
         AddEntry(Me, MenuPanel, "六面盒", Sub() BA020_Frm_六面盒.Show())
+    End Sub
+
+    ''' <summary>選單視窗的版面: 標題、大小,按鈕排在 panel 裡。</summary>
+    Friend Shared Sub 選單版面(ByVal menu As Form, ByVal panel As FlowLayoutPanel, ByVal title As String, ByVal size As Size)
+        menu.Text = title
+        menu.ClientSize = size
+        menu.StartPosition = FormStartPosition.CenterScreen
+        panel.Dock = DockStyle.Fill
+        panel.AutoScroll = True
+        panel.Padding = New Padding(8)
+        menu.Controls.Add(panel)
     End Sub
 
     ''' <summary>

@@ -7,12 +7,7 @@ Public Class BA001_外箱
     Friend WithEvents MenuPanel As New FlowLayoutPanel
 
     Public Sub New()
-        Me.Text = "外箱"
-        Me.ClientSize = New Size(480, 300)
-        Me.StartPosition = FormStartPosition.CenterScreen
-        MenuPanel.Dock = DockStyle.Fill
-        MenuPanel.Padding = New Padding(8)
-        Me.Controls.Add(MenuPanel)
+        A000_IconMain.選單版面(Me, MenuPanel, "外箱", New Size(480, 300))
         A000_IconMain.AddEntry(Me, MenuPanel, "回主選單", Sub() A000_IconMain.Show(), False)
         A000_IconMain.AddEntry(Me, MenuPanel, "外箱A1型斜邊", Sub() BA024_Frm_外箱A1斜邊.Show())
         A000_IconMain.AddEntry(Me, MenuPanel, "外箱A1型斜邊手指孔", Sub() BA024_Frm_外箱A1斜邊.Show())

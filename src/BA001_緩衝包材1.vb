@@ -7,12 +7,7 @@ Public Class BA001_緩衝包材1
     Friend WithEvents MenuPanel As New FlowLayoutPanel
 
     Public Sub New()
-        Me.Text = "緩衝包材"
-        Me.ClientSize = New Size(480, 300)
-        Me.StartPosition = FormStartPosition.CenterScreen
-        MenuPanel.Dock = DockStyle.Fill
-        MenuPanel.Padding = New Padding(8)
-        Me.Controls.Add(MenuPanel)
+        A000_IconMain.選單版面(Me, MenuPanel, "緩衝包材", New Size(480, 300))
         A000_IconMain.AddEntry(Me, MenuPanel, "回主選單", Sub() A000_IconMain.Show(), False)
         A000_IconMain.AddEntry(Me, MenuPanel, "左右支架型一", Sub() GA001_Frm_左右支架型一.Show())
     End Sub
