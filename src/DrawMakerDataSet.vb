@@ -84,11 +84,15 @@ Namespace DrawMakerDataSetTableAdapters
             Return 印刷機TableAdapter.FillFrom(DrawMakerDataSet.Load().印工, dataTable, ClearBeforeFill)
         End Function
 
+        ''' <summary>分析 每試一種排版都查一次,所以資料檔只讀一次。</summary>
+        Private Shared 價格表 As DrawMakerDataSet.印工DataTable
+
         ''' <summary>
         ''' 最小數量 ≤ fromCount 且 最大數量 ≥ toCount 的印工價格;沒有時傳回 Nothing。
         ''' </summary>
         Public Function GetPrintNumberDoll(ByVal fromCount As Double, ByVal toCount As Double) As Nullable(Of Decimal)
-            For Each row As DataRow In DrawMakerDataSet.Load().印工.Rows
+            If 價格表 Is Nothing Then 價格表 = DrawMakerDataSet.Load().印工
+            For Each row As DataRow In 價格表.Rows
                 If row("最小數量") <= fromCount AndAlso row("最大數量") >= toCount Then Return row("印工價格")
             Next
             Return Nothing
