@@ -186,8 +186,7 @@ Module mainModule
                 .AppendLineSegment(x + r, y + h) _
                 .AppendCurveSegment2(x + r, y, x + r - k, y + h, x + r - k, y)
         End If
-        插孔 = Draw.ActiveLayer.CreateLineSegment(x, y, x, y)
-        插孔.Curve.CopyAssign(c)
+        插孔 = 成形(c)
         插孔.Name = name
         SetOutLineColor(0, 插孔)
     End Function
@@ -400,8 +399,7 @@ Module mainModule
             LeftRadianNew(px(c * 2), py(c * 2), r, r, c, 1)
             crv.CreateSubPath(px(c * 2 + 1), py(c * 2 + 1)).AppendLineSegment(px((c * 2 + 2) Mod 8), py((c * 2 + 2) Mod 8))
         Next
-        圓角方框 = Draw.ActiveLayer.CreateLineSegment(x, y, x, y)
-        圓角方框.Curve.CopyAssign(crv)
+        圓角方框 = 成形(crv)
         SetOutLineColor(0, 圓角方框)
         crv = outline
     End Function
