@@ -13,6 +13,7 @@ Public Class DrawMakerFrmBas1
     Dim Lin2(230), Paper2(230) As Single  '整令、零張
     Dim 可排數 As Integer                  '列出的排版數
     Dim 選用 As Integer                    '採用的排版
+    Dim 分析中 As Boolean                  '分析 正在跑: 表單的 計算A 改寫尺寸欄時不再重新分析
 
     ''' <summary>
     ''' frmBase 的 Load 先把 InitFlage 設為 False;這裡填好印刷機,表單自己的 Load 隨後設預設值、
@@ -71,7 +72,7 @@ Public Class DrawMakerFrmBas1
 
         Dim Maxw1 As Single = Val(TexPrintMaxWd.Text), Maxh1 As Single = Val(TexPrintMaxHd.Text)
         Dim Minw1 As Single = Val(TexPrintMinWd.Text), Minh1 As Single = Val(TexPrintMinHd.Text)
-        可排數 = 0 : 選用 = 0
+        可排數 = 0 : 選用 = 0 : 分析中 = True
         ListBox1.Items.Clear()
         For w1 As Integer = 1 To 15
             For h1 As Integer = 1 To 15
@@ -100,6 +101,7 @@ Public Class DrawMakerFrmBas1
         ' 計算A 每試一種都改寫令數標籤,所以最後再顯示採用的那一種。
         ListBox1.SelectedIndex = 選用 - 1
         Call 採用排版(選用)
+        分析中 = False
     End Sub
 
     Private Sub 採用排版(ByVal po As Integer)
@@ -137,7 +139,7 @@ Public Class DrawMakerFrmBas1
     txt_SizeHieght.TextChanged, txt_Size2Side.TextChanged, TextBoxSW.TextChanged, TextBoxSL.TextChanged, TextBoxSR.TextChanged, _
     TxtTonWd.TextChanged, TxtTonHd.TextChanged, TxtUserDefPaperDep.TextChanged, txtGap_W.TextChanged, txtGap_H.TextChanged, _
     txtPaper_Gap.TextChanged, txtAppraiseNumber.TextChanged
-        Call 分析()
+        If Not 分析中 Then Call 分析()
     End Sub
 
     ''' <summary>

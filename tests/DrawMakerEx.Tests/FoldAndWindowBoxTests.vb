@@ -184,6 +184,10 @@ Public Class FoldAndWindowBoxTests
                              ' 窗比寬少不到 2 cm 就排不出。
                              f.TextBoxSW.Text = "101"
                              Assert.Equal(Res.無符合印刷機可印尺寸, f.ListBox1.Items(0))
+                             ' 換了左右,預設窗重算時每種排版仍只列一次。
+                             f.Chk_AutoWindSize.Checked = False
+                             f.txt_SizeRL.Text = "150"
+                             Assert.Equal(f.ListBox1.Items.Count, f.ListBox1.Items.Cast(Of Object)().Distinct().Count())
                          End Sub)
     End Sub
 

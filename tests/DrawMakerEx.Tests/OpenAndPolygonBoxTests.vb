@@ -91,6 +91,8 @@ Public Class OpenAndPolygonBoxTests
             Assert.Equal(title, f.Text)
             Dim models = Val(f.labModel_W.Text) * Val(f.labModel_H.Text)
             Assert.True(models > 0 AndAlso f.ListBox1.SelectedIndex >= 0)
+            ' 每種排版只列一次 (計算A 改寫尺寸欄時不再套一層 分析)。
+            Assert.Equal(f.ListBox1.Items.Count, f.ListBox1.Items.Cast(Of Object)().Distinct().Count())
             Dim g = DrawFirst(f)
             Assert.Equal(models, g.Layer.ShapeList.Where(Function(s) s.Kind = "group").Count())
             Dim cut = Member(g, "Dstr_BoxTM_Line"), crease = Member(g, "Dstr_Boxk_Line")
