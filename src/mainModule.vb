@@ -130,14 +130,14 @@ Module mainModule
         End If
     End Sub
 
-    ''' <summary>橫的尺寸線: x1 到 x2 (在 y 上) 的長度,標在往上 offset 處 (負的往下)。</summary>
+    ''' <summary>橫的尺寸線: x1 到 x2 (在 y 上) 的長度,標在頁面中線往上 offset 處 (負的往下)。</summary>
     Public Sub SizelineW1(ByVal x1 As Single, ByVal y As Single, ByVal x2 As Single, ByVal offset As Single, ByVal kind As Integer)
-        尺寸線(x1, y, x2, y, 0, offset)
+        尺寸線(x1, y, x2, y, 0, Draw.ActivePage.SizeHeight / 2 + offset - y)
     End Sub
 
-    ''' <summary>直的尺寸線: y1 到 y2 (在 x 上) 的長度,標在往右 offset 處 (負的往左)。</summary>
+    ''' <summary>直的尺寸線: y1 到 y2 (在 x 上) 的長度,標在頁面中線往右 offset 處 (負的往左)。</summary>
     Public Sub SizelineH1(ByVal y1 As Single, ByVal x As Single, ByVal y2 As Single, ByVal offset As Single, ByVal kind As Integer, ByVal kind2 As Integer)
-        尺寸線(x, y1, x, y2, offset, 0)
+        尺寸線(x, y1, x, y2, Draw.ActivePage.SizeWidth / 2 + offset - x, 0)
     End Sub
 
     ''' <summary>

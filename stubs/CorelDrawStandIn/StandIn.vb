@@ -195,6 +195,19 @@ Namespace CorelDRAW
             Return l
         End Function
 
+        ''' <summary>The page size is the document's.</summary>
+        Public ReadOnly Property SizeWidth As Double
+            Get
+                Return Document.Width
+            End Get
+        End Property
+
+        Public ReadOnly Property SizeHeight As Double
+            Get
+                Return Document.Height
+            End Get
+        End Property
+
         ''' <summary>By name, or by 1-based number.</summary>
         Public ReadOnly Property Layers(key As Object) As Layer
             Get

@@ -117,6 +117,11 @@ Public Class OuterBoxAndCushionTests
             Dim figures = page.Layers(Res.尺寸標示)
             Assert.Equal({"400", "300", "400", "300", "300", "290", "150", "150"}, figures.ShapeList.Where(Function(s) s.Kind = "text").Select(Function(s) s.Text))
             Assert.False(figures.Visible)
+            ' 每條尺寸線標在它那一邊的頁外 1 到 5 公分處。
+            For Each line In figures.ShapeList.Where(Function(s) s.Kind <> "text")
+                Dim p = line.Curve.SubPaths.Single().Segments(0)
+                Assert.InRange({p.X - page.Document.Width, -p.X, p.Y - page.Document.Height, -p.Y}.Max(), 1, 5)
+            Next
 
             f.Chk_GuideLine.Checked = False : f.Chk_CutLine.Checked = False : f.Chk_Dimension.Checked = False
             page = Drawn(f)
