@@ -626,9 +626,9 @@ Public Class BA001_Frm_雙蓋盒
         sX = Draw.ActiveLayer.CreateLineSegment(Ax(1), Ay(2), Ax(1), Ay(2))
 
         If EarRadioButton1.Checked Then
-            BoxEarNew1(Ax(1), Ay(2), EarSize, SH, A_Size, B_Size, 1, 0)
+            BoxEarNew1(Ax(1), Ay(2), EarSize, SH, A_Size, B_Size, 1, 1)
         Else
-            BoxEarNew2(Ax(1), Ay(2), EarSize, SH, A_Size, B_Size, 1, 0)
+            BoxEarNew2(Ax(1), Ay(2), EarSize, SH, A_Size, B_Size, 1, 1)
         End If
         KLineX(0) = Kline_X(1) : KLINEY(0) = Kline_Y(1) : KLineX(1) = Kline_X(2) : KLINEY(1) = Kline_Y(2)
 
@@ -642,9 +642,9 @@ Public Class BA001_Frm_雙蓋盒
         End If
 
         If EarRadioButton1.Checked Then
-            BoxEarNew1(Ax(14), Ay(14), EarSize, SH, A_Size, B_Size, 0, 1)
+            BoxEarNew1(Ax(14), Ay(14), EarSize, SH, A_Size, B_Size, 0, 0)
         Else
-            BoxEarNew2(Ax(14), Ay(14), EarSize, SH, A_Size, B_Size, 0, 1)
+            BoxEarNew2(Ax(14), Ay(14), EarSize, SH, A_Size, B_Size, 0, 0)
         End If
         KLineX(2) = Kline_X(1) : KLINEY(2) = Kline_Y(1) : KLineX(3) = Kline_X(2) : KLINEY(3) = Kline_Y(2)
 

@@ -386,11 +386,11 @@ Partial Public Class BA038_多邊酒盒
 
         LineGO1(AX, AY, 0, 3, 0)
 
-        BoxEarNew2(AX(3), AY(3), EarSize, SW, A_Size, B_Size, 1, 1)
+        BoxEarNew2(AX(3), AY(3), EarSize, SW, A_Size, B_Size, 1, 0)
 
         LineGO1(AX, AY, 4, 5, 0)
 
-        BoxEarNew2(AX(5), AY(5), EarSize, SW, A_Size, B_Size, 0, 1)
+        BoxEarNew2(AX(5), AY(5), EarSize, SW, A_Size, B_Size, 0, 0)
 
         UP_lid1(AX(6), AY(6), SW, SW, InsertSize, 0, 0, Kline_X, Kline_Y)
         LineGO1(AX, AY, 7, 8, 0)
@@ -398,11 +398,11 @@ Partial Public Class BA038_多邊酒盒
         UP_lid1(AX(8), AY(8), SW, SW, InsertSize, 0, 1, Kline_X, Kline_Y)
         '------
 
-        BoxEarNew2(AX(9), AY(9), EarSize, SW, A_Size, B_Size, 2, 1)
+        BoxEarNew2(AX(9), AY(9), EarSize, SW, A_Size, B_Size, 2, 0)
 
 
         LineGO1(AX, AY, 10, 11, 0)
-        BoxEarNew2(AX(11), AY(11), EarSize, SW, A_Size, B_Size, 3, 1)
+        BoxEarNew2(AX(11), AY(11), EarSize, SW, A_Size, B_Size, 3, 0)
 
 
         '第一刀完成

@@ -269,12 +269,14 @@ Module mainModule
     End Sub
 
     ''' <summary>
-    ''' 舌扣: 沿 (x, y) 到 (x + width, y) 的邊畫刀線,中間凸出寬 tongueWidth、高 tongueHeight 的舌片 ("up" 向上、
-    ''' "down" 向下),舌端兩角是半徑 arc 的圓角 (不大於舌寬的一半與舌高)。舌根的折線填 Kline_X/Kline_Y 1–2,
+    ''' 舌扣: 沿 (x, y) 到 (x + width, y) 的邊畫刀線,中間凸出寬 tongueWidth 的舌片 ("up" 向上、"down" 向下),
+    ''' 舌高 tongueHeight 含折入的半個紙厚 (B_Size / 2),伸出邊外 tongueHeight - B_Size / 2,不伸進排列時
+    ''' 對面那一模;舌端兩角是半徑 arc 的圓角 (不大於舌寬的一半與舌高)。舌根的折線填 Kline_X/Kline_Y 1–2,
     ''' 圓角起處的折線 (舌片穿過蓋子的舌孔後,舌端折下扣住) 填 3–4。
     ''' </summary>
     Public Sub TonugLine1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueHeight As Single, ByVal tongueWidth As Single, ByVal arc As Single, ByVal side As String)
         Dim s As Integer = If(side = "down", -1, 1)
+        tongueHeight = tongueHeight - B_Size / 2
         Dim x1 As Single = x + (width - tongueWidth) / 2, x2 As Single = x1 + tongueWidth
         Dim r As Single = Math.Min(arc, Math.Min(tongueWidth / 2, tongueHeight))
         Dim yr As Single = y + s * (tongueHeight - r), yt As Single = y + s * tongueHeight
@@ -355,15 +357,15 @@ Module mainModule
 
     ''' <summary>
     ''' 糊底 (自動底): 從盒身底邊左端 (x, y) 往右四面的底片,面寬依序 width、depth、width、depth (angle 1 時
-    ''' 從 depth 起)。寬 width 的兩面底片深為深度三分之二 (截到小數兩位),從面的左角斜到底邊中點的折線
-    ''' 隔出糊片,兩條折線填 Kline_X/Kline_Y 1–2、3–4;兩側面深 depth / 2。傳回底片的子路徑。
+    ''' 從 depth 起)。寬 width 的兩面底片深為深度三分之二 (截到小數兩位),從面的左角斜到底邊中點 (中點在斜邊外時
+    ''' 到底邊右端) 的折線隔出糊片,兩條折線填 Kline_X/Kline_Y 1–2、3–4;兩側面深 depth / 2。傳回底片的子路徑。
     ''' </summary>
     Public Function Sdicdown(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal height As Single, ByVal depth As Single, ByVal width As Single, ByVal A_Size As Single, ByVal form As Object) As Object
         Dim hc As Single = Int(depth / 3 * 100) / 100 * 2
         Return 四面底片(x, y, angle, width, depth, Function(k As Integer, w1 As Single, x0 As Single) As Single()
                                                       If k Mod 2 = 1 Then Return {0, 0, depth / 4, -depth / 2, w1 - A_Size, -depth / 2, w1, 0}
                                                       Kline_X(k + 1) = x0 : Kline_Y(k + 1) = y
-                                                      Kline_X(k + 2) = x0 + w1 / 2 : Kline_Y(k + 2) = y - hc
+                                                      Kline_X(k + 2) = x0 + Math.Min(w1 / 2, w1 - hc / 2) : Kline_Y(k + 2) = y - hc
                                                       Return {0, 0, A_Size, -hc, w1 - hc / 2, -hc, w1, 0}
                                                   End Function)
     End Function

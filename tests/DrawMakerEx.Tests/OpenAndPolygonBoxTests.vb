@@ -111,8 +111,11 @@ Public Class OpenAndPolygonBoxTests
                     FlapsStandOnTheirCreases(g, 2, 1, 4, 2)
                 Case "屋頂盒" ' 舌扣插孔: 舌寬 80 / 4、紙厚高的方孔
                     Assert.Contains(paths, Function(p) p.Segments.Count = 4 AndAlso Extent(p).SequenceEqual({0.1, 2.0}))
-                Case "多邊酒盒" ' 四個圓耳、兩個蓋子的插舌各兩個圓角
+                Case "多邊酒盒" ' 四個圓耳、兩個蓋子的插舌各兩個圓角;紙厚中時耳朵仍接上兩旁全高的邊,刀線封閉。
                     Assert.Equal(8, paths.Sum(Function(p) Curves(p)))
+                    f.RadioButton2.Checked = True
+                    Dim ends = Member(DrawFirst(f), "Dstr_BoxTM_Line").Curve.SubPaths.SelectMany(Function(p) {Pt(p, 0), Pt(p, p.Segments.Count)})
+                    Assert.Empty(ends.GroupBy(Function(e) Math.Round(e(0), 3) & "," & Math.Round(e(1), 3)).Where(Function(e) e.Count() Mod 2 = 1))
                 Case "三角盒開放式"
                     ' 底下 200 寬、糊邊 3 深的斜邊耳朵,兩個 R 角;蓋舌插的孔寬 200 / 8,高 2.5 倍紙厚。
                     Dim ear = paths.Single(Function(p) Curves(p) = 2 AndAlso p.Segments.Count = 7)

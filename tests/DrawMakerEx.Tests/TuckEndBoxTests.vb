@@ -36,6 +36,14 @@ Public Class TuckEndBoxTests
             Dim crease = g.Members.Single(Function(m) m.Name.EndsWith("k_Line")).Outline.Color
             Assert.Equal({s.Knife_C, s.Knife_M, s.Knife_Y, s.Knife_K}, {cut.C, cut.M, cut.Y, cut.K})
             Assert.Equal({0, 100, 0, 0}, {crease.C, crease.M, crease.Y, crease.K})
+            ' 舌片 (七段、兩段弧) 伸不進別一模的外框。
+            For Each other In groups.Where(Function(o) o IsNot g)
+                Dim x0, y0, x1, y1 As Double
+                other.GetBounds(x0, y0, x1, y1)
+                For Each t In Paths(g).Where(Function(p) Segs(p).SequenceEqual({7, 2}))
+                    Assert.DoesNotContain(t.Segments, Function(q) q.X > x0 + 0.001 And q.X < x1 - 0.001 And q.Y > y0 + 0.001 And q.Y < y1 - 0.001)
+                Next
+            Next
         Next
         Return groups.OrderBy(Function(g) g.Name <> "Dstr_BoxGroup").ToList()
     End Function
@@ -80,6 +88,9 @@ Public Class TuckEndBoxTests
             Dim g = Drawn(f)(0)
             Assert.Equal(lidCount, Lids(g).Count)
             Assert.True(Paths(g, "k_Line").Count >= 8)
+            ' 厚紙加舌扣排兩列,舌片不伸進對面那一模 (Drawn 查)。
+            f.TongBuckChkBox.Checked = True : f.RadioButton3.Checked = True
+            Drawn(f, 2)
         Finally
             f.Close()
         End Try
@@ -104,6 +115,8 @@ Public Class TuckEndBoxTests
         Try
             Assert.Equal(title.Contains("糊底"), f.RadioStyls2.Checked)
             Assert.Equal(title.Contains("勾"), f.chkInsertHook.Checked)
+            ' 深度的三分之二 (6) 大過寬 (5): 糊片的斜邊從 5 - 6 / 2 起,斜折線要停在糊片裡。
+            f.txt_SizeRL.Text = "50" : f.txt_SizeDep.Text = "90" : f.txt_SizeHieght.Text = "70"
             Dim g = Drawn(f, 1)(0)
             Dim bottom = Paths(g).OrderByDescending(Function(p) p.Segments.Count).First()
             Assert.Equal(bottomSegments, bottom.Segments.Count)
@@ -112,6 +125,11 @@ Public Class TuckEndBoxTests
             Assert.Equal((Val(f.txt_SizeRL.Text) + Val(f.txt_SizeDep.Text)) / 5, bottom.Segments.Last().X - bottom.StartX, 3)
             Dim slants = Paths(g, "k_Line").Where(Function(p) p.StartX <> p.Segments(0).X And p.StartY <> p.Segments(0).Y).ToList()
             Assert.Equal(slantCreases, slants.Count)
+            For Each c In slants.Where(Function(p) Math.Abs(p.StartY - bottom.StartY) < 0.001)
+                Dim x = c.Segments(0).X, y = c.Segments(0).Y
+                Dim py = {bottom.StartY}.Concat(bottom.Segments.Select(Function(q) q.Y)).ToList(), px = Xs(bottom).ToList()
+                Assert.Contains(Enumerable.Range(1, px.Count - 1), Function(i) Math.Abs(py(i - 1) - y) < 0.001 And Math.Abs(py(i) - y) < 0.001 And x >= Math.Min(px(i - 1), px(i)) - 0.001 And x <= Math.Max(px(i - 1), px(i)) + 0.001)
+            Next
         Finally
             f.Close()
         End Try
@@ -143,7 +161,13 @@ Public Class TuckEndBoxTests
         f = Open("雙蓋盒1")
         Try
             Assert.True(DirectCast(f, BA001_Frm_雙蓋盒).RadioButton6.Checked And f.CheckBoxChangeSide.Checked)
+            f.RadioButton2.Checked = True
             Dim rows = Drawn(f, 2)
+            ' 紙厚中: 兩列的刀線外形都封閉,耳朵接上兩旁的邊 (盒身左邊短了 A_Size / 2,舌扣邊不短)。
+            For Each g In rows
+                Dim ends = Paths(g).SelectMany(Function(p) {R(p.StartX, p.StartY), R(p.Segments.Last.X, p.Segments.Last.Y)}).Select(Function(e) e(0) & "," & e(1))
+                Assert.Empty(ends.GroupBy(Function(e) e).Where(Function(e) e.Count() Mod 2 = 1))
+            Next
             Dim top = Lids(rows(0))
             Assert.Equal(Xs(top(0)).Min(), Xs(top(1)).Min(), 3)
             Assert.True(Lids(rows(1)).All(Function(p) Math.Abs(Xs(p).Min() - Xs(top(0)).Min() - 16) < 0.001))
@@ -157,7 +181,7 @@ Public Class TuckEndBoxTests
     End Sub
 
     ''' <summary>
-    ''' 雙蓋盒2 加舌扣 (舌寬 2、舌高 1.5)、耳型二、紙厚中: 第四面頂邊與第二面底邊各一個置中的圓頭舌片 (TonugLine1),
+    ''' 雙蓋盒2 加舌扣 (舌寬 2、舌高 1.5,伸出 1.5 - 0.15 / 2)、耳型二、紙厚中: 第四面頂邊與第二面底邊各一個置中的圓頭舌片 (TonugLine1),
     ''' 舌根與舌端各一條折線;兩個上蓋的插舌折線中間各斷開 2 的舌孔 (UP_lid1);四個耳朵帶圓弧 (BoxEarNew2)。
     ''' 糊邊 (PastSideNew) 右糊在盒身右邊、左糊在左邊,兩端都只斜進 0.5。
     ''' </summary>
@@ -173,7 +197,7 @@ Public Class TuckEndBoxTests
             Assert.Equal(2, tongues.Count)
             For Each t In tongues
                 Dim s = t.Segments
-                Assert.Equal(R(4, 6, 10, 1.5), R(s(0).X - t.StartX, s(5).X - t.StartX, s(6).X - t.StartX, Math.Abs(s(3).Y - t.StartY)))
+                Assert.Equal(R(4, 6, 10, 1.425), R(s(0).X - t.StartX, s(5).X - t.StartX, s(6).X - t.StartX, Math.Abs(s(3).Y - t.StartY)))
             Next
             Dim twoLong = Function(p As SubPath) p.Segments.Count = 1 AndAlso p.Segments(0).Y = p.StartY AndAlso Math.Round(Math.Abs(p.Segments(0).X - p.StartX), 3) = 2
             Assert.Equal(2, Paths(g).Where(twoLong).Count())
