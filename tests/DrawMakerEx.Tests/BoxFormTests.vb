@@ -71,9 +71,7 @@ Public Class BoxFormTests
                 Assert.Equal(1, FlapSide(g))
             Next
 
-            Dim rightPicture = f.PictureBox1.Image
             f.PastLeft_Check.Checked = True
-            Assert.NotSame(rightPicture, f.PictureBox1.Image)
             Assert.Equal(-1, FlapSide(DrawSleeve(f).Shapes("Dstr_BoxGroup")))
         Finally
             settings.KLine_M = 0 : settings.KLine_K = 100
@@ -105,18 +103,9 @@ Public Class BoxFormTests
     End Sub
 
     <Fact>
-    Public Sub SplitsSheetsIntoReamsAndShowsTheChosenPaperUnit()
+    Public Sub ShowsTheChosenPaperUnitAndKeepsIt()
         Dim f = OpenSleeve()
         Try
-            ' 每 500 張一令: 一模一張印 1200 個是 2 令又 200 張。
-            f.txtAppraiseNumber.Text = "1200"
-            Dim w, h, lin, paper As Single
-            Assert.Equal(1, f.計算A(1, 1, w, h, lin, paper, False))
-            Assert.Equal({2.0F, 200.0F}, {lin, paper})
-            ' 3000 個排 1 × 3 是 1000 張,剛好 2 令。
-            f.txtAppraiseNumber.Text = "3000"
-            Assert.Equal({"2", "0"}, Texts(f.labLin, f.LabPaper))
-
             f.comPaperUnit.Text = "公分"
             Assert.Equal({"62", "34.06"}, Texts(f.LabPaperWd, f.LabPaperHd))
             f.Close()

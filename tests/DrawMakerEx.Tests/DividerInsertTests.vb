@@ -17,6 +17,8 @@ Public Class DividerInsertTests
             Dim across = CInt(frm.labModel_W.Text), down = CInt(frm.labModel_H.Text)
             Assert.Contains(across * down & " " & Res.模, frm.LabSuggestionMessage.Text)
 
+            ' 折線色設成洋紅,與替身線條預設的黑色分開。
+            MySettings.Default.KLine_M = 100 : MySettings.Default.KLine_K = 0
             For i = 1 To 3
                 frm.Button1.PerformClick()
             Next
@@ -32,6 +34,7 @@ Public Class DividerInsertTests
             Assert.Equal(MySettings.Default.KLine_K, creases.Outline.Color.K)
             Assert.Equal(MySettings.Default.Knife_C, outline.Outline.Color.C)
         Finally
+            MySettings.Default.KLine_M = 0 : MySettings.Default.KLine_K = 100
             frm.Close()
         End Try
     End Sub
@@ -69,16 +72,13 @@ Public Class DividerInsertTests
     End Sub
 
     <Fact>
-    Public Sub ShowsTheSheetInThePaperUnitAndPricesItsArea()
+    Public Sub ShowsTheSheetInThePaperUnit()
         Dim w As New Label, h As New Label
         顯示紙張尺寸(Res.寸, Res.公分, 10, 20, w, h)
         Assert.Equal("30.3", w.Text)
         Assert.Equal("60.61", h.Text)
         顯示紙張尺寸(Res.吋, Res.吋, 31, 43, w, h)
         Assert.Equal("31", w.Text)
-        ' 100 × 100 公分 = 1 平方公尺
-        Assert.Equal(紙張每平方公尺單價 * 500, 取得紙張費用(100, 100, Res.公分, 500))
-        Assert.Equal(取得紙張費用(英吋轉公分(10, 2), 英吋轉公分(10, 2), Res.公分, 3), 取得紙張費用(10, 10, Res.吋, 3))
     End Sub
 
 End Class

@@ -93,6 +93,7 @@ Public Class OpenAndPolygonBoxTests
             Assert.True(models > 0 AndAlso f.ListBox1.SelectedIndex >= 0)
             ' 每種排版只列一次 (計算A 改寫尺寸欄時不再套一層 分析)。
             Assert.Equal(f.ListBox1.Items.Count, f.ListBox1.Items.Cast(Of Object)().Distinct().Count())
+            settings.KLine_M = 100 : settings.KLine_K = 0 ' 洋紅的折線,與替身線條預設的黑色分開
             Dim g = DrawFirst(f)
             Assert.Equal(models, g.Layer.ShapeList.Where(Function(s) s.Kind = "group").Count())
             Dim cut = Member(g, "Dstr_BoxTM_Line"), crease = Member(g, "Dstr_Boxk_Line")
@@ -130,6 +131,7 @@ Public Class OpenAndPolygonBoxTests
                     Assert.Equal(4, paths.Sum(Function(p) Curves(p)))
             End Select
         Finally
+            settings.KLine_M = 0 : settings.KLine_K = 100
             f.Close()
         End Try
     End Sub

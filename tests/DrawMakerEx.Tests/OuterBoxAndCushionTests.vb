@@ -28,6 +28,8 @@ Public Class OuterBoxAndCushionTests
     Public Sub DividerLinerFromTheMainMenuDrawsAndReturnsToIt()
         Dim f As GA003_Frm_隔板襯底 = OpenEntry(MyProject.Forms.A000_IconMain, "隔板襯底")
         Try
+            ' 折線色設成洋紅,與替身線條預設的黑色分開。
+            MySettings.Default.KLine_M = 100 : MySettings.Default.KLine_K = 0
             Dim g = AnalyseAndDraw(f).Shapes("Dstr_BoxGroup")
             ' 外框 1..29 一圈,折線十條;折線用折線色。
             Assert.Equal(28, Member(g, "Dstr_BoxTM_Line").Curve.SubPaths.Single().Segments.Count)
@@ -35,6 +37,7 @@ Public Class OuterBoxAndCushionTests
             Assert.Equal(10, creases.Curve.SubPaths.Count)
             Assert.Equal(MySettings.Default.KLine_K, creases.Outline.Color.K)
         Finally
+            MySettings.Default.KLine_M = 0 : MySettings.Default.KLine_K = 100
             f.Close()
         End Try
         Assert.True(MyProject.Forms.A000_IconMain.Visible)

@@ -66,19 +66,24 @@ Public Class TuckEndBoxTests
         Return Paths(g).Where(Function(p) Segs(p).SequenceEqual({5, 2})).OrderByDescending(Function(p) p.StartY).ToList()
     End Function
 
+    ''' <summary>
+    ''' 各標題從選單開、排滿一張再畫。底部隨標題: 插底 (InsertdowA) 四面底片一條子路徑 20 段,勾插底兩側面各多
+    ''' 一個三段的倒勾,糊底 (Sdicdown) 12 段、前後兩面各多一條斜折線。斜蓋盒本來就有兩條斜折線 (斜面)。
+    ''' 雙蓋盒沒有底片 (bottomSegments 0)。
+    ''' </summary>
     <Theory>
-    <InlineData("雙蓋盒1", 2)>
-    <InlineData("雙蓋盒2", 2)>
-    <InlineData("上蓋插底盒", 1)>
-    <InlineData("上蓋勾插底盒", 1)>
-    <InlineData("上蓋糊底盒", 1)>
-    <InlineData("斜蓋盒插底型", 1)>
-    <InlineData("斜蓋盒勾插底型", 1)>
-    <InlineData("斜蓋盒糊底型", 1)>
-    <InlineData("展示盒插底型", 1)>
-    <InlineData("展示盒勾插底型", 1)>
-    <InlineData("展示盒糊底型", 1)>
-    Public Sub EachEntryAnalysesAndDrawsItsBoxAcrossTheSheet(ByVal title As String, ByVal lidCount As Integer)
+    <InlineData("雙蓋盒1", 2, 0, 0)>
+    <InlineData("雙蓋盒2", 2, 0, 0)>
+    <InlineData("上蓋插底盒", 1, 20, 0)>
+    <InlineData("上蓋勾插底盒", 1, 26, 0)>
+    <InlineData("上蓋糊底盒", 1, 12, 2)>
+    <InlineData("斜蓋盒插底型", 1, 20, 2)>
+    <InlineData("斜蓋盒勾插底型", 1, 26, 2)>
+    <InlineData("斜蓋盒糊底型", 1, 12, 4)>
+    <InlineData("展示盒插底型", 1, 20, 0)>
+    <InlineData("展示盒勾插底型", 1, 26, 0)>
+    <InlineData("展示盒糊底型", 1, 12, 2)>
+    Public Sub EachEntryAnalysesAndDrawsItsBoxAcrossTheSheet(ByVal title As String, ByVal lidCount As Integer, ByVal bottomSegments As Integer, ByVal slantCreases As Integer)
         Dim f = Open(title)
         Try
             Assert.Equal(title, f.Text)
@@ -88,48 +93,28 @@ Public Class TuckEndBoxTests
             Dim g = Drawn(f)(0)
             Assert.Equal(lidCount, Lids(g).Count)
             Assert.True(Paths(g, "k_Line").Count >= 8)
+            If bottomSegments > 0 Then
+                Assert.Equal(title.Contains("糊底"), f.RadioStyls2.Checked)
+                Assert.Equal(title.Contains("勾"), f.chkInsertHook.Checked)
+                ' 深度的三分之二 (6) 大過寬 (5): 糊片的斜邊從 5 - 6 / 2 起,斜折線要停在糊片裡。
+                f.txt_SizeRL.Text = "50" : f.txt_SizeDep.Text = "90" : f.txt_SizeHieght.Text = "70"
+                g = Drawn(f, 1)(0)
+                Dim bottom = Paths(g).OrderByDescending(Function(p) p.Segments.Count).First()
+                Assert.Equal(bottomSegments, bottom.Segments.Count)
+                ' 底片接在盒身底邊,從左端一路畫到右端 (四面寬)。
+                Assert.Equal(bottom.StartY, bottom.Segments.Last().Y, 3)
+                Assert.Equal((Val(f.txt_SizeRL.Text) + Val(f.txt_SizeDep.Text)) / 5, bottom.Segments.Last().X - bottom.StartX, 3)
+                Dim slants = Paths(g, "k_Line").Where(Function(p) p.StartX <> p.Segments(0).X And p.StartY <> p.Segments(0).Y).ToList()
+                Assert.Equal(slantCreases, slants.Count)
+                For Each c In slants.Where(Function(p) Math.Abs(p.StartY - bottom.StartY) < 0.001)
+                    Dim x = c.Segments(0).X, y = c.Segments(0).Y
+                    Dim py = {bottom.StartY}.Concat(bottom.Segments.Select(Function(q) q.Y)).ToList(), px = Xs(bottom).ToList()
+                    Assert.Contains(Enumerable.Range(1, px.Count - 1), Function(i) Math.Abs(py(i - 1) - y) < 0.001 And Math.Abs(py(i) - y) < 0.001 And x >= Math.Min(px(i - 1), px(i)) - 0.001 And x <= Math.Max(px(i - 1), px(i)) + 0.001)
+                Next
+            End If
             ' 厚紙加舌扣排兩列,舌片不伸進對面那一模 (Drawn 查)。
             f.TongBuckChkBox.Checked = True : f.RadioButton3.Checked = True
             Drawn(f, 2)
-        Finally
-            f.Close()
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' 底部隨標題: 插底 (InsertdowA) 四面底片一條子路徑 20 段,勾插底兩側面各多一個三段的倒勾,糊底
-    ''' (Sdicdown) 12 段、前後兩面各多一條斜折線,斜到底邊中點。斜蓋盒本來就有兩條斜折線 (斜面)。
-    ''' </summary>
-    <Theory>
-    <InlineData("上蓋插底盒", 20, 0)>
-    <InlineData("上蓋勾插底盒", 26, 0)>
-    <InlineData("上蓋糊底盒", 12, 2)>
-    <InlineData("斜蓋盒插底型", 20, 2)>
-    <InlineData("斜蓋盒勾插底型", 26, 2)>
-    <InlineData("斜蓋盒糊底型", 12, 4)>
-    <InlineData("展示盒插底型", 20, 0)>
-    <InlineData("展示盒勾插底型", 26, 0)>
-    <InlineData("展示盒糊底型", 12, 2)>
-    Public Sub TheBottomIsTheOneTheTitleNames(ByVal title As String, ByVal bottomSegments As Integer, ByVal slantCreases As Integer)
-        Dim f = Open(title)
-        Try
-            Assert.Equal(title.Contains("糊底"), f.RadioStyls2.Checked)
-            Assert.Equal(title.Contains("勾"), f.chkInsertHook.Checked)
-            ' 深度的三分之二 (6) 大過寬 (5): 糊片的斜邊從 5 - 6 / 2 起,斜折線要停在糊片裡。
-            f.txt_SizeRL.Text = "50" : f.txt_SizeDep.Text = "90" : f.txt_SizeHieght.Text = "70"
-            Dim g = Drawn(f, 1)(0)
-            Dim bottom = Paths(g).OrderByDescending(Function(p) p.Segments.Count).First()
-            Assert.Equal(bottomSegments, bottom.Segments.Count)
-            ' 底片接在盒身底邊,從左端一路畫到右端 (四面寬)。
-            Assert.Equal(bottom.StartY, bottom.Segments.Last().Y, 3)
-            Assert.Equal((Val(f.txt_SizeRL.Text) + Val(f.txt_SizeDep.Text)) / 5, bottom.Segments.Last().X - bottom.StartX, 3)
-            Dim slants = Paths(g, "k_Line").Where(Function(p) p.StartX <> p.Segments(0).X And p.StartY <> p.Segments(0).Y).ToList()
-            Assert.Equal(slantCreases, slants.Count)
-            For Each c In slants.Where(Function(p) Math.Abs(p.StartY - bottom.StartY) < 0.001)
-                Dim x = c.Segments(0).X, y = c.Segments(0).Y
-                Dim py = {bottom.StartY}.Concat(bottom.Segments.Select(Function(q) q.Y)).ToList(), px = Xs(bottom).ToList()
-                Assert.Contains(Enumerable.Range(1, px.Count - 1), Function(i) Math.Abs(py(i - 1) - y) < 0.001 And Math.Abs(py(i) - y) < 0.001 And x >= Math.Min(px(i - 1), px(i)) - 0.001 And x <= Math.Max(px(i - 1), px(i)) + 0.001)
-            Next
         Finally
             f.Close()
         End Try
