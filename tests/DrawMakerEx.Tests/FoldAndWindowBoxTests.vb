@@ -53,8 +53,7 @@ Public Class FoldAndWindowBoxTests
             Next
         Next
         Dim box = sheet.Shapes("Dstr_BoxGroup")
-        Dim open = Cut(box).Where(Function(p) Not Closed(p)).SelectMany(AddressOf Ends)
-        Assert.Empty(open.GroupBy(Function(e) e).Where(Function(e) e.Count() Mod 2 = 1).Select(Function(e) e.Key))
+        Assert.Empty(OddEnds(Cut(box)))
         Return box
     End Function
 

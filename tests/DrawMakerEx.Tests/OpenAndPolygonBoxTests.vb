@@ -115,8 +115,7 @@ Public Class OpenAndPolygonBoxTests
                 Case "多邊酒盒" ' 四個圓耳、兩個蓋子的插舌各兩個圓角;紙厚中時耳朵仍接上兩旁全高的邊,刀線封閉。
                     Assert.Equal(8, paths.Sum(Function(p) Curves(p)))
                     f.RadioButton2.Checked = True
-                    Dim ends = Member(DrawFirst(f), "Dstr_BoxTM_Line").Curve.SubPaths.SelectMany(Function(p) {Pt(p, 0), Pt(p, p.Segments.Count)})
-                    Assert.Empty(ends.GroupBy(Function(e) Math.Round(e(0), 3) & "," & Math.Round(e(1), 3)).Where(Function(e) e.Count() Mod 2 = 1))
+                    Assert.Empty(OddEnds(Member(DrawFirst(f), "Dstr_BoxTM_Line").Curve.SubPaths))
                 Case "三角盒開放式"
                     ' 底下 200 寬、糊邊 3 深的斜邊耳朵,兩個 R 角;蓋舌插的孔寬 200 / 8,高 2.5 倍紙厚。
                     Dim ear = paths.Single(Function(p) Curves(p) = 2 AndAlso p.Segments.Count = 7)

@@ -62,4 +62,10 @@ Friend Module Drawing
         Return layer.ShapeList.Where(Function(s) s.Name.StartsWith(name)).ToList()
     End Function
 
+    ''' <summary>子路徑端點 (取到千分位) 裡沒成對的;刀線外形封閉時沒有。</summary>
+    Function OddEnds(ByVal paths As IEnumerable(Of CorelDRAW.SubPath)) As IEnumerable(Of String)
+        Dim key = Function(x As Double, y As Double) Math.Round(x, 3).ToString("0.000") & "," & Math.Round(y, 3).ToString("0.000")
+        Return paths.SelectMany(Function(p) {key(p.StartX, p.StartY), key(p.Segments.Last.X, p.Segments.Last.Y)}).GroupBy(Function(e) e).Where(Function(e) e.Count() Mod 2 = 1).Select(Function(e) e.Key)
+    End Function
+
 End Module

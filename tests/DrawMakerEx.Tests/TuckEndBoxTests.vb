@@ -150,8 +150,7 @@ Public Class TuckEndBoxTests
             Dim rows = Drawn(f, 2)
             ' 紙厚中: 兩列的刀線外形都封閉,耳朵接上兩旁的邊 (盒身左邊短了 A_Size / 2,舌扣邊不短)。
             For Each g In rows
-                Dim ends = Paths(g).SelectMany(Function(p) {R(p.StartX, p.StartY), R(p.Segments.Last.X, p.Segments.Last.Y)}).Select(Function(e) e(0) & "," & e(1))
-                Assert.Empty(ends.GroupBy(Function(e) e).Where(Function(e) e.Count() Mod 2 = 1))
+                Assert.Empty(OddEnds(Paths(g)))
             Next
             Dim top = Lids(rows(0))
             Assert.Equal(Xs(top(0)).Min(), Xs(top(1)).Min(), 3)
