@@ -73,35 +73,38 @@ Public Class DrawMakerFrmBas1
         Dim Maxw1 As Single = Val(TexPrintMaxWd.Text), Maxh1 As Single = Val(TexPrintMaxHd.Text)
         Dim Minw1 As Single = Val(TexPrintMinWd.Text), Minh1 As Single = Val(TexPrintMinHd.Text)
         可排數 = 0 : 選用 = 0 : 分析中 = True
-        ListBox1.Items.Clear()
-        For w1 As Integer = 1 To 15
-            For h1 As Integer = 1 To 15
-                modl = Me.計算A(w1, h1, kk1, kk2, lin, paper, False)
-                If kk1 <= Maxw1 And kk2 <= Maxh1 And kk1 >= Minw1 And kk2 >= Minh1 Then
-                    可排數 = 可排數 + 1
-                    ListBox1.Items.Add(kk1 & " X " & kk2 & labPrintUnit.Text & " " & modl & " " & My.Resources.模)
-                    ModpW(可排數) = kk1 : ModpH(可排數) = kk2
-                    Modw(可排數) = w1 : ModH(可排數) = h1
-                    Lin2(可排數) = lin : Paper2(可排數) = paper
+        Try
+            ListBox1.Items.Clear()
+            For w1 As Integer = 1 To 15
+                For h1 As Integer = 1 To 15
+                    modl = Me.計算A(w1, h1, kk1, kk2, lin, paper, False)
+                    If kk1 <= Maxw1 And kk2 <= Maxh1 And kk1 >= Minw1 And kk2 >= Minh1 Then
+                        可排數 = 可排數 + 1
+                        ListBox1.Items.Add(kk1 & " X " & kk2 & labPrintUnit.Text & " " & modl & " " & My.Resources.模)
+                        ModpW(可排數) = kk1 : ModpH(可排數) = kk2
+                        Modw(可排數) = w1 : ModH(可排數) = h1
+                        Lin2(可排數) = lin : Paper2(可排數) = paper
 
-                    張數 = lin * 500 + paper
-                    價格 = 取得印工價格(張數) + 取得紙張費用(kk1, kk2, labPrintUnit.Text, 張數) + modl * 100
-                    If 選用 = 0 OrElse 價格 < 最低價 OrElse (價格 = 最低價 And modl < Modw(選用) * ModH(選用)) Then
-                        選用 = 可排數
-                        最低價 = 價格
+                        張數 = lin * 500 + paper
+                        價格 = 取得印工價格(張數) + 取得紙張費用(kk1, kk2, labPrintUnit.Text, 張數) + modl * 100
+                        If 選用 = 0 OrElse 價格 < 最低價 OrElse (價格 = 最低價 And modl < Modw(選用) * ModH(選用)) Then
+                            選用 = 可排數
+                            最低價 = 價格
+                        End If
                     End If
-                End If
+                Next
             Next
-        Next
 
-        If 可排數 = 0 Then
-            ListBox1.Items.Add(My.Resources.無符合印刷機可印尺寸)
-            ListBox1.Items.Add(My.Resources.確認印刷機尺寸)
-        End If
-        ' 計算A 每試一種都改寫令數標籤,所以最後再顯示採用的那一種。
-        ListBox1.SelectedIndex = 選用 - 1
-        Call 採用排版(選用)
-        分析中 = False
+            If 可排數 = 0 Then
+                ListBox1.Items.Add(My.Resources.無符合印刷機可印尺寸)
+                ListBox1.Items.Add(My.Resources.確認印刷機尺寸)
+            End If
+            ' 計算A 每試一種都改寫令數標籤,所以最後再顯示採用的那一種。
+            ListBox1.SelectedIndex = 選用 - 1
+            Call 採用排版(選用)
+        Finally
+            分析中 = False
+        End Try
     End Sub
 
     Private Sub 採用排版(ByVal po As Integer)

@@ -108,6 +108,11 @@ Public Class OpenAndPolygonBoxTests
                     FlapsStandOnTheirCreases(g, 2, 0, 5, 2)
                     Assert.Equal({0.2, 6.25}, Size(Member(g, "Dstr_BoxInsertHole1")))
                     Assert.Equal({0.2, 6.25}, Size(Member(g, "Dstr_BoxInsertHole2")))
+                    ' 紙邊留白清空時 計算A 的 CDbl 丟出例外;填回去後照樣列出排版。
+                    Dim listed = f.ListBox1.Items.Cast(Of Object)().ToList()
+                    Assert.ThrowsAny(Of Exception)(Sub() f.txtPaper_Gap.Text = "")
+                    f.txtPaper_Gap.Text = "10"
+                    Assert.Equal(listed, f.ListBox1.Items.Cast(Of Object)())
                 Case "畚箕盒I", "畚箕盒II" ' 兩個耳朵立在自己的折線上往外伸
                     FlapsStandOnTheirCreases(g, 2, 1, 4, 2)
                 Case "屋頂盒" ' 舌扣插孔: 舌寬 80 / 4、紙厚高的方孔
