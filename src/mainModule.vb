@@ -327,12 +327,11 @@ Module mainModule
     End Sub
 
     ''' <summary>
-    ''' 插底 (深 SL、寬 SW 的盒子,公分) 最深的底片: 深度的三分之二,與寬度四分之一 (不超過深度的一半)
-    ''' 的一倍半 (不超過寬度的一半) 取大者;各項先截到小數兩位。
+    ''' 插底 (深 SL、寬 SW 的盒子,公分) 最深的底片: 深度的三分之二,截到小數兩位;與各表單排版時留給底部的
+    ''' 一樣 (Int(SL / 3 * 100) / 100 * 2)。
     ''' </summary>
     Public Function 插底高度(ByVal SL As Single, ByVal SW As Single) As Single
-        Dim b As Single = Math.Min(Int(SW / 4 * 100) / 100, SL / 2)
-        Return Math.Max(Int(SL / 3 * 100) / 100 * 2, Math.Min(b * 1.5, Int(SW / 2 * 100) / 100))
+        Return Int(SL / 3 * 100) / 100 * 2
     End Function
 
     ''' <summary>

@@ -13,8 +13,8 @@ Public Class TuckEndBoxTests
     End Function
 
     ''' <summary>
-    ''' 按「下一步」到最後一頁再按「繪製稿件」(給了 down 時改排 1 × down 模),檢查每個群組的刀線與折線色,
-    ''' 傳回尺寸台紙上的群組,原稿在前。
+    ''' 按「下一步」到最後一頁再按「繪製稿件」(給了 down 時改排 1 × down 模),檢查每個群組的刀線與折線色、
+    ''' 兩模的刀線不互相穿過,傳回尺寸台紙上的群組,原稿在前。
     ''' </summary>
     Private Shared Function Drawn(ByVal f As DrawMakerFrmBas1, Optional ByVal down As Integer = 0) As List(Of Shape)
         While f.TabControl1.SelectedIndex < f.TabControl1.TabCount - 1
@@ -36,16 +36,25 @@ Public Class TuckEndBoxTests
             Dim crease = g.Members.Single(Function(m) m.Name.EndsWith("k_Line")).Outline.Color
             Assert.Equal({s.Knife_C, s.Knife_M, s.Knife_Y, s.Knife_K}, {cut.C, cut.M, cut.Y, cut.K})
             Assert.Equal({0, 100, 0, 0}, {crease.C, crease.M, crease.Y, crease.K})
-            ' 舌片 (七段、兩段弧) 伸不進別一模的外框。
+            ' 舌片、底片都伸不進別一模: 兩模的刀線不互相穿過。
             For Each other In groups.Where(Function(o) o IsNot g)
-                Dim x0, y0, x1, y1 As Double
-                other.GetBounds(x0, y0, x1, y1)
-                For Each t In Paths(g).Where(Function(p) Segs(p).SequenceEqual({7, 2}))
-                    Assert.DoesNotContain(t.Segments, Function(q) q.X > x0 + 0.001 And q.X < x1 - 0.001 And q.Y > y0 + 0.001 And q.Y < y1 - 0.001)
-                Next
+                Assert.False(Cross(g, other), g.Name & " / " & other.Name)
             Next
         Next
         Return groups.OrderBy(Function(g) g.Name <> "Dstr_BoxGroup").ToList()
+    End Function
+
+    ''' <summary>兩模的刀線有沒有互相穿過 (段都當直線;端點相接、疊在一起的邊不算)。</summary>
+    Private Shared Function Cross(ByVal a As Shape, ByVal b As Shape) As Boolean
+        Dim lines = Function(g As Shape) Paths(g).SelectMany(Function(p) p.Segments.Select(Function(q, i) {If(i = 0, p.StartX, p.Segments(i - 1).X), If(i = 0, p.StartY, p.Segments(i - 1).Y), q.X, q.Y})).ToList()
+        Dim lb = lines(b)
+        Return lines(a).Any(Function(s) lb.Any(Function(u)
+                                                   Dim d = (s(2) - s(0)) * (u(3) - u(1)) - (s(3) - s(1)) * (u(2) - u(0))
+                                                   If Math.Abs(d) < 0.000001 Then Return False
+                                                   Dim t = ((u(0) - s(0)) * (u(3) - u(1)) - (u(1) - s(1)) * (u(2) - u(0))) / d
+                                                   Dim v = ((u(0) - s(0)) * (s(3) - s(1)) - (u(1) - s(1)) * (s(2) - s(0))) / d
+                                                   Return t > 0.001 And t < 0.999 And v > 0.001 And v < 0.999
+                                               End Function))
     End Function
 
     Private Shared Function Paths(ByVal g As Shape, Optional ByVal name As String = "TM_Line") As List(Of SubPath)
@@ -115,6 +124,21 @@ Public Class TuckEndBoxTests
             ' 厚紙加舌扣排兩列,舌片不伸進對面那一模 (Drawn 查)。
             f.TongBuckChkBox.Checked = True : f.RadioButton3.Checked = True
             Drawn(f, 2)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 斜蓋盒插底型 160 / 60 / 120、4000 個,排版 1 × 4 有兩模轉半圈: 插底只深到排版留給它的深度三分之二,
+    ''' 轉過的那兩模的底片不穿過旁邊那一模 (Drawn 查)。
+    ''' </summary>
+    <Fact>
+    Public Sub SlantLidTuckBottomStaysInTheRowTheLayoutLeaves()
+        Dim f = Open("斜蓋盒插底型")
+        Try
+            f.txt_SizeRL.Text = "160" : f.txt_SizeDep.Text = "60" : f.txt_SizeHieght.Text = "120" : f.txtAppraiseNumber.Text = "4000"
+            Assert.Equal(4, Drawn(f).Count)
         Finally
             f.Close()
         End Try
