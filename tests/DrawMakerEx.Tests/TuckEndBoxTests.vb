@@ -37,7 +37,7 @@ Public Class TuckEndBoxTests
             Assert.Equal({s.Knife_C, s.Knife_M, s.Knife_Y, s.Knife_K}, {cut.C, cut.M, cut.Y, cut.K})
             Assert.Equal({0, 100, 0, 0}, {crease.C, crease.M, crease.Y, crease.K})
             ' 舌片、底片都伸不進別一模: 兩模的刀線不互相穿過。
-            For Each other In groups.Where(Function(o) o IsNot g)
+            For Each other In groups.Skip(groups.IndexOf(g) + 1)
                 Assert.False(Cross(g, other), g.Name & " / " & other.Name)
             Next
         Next
