@@ -44,8 +44,8 @@ Friend Class S002_開數模數換算機
             Exit Sub
         End If
 
-        Dim 一裁數, 二裁數, 三裁數, 四裁數 As Short
-        Dim 甲裁數, 乙裁數 As Short
+        Dim 一裁數, 二裁數, 三裁數, 四裁數 As Integer
+        Dim 甲裁數, 乙裁數 As Integer
         Dim W_Model, H_Model As Short
         Dim W1_Model, H1_Model, W2_Model, H2_Model As Short
         Dim W3_Model, H3_Model, W4_Model, H4_Model As Short
@@ -141,7 +141,7 @@ Friend Class S002_開數模數換算機
         End If
 
         '計算正反為何種尺寸。
-        Dim R1, R2, R3, R4 As Short
+        Dim R1, R2, R3, R4 As Integer
         Dim Rr1, Rr2 As Single
         Dim R_Reverse As Boolean
 
@@ -167,7 +167,7 @@ Friend Class S002_開數模數換算機
             R_Reverse = Reverse2
         End If
 
-        ' This is Short arithmetic, so the shown count is R1*R2 + R3*R4.
+        ' The shown count is R1*R2 + R3*R4, in Integer so that it may pass 32767.
         Label2.Text = CStr(R1 * R2 + R3 * R4)
 
         '----- Text1computing format
@@ -263,7 +263,7 @@ Friend Class S002_開數模數換算機
 	''' sheet and the second is the piece. Returns the piece count and reports the whole-number fits
 	''' and leftovers through ByRef.
 	''' </summary>
-	Public Function 垂直法模數(ByRef PaperWidth As Single, ByRef PaperHeight As Single, ByRef PeW As Single, ByRef PeH As Single, ByRef W_model As Short, ByRef H_model As Short, ByRef W_Remainder As Single, ByRef H_Remainder As Single) As Short
+	Public Function 垂直法模數(ByRef PaperWidth As Single, ByRef PaperHeight As Single, ByRef PeW As Single, ByRef PeH As Single, ByRef W_model As Short, ByRef H_model As Short, ByRef W_Remainder As Single, ByRef H_Remainder As Single) As Integer
 		'作法： 寬/寬當模數，寬/長 餘數為長 作為  長高作計算參數
 		'       長/長當模數，長/寬 餘數為寬 作為  長寬作計算參數
 		
@@ -274,7 +274,7 @@ Friend Class S002_開數模數換算機
 		'B_dim寬/長當模數, 長/寬當模數'
 		'(B_dim得到長寬值)
 		
-		Dim thisR, thisR1 As Short
+		Dim thisR As Integer, thisR1 As Short
 		
 		thisR = 0
 		thisR1 = PaperWidth Mod PeW
@@ -297,8 +297,8 @@ Friend Class S002_開數模數換算機
 			H_Remainder = 0
 		End If
 		
-		' Short times Short stays Short, so more than 32767 pieces raises OverflowException.
-		thisR = W_model * H_model
+		' Widened to Integer first, as Short times Short would overflow above 32767 pieces.
+		thisR = CInt(W_model) * H_model
 		垂直法模數 = thisR
 	End Function
 	

@@ -44,6 +44,10 @@ Public Class CalculatorTests
             Assert.Equal("78.9", calc.Text1_0.Text)
             Assert.Equal("109.5", calc.Text1_1.Text)
             Assert.Equal("cm", calc.Label1_5.Text)
+            ' 0.5 cm 見方: 157 × 219 片,超過 32767。
+            calc.Text1_2.Text = "0.5" : calc.Text1_3.Text = "0.5"
+            calc.Button1.PerformClick()
+            Assert.Equal("34383", calc.Label2.Text)
         Finally
             calc.Close()
         End Try
