@@ -198,7 +198,7 @@ Public Class BA010_Frm_袖套
         ' opposite ways.
         s2.Rotate(180.0)
         For modl = 1 To Model_W
-            If modl = 1 Then PX = 0 Else PX = PX + SingModel_Wd - UseCommon_distance + Gap_H
+            If modl = 1 Then PX = 0 Else PX = PX + SingModel_Wd - UseCommon_distance + Gap_W
             If maxua = 1 Then PY = 0
             PY = 0
             For maxua = 1 To Model_H
@@ -210,7 +210,7 @@ Public Class BA010_Frm_袖套
                             s2 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                         End If
                         s2.Name = "Dstr_BoxGroup" & maxua
-                        If maxua = 1 Then PY = 0 Else PY = PY + singModel_Hd + Gap_W
+                        If maxua = 1 Then PY = 0 Else PY = PY + singModel_Hd + Gap_H
                         ' In the rotated layout columns advance along y and rows along x, hence
                         ' the swapped arguments.
                         s2.Move(PY, PX)
@@ -222,7 +222,7 @@ Public Class BA010_Frm_袖套
                         s2 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                     End If
                     s2.Name = "Dstr_BoxGroup" & maxua
-                    PY = PY + singModel_Hd + Gap_W
+                    PY = PY + singModel_Hd + Gap_H
                     s2.Move(PY, PX)
                 End If
             Next
@@ -283,7 +283,7 @@ Public Class BA010_Frm_袖套
         movex = SL + Paper_Gap
         Dim W As Single
         ' Puts the longer side on Wid_size. TurnTo_Flage then makes 開始繪製 use the rotated layout,
-        ' which swaps the column and row gaps to match.
+        ' which lays the columns along y and the rows along x, each still spaced by its own gap.
         If Heig_Size > Wid_size Then W = Heig_Size : Heig_Size = Wid_size : Wid_size = W : TurnTo_Flage = True Else TurnTo_Flage = False
         ' The width gets Paper_Gap on both sides. The height gets one Paper_Gap, 0.5 and the grip,
         ' and the 0.5 is dropped when ChkTonToGrp is checked.

@@ -80,6 +80,32 @@ Public Class BoxFormTests
         Assert.True(MyProject.Forms.A000_IconMain.Visible)
     End Sub
 
+    ''' <summary>轉向的 2 × 4 排版: 欄距 0、列距 10 mm,每模都在紙內,相鄰兩模隔的正是輸入的間距。</summary>
+    <Fact>
+    Public Sub TurnedLayoutSpacesCopiesByTheGapsTheSheetCounts()
+        Dim f = OpenSleeve()
+        Try
+            f.txtGap_W.Text = "0" : f.txtGap_H.Text = "10"
+            f.TabControl1.SelectedIndex = f.TabControl1.TabCount - 1
+            f.ListBox1.SelectedIndex = Enumerable.Range(0, f.ListBox1.Items.Count).First(Function(i) f.ListBox1.Items(i).EndsWith(" 8 模"))
+            Assert.Equal({"2", "4"}, Texts(f.labModel_W, f.labModel_H))
+            Dim sheet = DrawSleeve(f), boxes = New List(Of Double())
+            For Each g In sheet.ShapeList.Where(Function(s) s.Kind = "group")
+                Dim x0, y0, x1, y1 As Double
+                g.GetBounds(x0, y0, x1, y1)
+                Assert.InRange(x0, 0, x1) : Assert.InRange(y0, 0, y1)
+                Assert.InRange(x1, x0, sheet.Page.Document.Width) : Assert.InRange(y1, y0, sheet.Page.Document.Height)
+                boxes.Add({x0, y0, x1, y1})
+            Next
+            Assert.Equal(8, boxes.Count)
+            ' 轉向後列沿 x 排 (隔 1 cm),欄沿 y 排 (緊貼)。
+            Dim gaps = Function(a As Integer) boxes.SelectMany(Function(p) boxes.Select(Function(q) Math.Round(q(a) - p(a + 2), 3))).Where(Function(d) d >= 0).Min()
+            Assert.Equal({1.0, 0.0}, {gaps(0), gaps(1)})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ListsWhatThePressTakesAndPicksTheCheapest()
         Dim f = OpenSleeve()
