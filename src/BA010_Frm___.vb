@@ -238,7 +238,7 @@ Public Class BA010_Frm_袖套
         If InitFlage = False Then Exit Function
         ' Inputs are in mm and the drawing works in cm. Val gives 0 for text that is not a number.
         SL = Val(txt_SizeRL.Text) / 10 : SW = Val(txt_SizeDep.Text) / 10 : SH = Val(txt_SizeHieght.Text) / 10
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         Select Case bLabPrintUnit
             Case My.Resources.公分 : Grip_Size = Val(txtGrip_Size.Text)
             Case My.Resources.吋 : Grip_Size = 英吋轉公分(Val(txtGrip_Size.Text), 3)

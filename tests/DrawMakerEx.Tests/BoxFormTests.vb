@@ -129,6 +129,20 @@ Public Class BoxFormTests
     End Sub
 
     <Fact>
+    Public Sub EmptyPaperGapCountsAsZero()
+        Dim f = OpenSleeve()
+        Try
+            f.txtPaper_Gap.Text = "0"
+            Dim listed = f.ListBox1.Items.Cast(Of String)().ToList()
+            f.txtPaper_Gap.Text = ""
+            Assert.Equal(listed, f.ListBox1.Items.Cast(Of String)())
+            Assert.NotEmpty(listed)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ShowsTheChosenPaperUnitAndKeepsIt()
         Dim f = OpenSleeve()
         Try
