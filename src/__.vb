@@ -18,7 +18,7 @@ Module mod_單位轉換
 
     '===英吋轉換
     Public Function 英吋轉公分(ByVal T As Double, ByVal DecimalLocal As Integer) As Double '英吋轉公分
-        Return RoundA(T * 2.545, DecimalLocal)
+        Return RoundA(T * 2.54, DecimalLocal)
     End Function
     Public Function 英吋轉台寸(ByVal T As Double, ByVal DecimalLocal As Integer) As Double '英吋轉台寸
         Return RoundA(T * 0.84, DecimalLocal)

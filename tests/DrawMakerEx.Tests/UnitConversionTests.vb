@@ -6,7 +6,7 @@ Public Class UnitConversionTests
         Assert.Equal(3.937, 公分轉英吋(10, 3))
         Assert.Equal(3.3, 公分轉台寸(10, 2))
         Assert.Equal(11.931, 台寸轉英吋(10, 3))
-        Assert.Equal(25.45, 英吋轉公分(10, 2))
+        Assert.Equal(25.4, 英吋轉公分(10, 2))
         Assert.Equal(8.4, 英吋轉台寸(10, 1))
     End Sub
 
