@@ -108,7 +108,7 @@ Friend Class S002_開數模數換算機
 
         四裁數 = 0
         If W_Rem = 0 And H_Rem = 0 Then
-            二裁數 = 0 : W2_Model = 0 : H2_Model = 0
+            四裁數 = 0 : W4_Model = 0 : H4_Model = 0
         ElseIf H_Rem >= W_Rem Then
             'check sizes
             甲裁數 = 垂直法模數(PeH, H_Rem, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
