@@ -117,7 +117,7 @@ Friend Class S002_開數模數換算機
             W乙 = W_Model : H乙 = H_Model
 
             If 甲裁數 > 乙裁數 Then
-                四裁數 = 甲裁數 : W4_Model = W2_Model : H4_Model = H2_Model
+                四裁數 = 甲裁數 : W4_Model = W甲 : H4_Model = H甲
                 Reverse2 = False
             Else
                 四裁數 = 乙裁數 : W4_Model = W乙 : H4_Model = H乙
