@@ -91,7 +91,7 @@ Friend Class S002_開數模數換算機
 
                 If 甲裁數 > 乙裁數 Then
                     二裁數 = 甲裁數 : W2_Model = W甲 : H2_Model = H甲
-                    reverse = True
+                    reverse = False
                 Else
                     二裁數 = 乙裁數 : W2_Model = W乙 : H2_Model = H乙
                     reverse = False
@@ -118,7 +118,7 @@ Friend Class S002_開數模數換算機
 
             If 甲裁數 > 乙裁數 Then
                 四裁數 = 甲裁數 : W4_Model = W甲 : H4_Model = H甲
-                Reverse2 = False
+                Reverse2 = True
             Else
                 四裁數 = 乙裁數 : W4_Model = W乙 : H4_Model = H乙
                 Reverse2 = True
