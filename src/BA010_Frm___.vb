@@ -59,6 +59,7 @@ Public Class BA010_Frm_袖套
             End If
             Call mod_DrawStar1.全螢幕預覽()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
