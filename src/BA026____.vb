@@ -138,7 +138,7 @@ Public Class BA026_開放盒
             Else
                 ' The group is turned, so rows advance along X by the model height, and columns
                 ' advance along Y in the moves below.
-                y1 = singModel_Hd * (A - 1) - UseCommon_distance * (A - 1) + Gap_H
+                y1 = singModel_Hd * (A - 1) - UseCommon_distance * (A - 1) + Gap_H * (A - 1)
             End If
 
             If A = 1 Then
@@ -256,7 +256,7 @@ Public Class BA026_開放盒
 
         UseCommon_distance = 0 ':纸張可合用 : 左右50mm有差距, 特規
         Wid_Size = (SingModel_Wd * Model_W) + (Gap_W * (Model_W - 1))
-        Heig_size = (singModel_Hd * Model_H) + (Gap_W * (Model_H - 1)) - UseCommon_distance * (Model_H - 1)
+        Heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) - UseCommon_distance * (Model_H - 1)
 
         ' Wid_Size is kept as the longer side. TurnTo_Flage then makes 開始繪製 lay the copies out
         ' turned with 拼版轉向.

@@ -220,7 +220,7 @@ Partial Public Class BA027_畚箕盒
 
         UseCommon_distance = 0 '共用距離
         Wid_Size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1)
-        Heig_size = (singModel_Hd * Model_H + Gap_W * (Model_H - 1)) - UseCommon_distance * (Model_H - 1)
+        Heig_size = (singModel_Hd * Model_H + Gap_H * (Model_H - 1)) - UseCommon_distance * (Model_H - 1)
 
         ' The sheet is always laid out landscape. When the stacked height is larger, the sizes
         ' swap and TurnTo_Flage selects 拼版轉向.

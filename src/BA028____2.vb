@@ -72,7 +72,7 @@ Public Class BA028_畚箕盒2
             If I = 1 Then
                 Gy = 0
             Else
-                Gy = singModel_Hd * (I - 1) - UseCommon_distance * (I - 1) + Gap_H
+                Gy = singModel_Hd * (I - 1) - UseCommon_distance * (I - 1) + Gap_H * (I - 1)
             End If
             If I = 1 Then Gx = 0
             Gx = 0
@@ -161,7 +161,7 @@ Public Class BA028_畚箕盒2
         singModel_Hd = SH + SD
         UseCommon_distance = 0
         Wid_Size = (SingModel_Wd * Model_W) + (Gap_W * (Model_W - 1))
-        Heig_size = (singModel_Hd * Model_H) + (Gap_W * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))
+        Heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))
         ' When the block is taller than wide, width and height swap and the turned layout is used
         ' when drawing.
         If Heig_size > Wid_Size Then

@@ -74,6 +74,27 @@ Public Class OpenAndPolygonBoxTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' 左右間距 0、上下間距 10 mm,排 1 × 3 模畫好 (這幾種盒排成一直列時轉向,列沿 x 排): 每模都在頁面裡;
+    ''' 傳回相鄰兩列之間的空隙。
+    ''' </summary>
+    Private Shared Function RowGaps(ByVal f As DrawMakerEx.DrawMakerFrmBas1) As Double()
+        f.txtGap_W.Text = "0" : f.txtGap_H.Text = "10"
+        f.TabControl1.SelectedIndex = f.TabControl1.TabCount - 1
+        f.labModel_W.Text = "1" : f.labModel_H.Text = "3"
+        Dim page = DrawFirst(f).Layer.Page
+        Dim boxes As New List(Of Double())
+        For Each s In page.Layers("尺寸台紙").ShapeList.Where(Function(x) x.Kind = "group")
+            Dim b(3) As Double
+            s.GetBounds(b(0), b(1), b(2), b(3))
+            Assert.True(b(0) >= 0 AndAlso b(1) >= 0 AndAlso b(2) <= page.SizeWidth + 0.001 AndAlso b(3) <= page.SizeHeight + 0.001, s.Name)
+            boxes.Add(b)
+        Next
+        boxes = boxes.OrderBy(Function(b) b(0)).ToList()
+        Assert.Equal(3, boxes.Count)
+        Return {Math.Round(boxes(1)(0) - boxes(0)(2), 3), Math.Round(boxes(2)(0) - boxes(1)(2), 3)}
+    End Function
+
     <Theory>
     <InlineData("三角盒金字塔型")>
     <InlineData("開放盒型1")>
@@ -136,6 +157,20 @@ Public Class OpenAndPolygonBoxTests
             End Select
         Finally
             settings.KLine_M = 0 : settings.KLine_K = 100
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>上下、左右間距不同時,轉向排的各列照上下間距隔開,紙也照它算,每模都在頁面裡。</summary>
+    <Theory>
+    <InlineData("開放盒型1")>
+    <InlineData("畚箕盒I")>
+    <InlineData("畚箕盒II")>
+    Public Sub TurnedRowsKeepTheRowGapOnThePage(ByVal title As String)
+        Dim f = Open(title)
+        Try
+            Assert.Equal({1.0, 1.0}, RowGaps(f))
+        Finally
             f.Close()
         End Try
     End Sub
