@@ -97,7 +97,7 @@ Public Class BA000_金字塔三角盒
         Dim Tmp_BSize As Single
         Dim peperSize As Single '=============================紙張落差
         ha = 0.8 '內摺懸空深度 0~1.0
-        HD = Math.Sin(90) * SW
+        HD = Math.Sin(60 * Math.PI / 180) * SW
         H2 = SW / 2
 
         '判段最適值 

@@ -122,8 +122,9 @@ Public Class OpenAndPolygonBoxTests
             Assert.Equal({settings.KLine_C, settings.KLine_M, settings.KLine_Y, settings.KLine_K}, Ink(crease))
             Dim paths = cut.Curve.SubPaths
             Select Case title
-                Case "三角盒金字塔型" ' 一圈九邊的三角形展開
+                Case "三角盒金字塔型" ' 一圈九邊的三角形展開,頂上是邊長 60 的正三角形
                     Assert.Equal(9, paths.Single().Segments.Count)
+                    Assert.All({Dist(Pt(paths(0), 0), Pt(paths(0), 1)), Dist(Pt(paths(0), 1), Pt(paths(0), 2))}, Sub(d) Assert.Equal(6.0, d, 3))
                 Case "開放盒型1"
                     ' 疊放用的圓角凸片從兩側折線往外伸 2 × 0.5;底板插孔寬 2 倍紙厚、長 250 / 4。
                     FlapsStandOnTheirCreases(g, 2, 0, 5, 2)
