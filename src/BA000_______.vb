@@ -125,7 +125,7 @@ Public Class BA000_金字塔三角盒
         MoveX = 1
 
         '##################################################計算單元#####################
-        Paper_Gap = CDbl(Me.txtPaper_Gap.Text) / 10
+        Paper_Gap = Val(Me.txtPaper_Gap.Text) / 10
         ' Grip_Size is entered in the print unit, not mm. An unlisted unit leaves it at its
         ' previous value.
         Select Case bLabPrintUnit

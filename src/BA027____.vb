@@ -190,7 +190,7 @@ Partial Public Class BA027_畚箕盒
         EarSize = SW / 2 - A_Size
         If EarSize > sH - A_Size Then EarSize = sH - A_Size
 
-        Paper_Gap = CDbl(txtPaper_Gap.Text) / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         ' The side panels reach SD below the origin (AY(10) = AY(0) - SD), so the origin is raised
         ' by SD to keep the outline on the page.
         Movey = SD + Paper_Gap

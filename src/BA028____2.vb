@@ -133,8 +133,7 @@ Public Class BA028_畚箕盒2
         MoveX = 1
         Ply = 0.1
         Taper = 0.8
-        ' CDbl throws on an empty or non-numeric gap box, unlike the Val calls around it.
-        Paper_Gap = CDbl(txtPaper_Gap.Text) / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
         ' The drawing origin sits one margin in from the page edge and SD higher, because the side
         ' panels reach SD below AY(0).

@@ -114,9 +114,7 @@ Public Class BA031_屋頂盒7
                 TextBoxSR.Text = Val(TextBoxSW.Text) / 8
             End If
 
-            ' CDbl throws on empty or non-numeric text, unlike the Val calls around it, which
-            ' return 0.
-            Paper_Gap = CDbl(txtPaper_Gap.Text) / 10
+            Paper_Gap = Val(txtPaper_Gap.Text) / 10
             '--取得鑽子單位------------------
             Select Case bLabPrintUnit
                 Case My.Resources.公分
