@@ -225,10 +225,9 @@ Public Class BA000_金字塔三角盒
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
             Dim PaperAll As Double
-            ' Sheets needed = run size / copies per sheet, rounded to one decimal; any leftover
-            ' tenth then rounds up. E.g. 1000 / 6 = 166.7 gives 167, but 166.04 formats to 166.0
-            ' and stays 166.
-            PaperAll = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets needed = run size / copies per sheet, rounded up to a whole sheet. E.g.
+            ' 1000 / 6 = 166.7 gives 167, and 166.04 gives 167 too.
+            PaperAll = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
             If PaperAll * 10 Mod 10 <> 0 Then
                 PaperAll = PaperAll - (PaperAll * 10 Mod 10) / 10 + 1
             End If

@@ -301,10 +301,9 @@ Public Class BA026_開放盒
         End If
 
 
-        ' Copies needed per sheet, rounded to one decimal by the format and then up to a whole
-        ' sheet whenever a tenth is left. Example: 1000 pieces at 3 per sheet gives 333.3, then
-        ' 334 sheets. A remainder under 0.05 is dropped by the format before the round-up.
-        COM_Lin = Val(Format((AppraiseNumber / (Model_W * Model_H)), "#######.#"))
+        ' Sheets needed, rounded up to a whole sheet whenever any part of one is left. Example:
+        ' 1000 pieces at 3 per sheet gives 333.3, then 334 sheets.
+        COM_Lin = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
         If (COM_Lin * 10) Mod 10 <> 0 Then COM_Lin = COM_Lin - ((COM_Lin * 10) Mod 10 / 10) + 1
 
         ' Splits the sheet count into whole blocks of 500 (labLin) and the leftover sheets

@@ -267,7 +267,7 @@ Partial Public Class BA027_畚箕盒
             End Select
 
             '紙用量   
-            Dim a As Double = Val(Format((AppraiseNumber / (Model_W * Model_H)), "#######.#"))
+            Dim a As Double = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
 
             ' Sheets per box group are rounded up to a whole number. Example: 1000 / (3 × 2) gives
             ' 166.7, which becomes 167.

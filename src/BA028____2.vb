@@ -196,9 +196,9 @@ Public Class BA028_畚箕盒2
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
             Dim Oy0#
-            ' Sheets = quantity / boxes per sheet, cut to one decimal and then rounded up: 1000 /
-            ' 3 gives 333.3, then 334. A remainder under .05 is dropped, so 100.04 gives 100.
-            Oy0 = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets = quantity / boxes per sheet, rounded up: 1000 / 3 gives 333.3, then 334, and
+            ' 100.04 gives 101.
+            Oy0 = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
             If (Oy0 * 10) Mod 10 <> 0 Then
                 Oy0 = Oy0 - (Oy0 * 10 Mod 10) / 10 + 1
             End If

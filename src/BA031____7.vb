@@ -196,10 +196,9 @@ Public Class BA031_屋頂盒7
                         pmh = 公分轉台寸(heig_size, 3)
                 End Select
                 Dim ss As Double
-                ' Rounds the sheet count up to a whole sheet using only the first decimal. For
-                ' example, 1000 / (2 * 3) = 166.67 formats to 166.7, and the 7 is dropped and 1
-                ' added, giving 167. A quotient of 166.04 formats to 166 and is not rounded up.
-                ss = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+                ' Rounds the sheet count up to a whole sheet. For example, 1000 / (2 * 3) = 166.67
+                ' gives 167, and 166.04 gives 167 too.
+                ss = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
                 If (((ss * 10) Mod 10) <> 0) Then
                     ss = ss - (((ss * 10) Mod 10) / 10) + 1
                 End If
