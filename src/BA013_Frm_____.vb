@@ -226,8 +226,8 @@ finish:
         singModel_Hd = ((SH + InsertSize) * 2) + SL
 
 
-        Wid_Size = (SingModel_Wd * Model_W) + (Gap_H * (Model_W - 1))
-        Heig_size = (singModel_Hd * Model_H) + (Gap_W * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))
+        Wid_Size = (SingModel_Wd * Model_W) + (Gap_W * (Model_W - 1))
+        Heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))
 
 
         If Heig_size > Wid_Size Then

@@ -292,7 +292,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
             If i = 1 Then
                 movey1 = 0
             Else
-                movey1 = movey1 + singModel_Hd + Gap_W - UseCommon_distance
+                movey1 = movey1 + singModel_Hd + Gap_H - UseCommon_distance
             End If
 
             movex1 = 0
@@ -364,7 +364,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
         For i = 1 To Model_H
 
             If i > 1 Then
-                movey1 = movey1 + singModel_Hd + Gap_W - UseCommon_distance
+                movey1 = movey1 + singModel_Hd + Gap_H - UseCommon_distance
             Else
                 movey1 = 0
             End If
@@ -393,7 +393,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
                 Else
 
-                    movex1 = movex1 + SingModel_Wd + (Gap_H)
+                    movex1 = movex1 + SingModel_Wd + (Gap_W)
 
                     s2 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
 

@@ -93,7 +93,7 @@ Public Class BA018_Frm_方型中折盒
                         mod_Module1.S1.Move(n1, h2)
                     End If
                 Else
-                    n1 = n1 + SingModel_Wd + Gap_H - (TunkoH - PLY / 2)
+                    n1 = n1 + SingModel_Wd + Gap_W - (TunkoH - PLY / 2)
                     mod_Module1.S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                     mod_Module1.S1.Name = "Dstr_BoxGroup" & a
                     If h1 Mod 2 = 0 Then
@@ -160,9 +160,9 @@ Public Class BA018_Frm_方型中折盒
                         n2 = n2 - (TunkoH - PLY / 2)
                     End If
                     If h1 Mod 2 = 0 Then
-                        h2 = h2 + singModel_Hd - UseCommon_distance + Gap_W
+                        h2 = h2 + singModel_Hd - UseCommon_distance + Gap_H
                     Else
-                        h2 = h2 + singModel_Hd + Gap_W - (TunkoH - PLY / 2)
+                        h2 = h2 + singModel_Hd + Gap_H - (TunkoH - PLY / 2)
                     End If
                     mod_Module1.S1.Move(h2, n2)
                 End If

@@ -671,9 +671,9 @@ Public Class BA019_Frm_三角盒
         SingModel_Wd = SW * 3 + SideSize
         singModel_Hd = SH + H1 * 2
         '寬
-        wid_size = SingModel_Wd * Model_W + (Gap_H * (Model_W - 1))
+        wid_size = SingModel_Wd * Model_W + (Gap_W * (Model_W - 1))
         '長
-        heig_size = (singModel_Hd * Model_H + (Gap_W * (Model_H - 1))) - (UseCommon_distance * (Model_H - 1))
+        heig_size = (singModel_Hd * Model_H + (Gap_H * (Model_H - 1))) - (UseCommon_distance * (Model_H - 1))
         '-----------------------------------------------
         '寬<長
         If heig_size > wid_size Then

@@ -74,14 +74,14 @@ Public Class BA020_Frm_六面盒
         singModel_Hd = ((mod_DrawStar1.SW + mod_DrawStar1.SH) * 2) + InsertSize '單模高度
         ' Neighbouring columns share UseCommon_distance (SH plus InsertSize). Each column after
         ' the first adds SingModel_Wd less that overlap, plus one gap. With SL=15, SH=5 and
-        ' Model_W=3 this is 3*(25+2*InsertSize) - 2*(5+InsertSize) + 2*Gap_H.
-        wid_size = (SingModel_Wd * Model_W) + (Gap_H * (Model_W - 1)) - (UseCommon_distance * (Model_W - 1)) ' 需算出單模高度
+        ' Model_W=3 this is 3*(25+2*InsertSize) - 2*(5+InsertSize) + 2*Gap_W.
+        wid_size = (SingModel_Wd * Model_W) + (Gap_W * (Model_W - 1)) - (UseCommon_distance * (Model_W - 1)) ' 需算出單模高度
         If Model_W > 1 Then
             ' Even columns are raised by SH/2 when laid out, so the sheet needs that extra height
             ' once there is a second column.
-            heig_size = (singModel_Hd * Model_H) + (Gap_W * (Model_H - 1)) + mod_DrawStar1.SH / 2 ' 需算出單模高度
+            heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) + mod_DrawStar1.SH / 2 ' 需算出單模高度
         Else
-            heig_size = (singModel_Hd * Model_H) + (Gap_W * (Model_H - 1)) ' 需算出單模高度
+            heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) ' 需算出單模高度
         End If
 
         Dim aa As Single

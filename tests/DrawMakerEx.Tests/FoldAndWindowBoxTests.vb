@@ -57,6 +57,15 @@ Public Class FoldAndWindowBoxTests
         Return box
     End Function
 
+    ''' <summary>選用列出的排版裡左右 w 模、上下 h 模的那一種。</summary>
+    Private Shared Sub Pick(ByVal f As DrawMakerFrmBas1, ByVal w As Integer, ByVal h As Integer)
+        Dim i = 0
+        Do
+            f.ListBox1.SelectedIndex = i : i += 1
+        Loop Until f.labModel_W.Text = CStr(w) And f.labModel_H.Text = CStr(h) Or i = f.ListBox1.Items.Count
+        Assert.Equal({CStr(w), CStr(h)}, {f.labModel_W.Text, f.labModel_H.Text})
+    End Sub
+
     Private Shared Function Pt(ByVal x As Double, ByVal y As Double) As String
         Return Math.Round(x, 3).ToString("0.000") & "," & Math.Round(y, 3).ToString("0.000")
     End Function
@@ -199,14 +208,25 @@ Public Class FoldAndWindowBoxTests
                                  ' 兩個舌片寬 2,穿過蓋片折線上寬 2、高 0.2 的舌孔。
                                  Assert.Equal(2, Arcs(box, 2).Count())
                                  AssertSlots(box, 2)
+                                 ' 小盒左右 2、上下 3 模 (轉向)、模間上下 3 cm: 左右的模沿紙短邊排,間距是紙短邊所算的模間左右,每模在紙內 (DrawBox 查)。
+                                 f.txt_SizeRL.Text = "100" : f.txt_SizeDep.Text = "60" : f.txt_SizeHieght.Text = "30" : f.txt_Size2Side.Text = "20"
+                                 f.txtGap_H.Text = "30"
+                                 Pick(f, 2, 3)
+                                 DrawBox(f)
                              End Sub)
     End Sub
 
-    ''' <summary>每一種列出的排版 (轉向與否、單雙列) 畫出來都在紙內、模數相符。</summary>
-    <Fact>
-    Public Sub EveryListedLayoutDrawsInsideTheSheet()
+    ''' <summary>
+    ''' 每一種列出的排版 (轉向與否、單雙列) 畫出來都在紙內、模數相符;模間左右、上下 (mm) 不同時也是。
+    ''' </summary>
+    <Theory>
+    <InlineData("0", "0")>
+    <InlineData("0", "30")>
+    <InlineData("30", "0")>
+    Public Sub EveryListedLayoutDrawsInsideTheSheet(ByVal gapW As String, ByVal gapH As String)
         For Each title In {"方型中折盒", "三角盒", "六面盒", "開窗蓋盒", "上掀式黏貼盒"}
             OnForm(title, Sub(f)
+                              f.txtGap_W.Text = gapW : f.txtGap_H.Text = gapH
                               For i = 0 To f.ListBox1.Items.Count - 1
                                   f.ListBox1.SelectedIndex = i
                                   DrawBox(f)
