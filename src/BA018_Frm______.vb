@@ -167,6 +167,8 @@ Public Class BA018_Frm_方型中折盒
                     mod_Module1.S1.Move(h2, n2)
                 End If
             Next h1
+            ' An even last row leaves n2 one tongue up; the next column starts from its own line.
+            If Model_H Mod 2 = 0 Then n2 = n2 - (TunkoH - PLY / 2)
         Next v1
     End Sub
 

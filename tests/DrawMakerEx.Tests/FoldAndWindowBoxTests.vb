@@ -144,6 +144,10 @@ Public Class FoldAndWindowBoxTests
                              Next
                              ' 舌扣插孔一橫一直。
                              AssertSlots(box, 2)
+                             ' 小盒左右 3、上下 6 模 (轉向): 上下模數是偶數時多移的一個舌位不帶到左右下一模,每模仍在紙內 (DrawBox 查)。
+                             f.txt_SizeRL.Text = "80" : f.txt_SizeDep.Text = "30"
+                             Pick(f, 3, 6)
+                             DrawBox(f)
                          End Sub)
     End Sub
 
