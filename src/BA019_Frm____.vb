@@ -656,7 +656,7 @@ Public Class BA019_Frm_三角盒
         D9 = Math.Sqrt(D7 ^ 2 - D10 ^ 2)
 
         dSW = (H2 + H10) * SW / H2
-        H11 = Math.Atan(60) * H10
+        H11 = Math.Tan(60 * Math.PI / 180) * H10
         D8 = D7 + TunkoW - Ply * 2
 
         D11 = D8 * H1 / SW

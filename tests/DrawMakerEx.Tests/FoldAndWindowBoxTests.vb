@@ -166,6 +166,10 @@ Public Class FoldAndWindowBoxTests
                                Assert.Equal({1.8, 2.0}, {d(0, xs.Count - 1), d(2, xs.Count - 3)})
                            Next
                            AssertSlots(box, 4)
+                           ' 三角形上下的蓋片 (刀線各段的方向,度): 蓋頂與下面的三角形邊平行 (-30 / -150),蓋端斜 60°。
+                           Dim turns = Cut(box).Select(Function(p) " " & String.Join(" ", p.Segments.Select(Function(s, i) Math.Round(Math.Atan2(s.Y - If(i = 0, p.StartY, p.Segments(i - 1).Y), s.X - If(i = 0, p.StartX, p.Segments(i - 1).X)) * 180 / Math.PI))) & " ")
+                           Assert.Contains(turns, Function(t) t.Contains(" 60 -30 60 -30 -60 "))
+                           Assert.Contains(turns, Function(t) t.Contains(" -120 -150 120 -150 120 "))
                        End Sub)
     End Sub
 
