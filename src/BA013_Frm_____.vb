@@ -155,7 +155,7 @@ finish:
         SW1 = Val(TextBoxSW.Text) / 10 '要切的小孔寬
         SRag = Val(TextBoxSR.Text) / 10 '小孔圓角大小
 
-        Paper_Gap = (txtPaper_Gap.Text) / 10 '與紙邊空間
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10 '與紙邊空間
 
         Select Case bLabPrintUnit
             Case My.Resources.公分

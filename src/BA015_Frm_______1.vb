@@ -139,7 +139,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
         Prof_Eh = Val(txt_Size2Side.Text) / 10
         Prof_Fh = Prof_Eh
 
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
         ' Grip_Size is entered in the print unit and stored in centimetres. Any unit other than
         ' the three listed leaves its old value.

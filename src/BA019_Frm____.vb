@@ -611,7 +611,7 @@ Public Class BA019_Frm_三角盒
 
         Model_H = Model_H1
 
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         ' Grip_Size is first read as millimetres. The unit cases below replace it, so a unit
         ' matching none of them keeps the millimetre-to-centimetre value.
         Grip_Size = Val(txtGrip_Size.Text) / 10

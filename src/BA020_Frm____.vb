@@ -47,8 +47,7 @@ Public Class BA020_Frm_六面盒
         mod_DrawStar1.SW = Val(txt_SizeRL.Text) / 10  '寬度            
         mod_DrawStar1.SH = Val(txt_SizeHieght.Text) / 10 '高度 100
         mod_DrawStar1.SL = Val(txt_SizeDep.Text) / 10 '深度
-        ' CDbl throws on an empty or non-numeric entry, where the Val calls beside it return 0.
-        Paper_Gap = CDbl(txtPaper_Gap.Text) / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         Select Case bLabPrintUnit
             Case My.Resources.公分
                 ' The grip size is converted to centimetres from the chosen unit but is not

@@ -181,6 +181,9 @@ Public Class FoldAndWindowBoxTests
                            Assert.Equal(Enumerable.Repeat("2.5 X 5", 4), Cut(box).Where(Function(p) p.Segments.Count = 2).Select(AddressOf Size).Where(Function(s) s <> "0 X 5"))
                            ' 兩片插舌的四個圓角,半徑 糊邊 1.5 / 3。
                            Assert.Equal(Enumerable.Repeat("0.5 X 0.5", 4), Arcs(box, 1))
+                           ' 紙邊留白空著當 0,照樣列出排版。
+                           f.txtPaper_Gap.Text = ""
+                           Assert.NotEqual(Res.無符合印刷機可印尺寸, f.ListBox1.Items(0))
                        End Sub)
     End Sub
 
@@ -204,6 +207,9 @@ Public Class FoldAndWindowBoxTests
                              f.Chk_AutoWindSize.Checked = False
                              f.txt_SizeRL.Text = "150"
                              Assert.Equal(f.ListBox1.Items.Count, f.ListBox1.Items.Cast(Of Object)().Distinct().Count())
+                             ' 紙邊留白空著當 0,照樣列出排版。
+                             f.txtPaper_Gap.Text = ""
+                             Assert.NotEqual(Res.無符合印刷機可印尺寸, f.ListBox1.Items(0))
                          End Sub)
     End Sub
 
