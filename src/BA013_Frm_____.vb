@@ -268,9 +268,9 @@ finish:
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            Dim msg As Double = Val(Format((AppraiseNumber / (Model_W * Model_H)), "#######.#"))
-            If msg * 10 Mod 10 <> 0 Then
-                msg = msg - ((msg * 10 Mod 10) / 10) + 1
+            Dim msg As Double = AppraiseNumber / (Model_W * Model_H)
+            If msg <> Int(msg) Then
+                msg = Int(msg) + 1
             End If
 
             LabPaper.Text = Int(msg Mod 500)

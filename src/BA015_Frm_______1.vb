@@ -252,12 +252,11 @@ Public Class BA015_Frm_上掀式黏貼盒1
                     pmh = 公分轉台寸(heig_size, 3)
             End Select
 
-            ' The order quantity is split across the boxes per sheet, with one decimal kept by
-            ' Format, and any nonzero tenth rounds up. For example, 1000 / 3 gives 333.3, which
-            ' becomes 334 sheets.
-            Appraise = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
-            If Appraise * 10 Mod 10 <> 0 Then
-                Appraise = Appraise - ((Appraise * 10 Mod 10) / 10) + 1
+            ' The order quantity is split across the boxes per sheet, and any fraction of a sheet
+            ' rounds up. For example, 1000 / 3 gives 333.33, which becomes 334 sheets.
+            Appraise = AppraiseNumber / (Model_W * Model_H)
+            If Appraise <> Int(Appraise) Then
+                Appraise = Int(Appraise) + 1
             End If
             ' LabPaper holds the sheets left over after whole 500-sheet reams, and labLin holds
             ' the ream count. For example, 1234 sheets gives 234 and 2.

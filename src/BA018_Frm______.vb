@@ -542,12 +542,11 @@ Public Class BA018_Frm_方型中折盒
                     pmw = 公分轉台寸(wid_size, 3)
                     pmh = 公分轉台寸(heig_size, 3)
             End Select
-            ' The sheet count is rounded to one decimal first, then any remaining fraction is
-            ' rounded up. For 1000 boxes at 3 per sheet: 333.3 becomes 334. A fraction below 0.05
-            ' rounds away before this step.
-            cc = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
-            If cc * 10 Mod 10 <> 0 Then
-                cc = cc - (cc * 10 Mod 10) / 10 + 1
+            ' Any fraction of a sheet is rounded up. For 1000 boxes at 3 per sheet: 333.33 becomes
+            ' 334, and 2001 boxes at 40 per sheet: 50.025 becomes 51.
+            cc = AppraiseNumber / (Model_W * Model_H)
+            If cc <> Int(cc) Then
+                cc = Int(cc) + 1
             End If
             ' Splits the count into whole 500-sheet units and leftover sheets. For 1200, LabPaper
             ' is 200 and labLin is 2.

@@ -717,13 +717,13 @@ Public Class BA019_Frm_三角盒
                     pmh = 公分轉台寸(heig_size, 3)
             End Select '----------------------
             Dim PaperCount As Double
-            ' The one-decimal format and the check below round a fractional sheet count up. For
-            ' example, 1000 boxes at 6 per sheet gives 166.7 and then 167.
-            PaperCount = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' The check below rounds a fractional sheet count up. For example, 1000 boxes at 6 per
+            ' sheet gives 166.67 and then 167.
+            PaperCount = AppraiseNumber / (Model_W * Model_H)
 
 
-            If PaperCount * 10 Mod 10 <> 0 Then
-                PaperCount = PaperCount - ((PaperCount * 10 Mod 10) / 10) + 1
+            If PaperCount <> Int(PaperCount) Then
+                PaperCount = Int(PaperCount) + 1
             End If
 
             ' Sheets are split into whole blocks of 500 (labLin) and the remainder (LabPaper);

@@ -126,11 +126,10 @@ Public Class BA020_Frm_六面盒
                     pmh = 公分轉台寸(heig_size, 3)
             End Select
             Dim aaa As Double
-            ' The quotient is cut to one decimal before rounding up, so a remainder under 0.05
-            ' sheet is dropped. 100.04 becomes 100, while 1000/3 = 333.33 becomes 333.3 and then
+            ' Any fraction of a sheet rounds up: 100.04 becomes 101, and 1000/3 = 333.33 becomes
             ' 334.
-            aaa = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#")) '取片數 計算組數'進位10 20 30 40 50進位
-            If aaa * 10 Mod 10 <> 0 Then aaa = aaa - ((aaa * 10 Mod 10) / 10) + 1
+            aaa = AppraiseNumber / (Model_W * Model_H) '取片數 計算組數'進位10 20 30 40 50進位
+            If aaa <> Int(aaa) Then aaa = Int(aaa) + 1
             ' LabPaper holds the sheets left over after whole lots of 500, and labLin holds the
             ' number of those lots. 1234 sheets give 2 lots and 234 sheets.
             LabPaper.Text = Int(aaa Mod 500)
