@@ -127,7 +127,7 @@ Public Class BA013_Frm_開窗蓋盒
 finish:
             全螢幕預覽()
         Catch ex As Exception
-            Dim msg = ex.Message.ToString
+            MsgBox(ex.Message)
             Exit Sub
         End Try
 
@@ -214,9 +214,9 @@ finish:
         ElseIf SH <= 2 Then
             EarSize = SH * 0.8
         End If
+        InsertSize = 取得糊邊尺寸(SH)
         If EarSize >= SW / 2 Then EarSize = (SW / 2) - 0.2
         If EarSize > (SH + InsertSize) / 2 Then EarSize = (SH + InsertSize) / 2
-        InsertSize = 取得糊邊尺寸(SH)
 
         UseCommon_distance = SH + InsertSize '除糊邊之外
 
