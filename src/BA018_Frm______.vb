@@ -438,7 +438,15 @@ Public Class BA018_Frm_方型中折盒
         TunkoW = Val(TxtTonHd.Text) / 10
         TunkoH = Val(TxtTonWd.Text) / 10
         Paper_Gap = Val(txtPaper_Gap.Text) / 10
-        Grip_Size = Val(txtGrip_Size.Text) / 10
+        ' The grip is entered in the press unit, like the other press sizes.
+        Select Case bLabPrintUnit
+            Case My.Resources.公分
+                Grip_Size = Val(txtGrip_Size.Text)
+            Case My.Resources.吋
+                Grip_Size = 英吋轉公分(Val(txtGrip_Size.Text), 3)
+            Case My.Resources.寸
+                Grip_Size = 台寸轉公分(Val(txtGrip_Size.Text), 3)
+        End Select
         Gap_W = Val(txtGap_W.Text) / 10
         Gap_H = Val(txtGap_H.Text) / 10
         AppraiseNumber = Val(txtAppraiseNumber.Text)

@@ -148,6 +148,12 @@ Public Class FoldAndWindowBoxTests
                              f.txt_SizeRL.Text = "80" : f.txt_SizeDep.Text = "30"
                              Pick(f, 3, 6)
                              DrawBox(f)
+                             ' 咬口以印刷機的單位 (寸) 計: 咬口多 1 寸,紙長也多 1 寸。
+                             Dim w, h0, h1, lin, paper As Single
+                             f.計算A(1, 1, w, h0, lin, paper, False)
+                             f.txtGrip_Size.Text = CStr(Val(f.txtGrip_Size.Text) + 1)
+                             f.計算A(1, 1, w, h1, lin, paper, False)
+                             Assert.Equal(1, h1 - h0, 2)
                          End Sub)
     End Sub
 
