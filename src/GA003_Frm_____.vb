@@ -68,7 +68,7 @@ Public Class GA003_Frm_隔板襯底
                 MsgBox(My.Resources.裡面的深度)
                 Exit Sub
             End If
-            If (Val(Me.txt_SizeDep.Text) - Val(Me.TextBoxSL.Text)) / 10 < 1 Then
+            If (Val(Me.txt_SizeRL.Text) - Val(Me.TextBoxSW.Text)) / 10 < 1 Then
                 MsgBox(My.Resources.裡面的寬度)
                 Exit Sub
             End If
@@ -108,7 +108,7 @@ Public Class GA003_Frm_隔板襯底
     End Sub
 
     Sub 格板襯底()
-        ' Movey = A + Paper_Gap cancels the A added here, so the bottom edge Ay(1) sits at Y -
+        ' Movey = A - Paper_Gap cancels the A added here, so the bottom edge Ay(1) sits at Y +
         ' Paper_Gap. The outline rises singModel_Hd from there.
         Ax(1) = X - Movex + SH + sh1 + B : Ay(1) = Y - Movey + A
         Ax(2) = Ax(1) : Ay(2) = Ay(1) + A
@@ -349,8 +349,7 @@ Public Class GA003_Frm_隔板襯底
         Model_W = Model_W1
         Model_H = Model_H1
 
-        ' This is converted without Val, so text that isn't a number throws instead of becoming 0.
-        Paper_Gap = Me.txtPaper_Gap.Text / 10
+        Paper_Gap = Val(Me.txtPaper_Gap.Text) / 10
         Select Case bLabPrintUnit
             Case My.Resources.公分
                 ' Grip size is held in cm. For any other unit, Grip_Size keeps its previous value.
@@ -373,7 +372,7 @@ Public Class GA003_Frm_隔板襯底
 
         ' For example, 2 across by 3 down with 0.3 gaps gives a sheet 120.3 wide and 114.6 high.
         Wid_size = SingModel_Wd * Model_W + (Gap_W * (Model_W - 1))
-        Heig_size = (singModel_Hd * Model_H) + (Gap_W * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))
+        Heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))
         ' A sheet taller than wide is swapped so the sheet is always the wider way. TurnTo_Flage
         ' then makes 開始繪製 tile with turned copies.
         If Heig_size > Wid_size Then
@@ -387,8 +386,8 @@ Public Class GA003_Frm_隔板襯底
             TurnTo_Flage = False
         End If
 
-        Movex = Paper_Gap
-        Movey = A + Paper_Gap
+        Movex = -Paper_Gap
+        Movey = A - Paper_Gap
         ' The paper gap goes on both sides of the width but only on one edge of the height, which
         ' also gets the grip.
         Wid_size = Wid_size + (Paper_Gap * 2)
@@ -418,10 +417,9 @@ Public Class GA003_Frm_隔板襯底
             End Select
 
             '計算一張紙上面有幾個單元，再計算晒幾張 
-            Dim CTM As Double = Val(Format((AppraiseNumber / (Model_W * Model_H)), "#######.#"))
+            Dim CTM As Double = AppraiseNumber / (Model_W * Model_H)
             ' This rounds a fractional sheet count up. For example, 1000 pieces at 6 per sheet
-            ' gives 166.7, which becomes 167. Only the first decimal is checked, so a quotient
-            ' that formats to a whole number, such as 100.03, stays at 100.
+            ' gives 166.67, which becomes 167, and 100.03 becomes 101.
             If (CTM * 10) Mod 10 <> 0 Then
                 CTM = CTM - ((CTM * 10) Mod 10) / 10 + 1
             End If

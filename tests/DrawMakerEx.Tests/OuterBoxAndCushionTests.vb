@@ -20,6 +20,30 @@ Public Class OuterBoxAndCushionTests
         Return sheet
     End Function
 
+    ''' <summary>每一模都在頁面裡,左、右、下三邊留的都是紙邊留白 margin (公分)。</summary>
+    Friend Shared Sub KeepsTheMargins(ByVal page As CorelDRAW.Page, ByVal margin As Double)
+        Dim x0 = Double.MaxValue, y0 = Double.MaxValue, x1 = Double.MinValue, y1 = Double.MinValue
+        For Each g In Named(page.Layers(Res.尺寸台紙), "Dstr_BoxGroup")
+            Dim a, b, c, d As Double
+            g.GetBounds(a, b, c, d)
+            x0 = Math.Min(x0, a) : y0 = Math.Min(y0, b) : x1 = Math.Max(x1, c) : y1 = Math.Max(y1, d)
+        Next
+        Assert.Equal(margin, x0, 3)
+        Assert.Equal(margin, y0, 3)
+        Assert.Equal(margin, page.Document.Width - x1, 3)
+        Assert.InRange(y1, margin, page.Document.Height)
+    End Sub
+
+    ''' <summary>紙邊留白清空也照樣列出排版;模間左右 0、上下 30 mm,畫出清單上 modules 模的排版,留足紙邊。</summary>
+    Private Shared Sub GapsAndMarginsHold(ByVal f As DrawMakerFrmBas1, ByVal modules As Integer)
+        f.txtPaper_Gap.Text = ""
+        Assert.NotEmpty(f.ListBox1.Items)
+        f.txtPaper_Gap.Text = "10" : f.txtGap_W.Text = "0" : f.txtGap_H.Text = "30"
+        f.ListBox1.SelectedIndex = f.ListBox1.Items.Cast(Of String).ToList().FindIndex(Function(s) s.EndsWith(" " & modules & " " & Res.模))
+        f.ButtonNext.PerformClick()
+        KeepsTheMargins(LastPage(), 1)
+    End Sub
+
     Private Shared Function Member(ByVal group As CorelDRAW.Shape, ByVal name As String) As CorelDRAW.Shape
         Return group.Members.Single(Function(s) s.Name = name)
     End Function
@@ -36,11 +60,26 @@ Public Class OuterBoxAndCushionTests
             Dim creases = Member(g, "Dstr_Boxk_Line")
             Assert.Equal(10, creases.Curve.SubPaths.Count)
             Assert.Equal(MySettings.Default.KLine_K, creases.Outline.Color.K)
+            GapsAndMarginsHold(f, 2) ' 轉向的 1 × 2
         Finally
             MySettings.Default.KLine_M = 0 : MySettings.Default.KLine_K = 100
             f.Close()
         End Try
         Assert.True(MyProject.Forms.A000_IconMain.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub DividerLinerSaysSoWhenTheInnerWidthIsNotSmaller()
+        Dim f As GA003_Frm_隔板襯底 = OpenEntry(MyProject.Forms.A000_IconMain, "隔板襯底")
+        Try
+            f.TextBoxSW.Text = f.txt_SizeRL.Text
+            While f.TabControl1.SelectedIndex < f.TabControl1.TabCount - 1
+                f.ButtonNext.PerformClick()
+            End While
+            Assert.Equal({Res.裡面的寬度}, Messages(Sub() f.ButtonNext.PerformClick()))
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
