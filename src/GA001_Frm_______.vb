@@ -721,7 +721,7 @@ Public Class GA001_Frm_左右支架型一
         LeftRadianaaa(AX(39), AY(39), R_Angle, 0, 3, 1)
         LineGO1(AX, AY, 40, 45, 0)
         LeftRadianaaa(AX(45), AY(45), R_Angle, 0, 2, 1)
-        LineGO1(AX, AY, 46, 47, 1)
+        LineGO1(AX, AY, 46, 47, 0)
         LeftRadianaaa(AX(47), AY(47), R_Angle, 0, 3, 1)
         LineGO1(AX, AY, 48, 51, 0)
         LeftRadianaaa(AX(51), AY(51), R_Angle, 0, 2, 1)
@@ -896,9 +896,7 @@ Public Class GA001_Frm_左右支架型一
         '-----------------------------------------------------------------------
         Model_W = Model_W1
         Model_H = Model_H1
-        ' Unlike the Val reads, this relies on implicit conversion, so text that is not a number
-        ' throws instead of reading as 0.
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         Select Case bLabPrintUnit
             Case My.Resources.公分
                 ' Grip size is entered in the print unit, so it is converted to centimetres rather
@@ -941,10 +939,10 @@ Public Class GA001_Frm_左右支架型一
         ' 0.81 is shared.
         If Hsize1 > Hsize2 Then singModel_Hd = Hsize1 : UseCommon_distance = Hsize1 - Hsize2 Else singModel_Hd = Hsize2 : UseCommon_distance = Hsize2 - Hsize1
         '-------------------------------------------------------------------------------------------
-        Wid_Size = SingModel_Wd * Model_W + (Gap_H) * (Model_W - 1)      '別忘了間距，至少兩個模切片時要(模數-1)個間隔
-        ' Each row join overlaps by UseCommon_distance. Defaults, two rows and Gap_W = 0: 30.81 *
+        Wid_Size = SingModel_Wd * Model_W + (Gap_W) * (Model_W - 1)      '別忘了間距，至少兩個模切片時要(模數-1)個間隔
+        ' Each row join overlaps by UseCommon_distance. Defaults, two rows and Gap_H = 0: 30.81 *
         ' 2 - 0.81 = 60.81.
-        Heig_Size = singModel_Hd * Model_H + (Gap_W) * (Model_H - 1) - UseCommon_distance * (Model_H - 1)
+        Heig_Size = singModel_Hd * Model_H + (Gap_H) * (Model_H - 1) - UseCommon_distance * (Model_H - 1)
         ' Keeps the sheet's long side as width. TurnTo_Flage then makes 開始繪製 lay copies out with
         ' 拼版轉向 instead of 拼版.
         If Heig_Size > Wid_Size Then
@@ -986,10 +984,9 @@ Public Class GA001_Frm_左右支架型一
             End Select
             Dim NW As Double
 
-            ' Sheets needed are copies wanted over copies per sheet, cut to one decimal by Format
-            ' and raised to the next whole number when that decimal is not 0. For 1000 copies at 3
-            ' per sheet, 333.3 becomes 334.
-            NW = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets needed are copies wanted over copies per sheet, raised to the next whole
+            ' number when there is a fraction. For 1000 copies at 3 per sheet, 333.33 becomes 334.
+            NW = AppraiseNumber / (Model_W * Model_H)
             If NW * 10 Mod 10 <> 0 Then
                 NW = NW - (NW * 10 Mod 10) / 10 + 1
             End If

@@ -100,6 +100,8 @@ Public Class OuterBoxAndCushionTests
                                      Assert.Equal(0.5, Math.Abs(p.Segments(0).Y - p.StartY), 4)
                                  End Sub)
             Next
+            f.combPrintName.SelectedIndex = 2 : f.txt_SizeRL.Text = "200" '全開機,2 × 2 放得下
+            GapsAndMarginsHold(f, 4)
         Finally
             f.Close()
         End Try
