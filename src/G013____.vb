@@ -221,7 +221,7 @@ Public Class G013格板襯底frm
 
 
         Wid_size = SingModel_Wd * Model_W + (Gap_W * (Model_W - 1))   '紙板寬
-        Heig_size = singModel_Hd * Model_H + (Gap_W * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))   '紙板長
+        Heig_size = singModel_Hd * Model_H + (Gap_H * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))   '紙板長
 
         ' Keeps Wid_size as the longer side.
         If Heig_size > Wid_size Then
@@ -237,8 +237,8 @@ Public Class G013格板襯底frm
         End If
 
 
-        Movex = Paper_Gap '繪圖起始的X 座標
-        Movey = A + Paper_Gap
+        Movex = -Paper_Gap '繪圖起始的X 座標
+        Movey = A - Paper_Gap
 
         ' The edge gap is added on both sides of the width but only once on the height, and the
         ' grip is added to the height.
@@ -302,7 +302,7 @@ Public Class G013格板襯底frm
 
 
         Wid_size = SingModel_Wd * Model_W + (Gap_W * (Model_W - 1))   '紙板寬
-        Heig_size = singModel_Hd * Model_H + (Gap_W * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))   '紙板長
+        Heig_size = singModel_Hd * Model_H + (Gap_H * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))   '紙板長
 
         If Heig_size > Wid_size Then
             Dim A As Single
@@ -315,8 +315,8 @@ Public Class G013格板襯底frm
         End If
 
 
-        Movex = Paper_Gap '繪圖起始的X 座標
-        Movey = A + Paper_Gap
+        Movex = -Paper_Gap '繪圖起始的X 座標
+        Movey = A - Paper_Gap
 
         Wid_size = Wid_size + Paper_Gap * 2
         Heig_size = Heig_size + Paper_Gap
@@ -346,9 +346,9 @@ Public Class G013格板襯底frm
         End Select
 
 
-        ' Sheets needed, formatted to one decimal and then rounded up. For example, 1000 pieces on
-        ' 3 x 1 gives 333.3, then 334.
-        Dim a1 As Double = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+        ' Sheets needed, rounded up to whole sheets. For example, 1000 pieces on 3 x 1 gives
+        ' 333.33, then 334.
+        Dim a1 As Double = AppraiseNumber / (Model_W * Model_H)
 
         If a1 * 10 Mod 10 <> 0 Then
             a1 = a1 - ((a1 * 10) Mod 10) / 10 + 1

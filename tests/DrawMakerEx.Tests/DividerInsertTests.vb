@@ -71,6 +71,28 @@ Public Class DividerInsertTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 模間左右 0、上下 30 mm: 3 × 4 與轉向的 2 × 5 都在頁面裡留足紙邊,清單列的紙大就是畫出的頁面。
+    ''' </summary>
+    <Fact>
+    Public Sub RowGapCountsInTheListedSheetAndTheDrawing()
+        Dim frm As G013格板襯底frm = OpenEntry(MyProject.Forms.A000_IconMain, "格板襯底")
+        Try
+            frm.txtGap_W.Text = "0" : frm.txtGap_H.Text = "30"
+            frm.Button1.PerformClick() : frm.Button1.PerformClick()
+            For Each ab In {({3, 4}), ({2, 5})}
+                frm.labModel_W.Text = ab(0) : frm.labModel_H.Text = ab(1)
+                frm.Button1.PerformClick()
+                Dim page = LastPage()
+                OuterBoxAndCushionTests.KeepsTheMargins(page, Val(frm.txtPaper_Gap.Text) / 10)
+                Dim size = CSng(公分轉台寸(page.Document.Width, 3)) & " X " & CSng(公分轉台寸(page.Document.Height, 3))
+                Assert.Contains(size & Res.寸 & " " & ab(0) * ab(1) & " " & Res.模, frm.ListBox1.Items.Cast(Of String))
+            Next
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ShowsTheSheetInThePaperUnit()
         Dim w As New Label, h As New Label
