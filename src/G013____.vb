@@ -181,7 +181,7 @@ Public Class G013格板襯底frm
         SL = Val(Me.txt_SizeDep.Text) / 10  '最大的面寬度
         If SL - SL1 < 1 Then MsgBox(My.Resources.裡面的深度) : Exit Sub '較小面的寬度 可以支撐最大面的寬度 所以不能相等 
 
-        If (Val(txt_SizeDep.Text) - Val(TextBoxSL.Text)) / 10 < 1 Then MsgBox(My.Resources.裡面的寬度) : Exit Sub
+        If (Val(txt_SizeRL.Text) - Val(TextBoxSW.Text)) / 10 < 1 Then MsgBox(My.Resources.裡面的寬度) : Exit Sub
 
         Sw = Val(Me.txt_SizeRL.Text) / 10  '最大外面的 整體 寬度
 
@@ -263,13 +263,14 @@ Public Class G013格板襯底frm
 
         SH = Val(txt_SizeHieght.Text) / 10  '一樣的
         sh1 = Val(Me.TextBoxSR.Text) / 10  '比較小
-        If SH - sh1 < 1 Then MsgBox(My.Resources.裡面的高度) : Exit Function  '裡面的長度一樣  
+        ' 分析 tries all 225 layouts with the same sizes, so each warning shows only on the first, 1 x 1.
+        If SH - sh1 < 1 Then If Model_W * Model_H = 1 Then MsgBox(My.Resources.裡面的高度) : Exit Function Else Exit Function  '裡面的長度一樣  
 
         SL1 = Val(Me.TextBoxSL.Text) / 10  '較小面的寬度
         SL = Val(Me.txt_SizeDep.Text) / 10  '最大的面寬度
-        If SL - SL1 < 1 Then MsgBox(My.Resources.裡面的深度) : Exit Function '較小面的寬度 可以支撐最大面的寬度 所以不能相等 
+        If SL - SL1 < 1 Then If Model_W * Model_H = 1 Then MsgBox(My.Resources.裡面的深度) : Exit Function Else Exit Function '較小面的寬度 可以支撐最大面的寬度 所以不能相等 
 
-        If (Val(txt_SizeDep.Text) - Val(TextBoxSL.Text)) / 10 < 1 Then MsgBox(My.Resources.裡面的寬度) : Exit Function
+        If (Val(txt_SizeRL.Text) - Val(TextBoxSW.Text)) / 10 < 1 Then If Model_W * Model_H = 1 Then MsgBox(My.Resources.裡面的寬度) : Exit Function Else Exit Function
 
         Sw = Val(Me.txt_SizeRL.Text) / 10  '最大外面的 整體 寬度
 

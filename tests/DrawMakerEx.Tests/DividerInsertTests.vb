@@ -39,14 +39,15 @@ Public Class DividerInsertTests
         End Try
     End Sub
 
-    ''' <summary>內外高度差不到 10 mm: 每個試算都說裡面的高度,沒有排版可列。</summary>
-    <Fact>
-    Public Sub InnerHeightTooCloseSaysSoAndListsNothing()
+    ''' <summary>內外高度或左右差不到 10 mm: 改一次說一次,沒有排版可列。</summary>
+    <Theory>
+    <InlineData("TextBoxSR", "45", "裡面的高度")>
+    <InlineData("TextBoxSW", "95", "裡面的寬度")>
+    Public Sub InnerSizeTooCloseSaysSoOnceAndListsNothing(ByVal field As String, ByVal value As String, ByVal message As String)
         Dim frm As G013格板襯底frm = OpenEntry(MyProject.Forms.A000_IconMain, "格板襯底")
         Try
-            Dim said = Messages(Sub() frm.TextBoxSR.Text = "45")
-            Assert.NotEmpty(said)
-            Assert.All(said, Sub(m) Assert.Equal(Res.裡面的高度, m))
+            Dim said = Messages(Sub() frm.Controls.Find(field, True).Single().Text = value)
+            Assert.Equal({Res.ResourceManager.GetString(message, Res.Culture)}, said)
             Assert.Contains(Res.無符合印刷機可印尺寸, frm.ListBox1.Items.Cast(Of String))
         Finally
             frm.Close()
