@@ -142,7 +142,7 @@ Public Class BA024_Frm_外箱A1斜邊
         ElseIf RadioButtonA3.Checked = True Then
             PaperDep = 0.8
         Else
-            PaperDep = Val(Tex_PaperDepthA.Text / 10)
+            PaperDep = Val(Tex_PaperDepthA.Text) / 10
         End If
 
         InsertSize = 取得糊邊尺寸(SH)
