@@ -220,9 +220,7 @@ Public Class BA026_開放盒
         MoveX = SH1 + (SH + B_Size * 2) + 1
 
 
-        ' CDbl throws on empty or non-numeric text, where Val would give 0. Nothing here catches
-        ' that.
-        Paper_Gap = CDbl(txtPaper_Gap.Text) / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
         單位 = bLabPrintUnit
 

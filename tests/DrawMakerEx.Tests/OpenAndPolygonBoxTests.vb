@@ -130,9 +130,11 @@ Public Class OpenAndPolygonBoxTests
                     FlapsStandOnTheirCreases(g, 2, 0, 5, 2)
                     Assert.Equal({0.2, 6.25}, Size(Member(g, "Dstr_BoxInsertHole1")))
                     Assert.Equal({0.2, 6.25}, Size(Member(g, "Dstr_BoxInsertHole2")))
-                    ' 紙邊留白清空時 計算A 的 CDbl 丟出例外;填回去後照樣列出排版。
+                    ' 紙邊留白清空時當 0 算,照樣列出排版;填回去後列的與原先相同。
                     Dim listed = f.ListBox1.Items.Cast(Of Object)().ToList()
-                    Assert.ThrowsAny(Of Exception)(Sub() f.txtPaper_Gap.Text = "")
+                    f.txtPaper_Gap.Text = ""
+                    Assert.NotEmpty(f.ListBox1.Items)
+                    Assert.NotEqual(listed, f.ListBox1.Items.Cast(Of Object)())
                     f.txtPaper_Gap.Text = "10"
                     Assert.Equal(listed, f.ListBox1.Items.Cast(Of Object)())
                 Case "畚箕盒I", "畚箕盒II" ' 兩個耳朵立在自己的折線上往外伸
