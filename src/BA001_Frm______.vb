@@ -1163,7 +1163,7 @@ Public Class BA002_Frm_插底糊底盒
                 Next
                 yyy = yyy + SingModel_Wd + Gap_W
             Next
-            Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup2").Delete()
+            If Model_H > 1 Then Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup2").Delete()
         End If
     End Sub
 #End Region

@@ -144,6 +144,18 @@ Public Class TuckEndBoxTests
         End Try
     End Sub
 
+    ''' <summary>上蓋插底盒 50 / 30 / 300 只排一模時轉向畫,沒有第二列的稿要刪,不跳錯誤訊息。</summary>
+    <Fact>
+    Public Sub TallTuckBottomBoxDrawsTurnedAlone()
+        Dim f = Open("上蓋插底盒")
+        Try
+            f.txt_SizeRL.Text = "50" : f.txt_SizeDep.Text = "30" : f.txt_SizeHieght.Text = "300"
+            Assert.Empty(Messages(Sub() Drawn(f, 1)))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ''' <summary>糊邊: 三段直線的那條子路徑。</summary>
     Private Shared Function Flap(ByVal g As Shape) As SubPath
         Return Paths(g).Single(Function(p) Segs(p).SequenceEqual({3, 0}))
