@@ -919,7 +919,7 @@ Public Class BA002_Frm_插底糊底盒
         YSiZe = 0
         For ICount = 1 To Val(labModel_W.Text) - 1
             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate '粘貼圖形
-            S1.Move(InOutW1 * ICount + Gap_W, YSiZe * IW)
+            S1.Move(InOutW1 * ICount + Gap_W * ICount, YSiZe * IW)
             S1.OrderToFront()
             S1.Name = "Dstr_BoxTM_Line_W" & ICount
         Next

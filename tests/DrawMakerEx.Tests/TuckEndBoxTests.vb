@@ -13,14 +13,14 @@ Public Class TuckEndBoxTests
     End Function
 
     ''' <summary>
-    ''' 按「下一步」到最後一頁再按「繪製稿件」(給了 down 時改排 1 × down 模),檢查每個群組的刀線與折線色、
-    ''' 兩模的刀線不互相穿過,傳回尺寸台紙上的群組,原稿在前。
+    ''' 按「下一步」到最後一頁再按「繪製稿件」(給了 down 時改排 across × down 模),檢查每個群組都在紙內、
+    ''' 刀線與折線色、兩模的刀線不互相穿過,傳回尺寸台紙上的群組,原稿在前。
     ''' </summary>
-    Private Shared Function Drawn(ByVal f As DrawMakerFrmBas1, Optional ByVal down As Integer = 0) As List(Of Shape)
+    Private Shared Function Drawn(ByVal f As DrawMakerFrmBas1, Optional ByVal down As Integer = 0, Optional ByVal across As Integer = 1) As List(Of Shape)
         While f.TabControl1.SelectedIndex < f.TabControl1.TabCount - 1
             f.ButtonNext.PerformClick()
         End While
-        If down > 0 Then f.labModel_W.Text = "1" : f.labModel_H.Text = down
+        If down > 0 Then f.labModel_W.Text = across : f.labModel_H.Text = down
         Dim s = MySettings.Default
         s.KLine_M = 100 : s.KLine_K = 0
         Try
@@ -31,6 +31,8 @@ Public Class TuckEndBoxTests
         Dim groups = LastPage().Layers("尺寸台紙").ShapeList.Where(Function(g) g.Kind = "group").ToList()
         Assert.Equal(Val(f.labModel_W.Text) * Val(f.labModel_H.Text), groups.Count)
         For Each g In groups
+            Dim b = Bounds(g)
+            Assert.True(b(0) >= 0 And b(1) >= 0 And b(2) <= Math.Round(LastPage().SizeWidth, 3) And b(3) <= Math.Round(LastPage().SizeHeight, 3), g.Name & " 出了紙")
             ' 雙蓋盒換邊那幾列的刀線、折線叫 Dstr_Box2TM_Line、Dstr_Box2k_Line。
             Dim cut = g.Members.Single(Function(m) m.Name.EndsWith("TM_Line")).Outline.Color
             Dim crease = g.Members.Single(Function(m) m.Name.EndsWith("k_Line")).Outline.Color
@@ -42,6 +44,13 @@ Public Class TuckEndBoxTests
             Next
         Next
         Return groups.OrderBy(Function(g) g.Name <> "Dstr_BoxGroup").ToList()
+    End Function
+
+    ''' <summary>外框 x0、y0、x1、y1,取到千分位。</summary>
+    Private Shared Function Bounds(ByVal g As Shape) As Double()
+        Dim x0, y0, x1, y1 As Double
+        g.GetBounds(x0, y0, x1, y1)
+        Return R(x0, y0, x1, y1)
     End Function
 
     ''' <summary>兩模的刀線有沒有互相穿過 (段都當直線;端點相接、疊在一起的邊不算)。</summary>
@@ -139,6 +148,28 @@ Public Class TuckEndBoxTests
         Try
             f.txt_SizeRL.Text = "160" : f.txt_SizeDep.Text = "60" : f.txt_SizeHieght.Text = "120" : f.txtAppraiseNumber.Text = "4000"
             Assert.Equal(4, Drawn(f).Count)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' 模間留白左右 5、上下 15 (mm) 時排 across × down 模: 每模都在紙內、刀線不互相穿過 (Drawn 查),紙寬兩邊
+    ''' 留的一樣,第一列各模間距一樣。
+    ''' </summary>
+    <Theory>
+    <InlineData("上蓋插底盒", 3, 2)>
+    Public Sub CopiesKeepTheGapsInsideTheSheet(ByVal title As String, ByVal across As Integer, ByVal down As Integer)
+        Dim f = Open(title)
+        Try
+            f.txtGap_W.Text = "5" : f.txtGap_H.Text = "15"
+            Dim groups = Drawn(f, down, across)
+            Assert.Equal(groups.Min(Function(g) Bounds(g)(0)), LastPage().SizeWidth - groups.Max(Function(g) Bounds(g)(2)), 3)
+            If across > 1 Then
+                Dim xs = groups.Where(Function(g) Bounds(g)(1) = Bounds(groups(0))(1)).Select(Function(g) Bounds(g)(0)).OrderBy(Function(x) x).ToList()
+                Assert.Equal(across, xs.Count)
+                Assert.Single(xs.Zip(xs.Skip(1), Function(a, b) Math.Round(b - a, 3)).Distinct())
+            End If
         Finally
             f.Close()
         End Try
