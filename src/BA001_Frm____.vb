@@ -292,7 +292,7 @@ Public Class BA001_Frm_雙蓋盒
         Wid_Size = singModel_Wd * Model_W + Gap_W * (Model_W - 1) + UseCommon_distanceX
         ' Stacked rows overlap by UseCommon_distance, so it is subtracted once for each of the
         ' Model_H - 1 seams between rows.
-        Heig_size = singModel_Hd * Model_H + Gap_W * (Model_H - 1) - UseCommon_distance * (Model_H - 1)
+        Heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - UseCommon_distance * (Model_H - 1)
 
         ' A block taller than it is wide is swapped so its long side runs along the sheet width.
         ' TurnTo_Flage then sends drawing to 拼版轉向, which turns each copy 90 degrees.

@@ -158,6 +158,7 @@ Public Class TuckEndBoxTests
     ''' 留的一樣,第一列各模間距一樣。
     ''' </summary>
     <Theory>
+    <InlineData("雙蓋盒1", 1, 3)>
     <InlineData("上蓋插底盒", 3, 2)>
     Public Sub CopiesKeepTheGapsInsideTheSheet(ByVal title As String, ByVal across As Integer, ByVal down As Integer)
         Dim f = Open(title)
