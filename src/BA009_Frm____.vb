@@ -594,13 +594,13 @@ Public Class BA009_Frm_斜蓋盒
         SingModel_Wd = (SL + SW) * 2 + (InsertSize)
         singModel_Hd = Ksa + (SH - SW / 2) + Sb + SW / 2 + InsertSize
 
-        Wid_Size = (SingModel_Wd) * (Model_W) + (Gap_H) * (Model_W - 1)
+        Wid_Size = (SingModel_Wd) * (Model_W) + (Gap_W) * (Model_W - 1)
         If Model_H Mod 2 = 0 Then
             ' Each pair of rows nests one flipped copy into the other and saves
             ' UseCommon_distance2. With 3 rows, one overlap is subtracted.
-            Heig_Size = singModel_Hd * (Model_H) + Gap_W * (Model_H - 1) - UseCommon_distance2 * ((Model_H - Model_H Mod 2) / 2)
+            Heig_Size = singModel_Hd * (Model_H) + Gap_H * (Model_H - 1) - UseCommon_distance2 * ((Model_H - Model_H Mod 2) / 2)
         Else
-            Heig_Size = singModel_Hd * (Model_H) + Gap_W * (Model_H - 1) - UseCommon_distance2 * ((Model_H - Model_H Mod 2) / 2)
+            Heig_Size = singModel_Hd * (Model_H) + Gap_H * (Model_H - 1) - UseCommon_distance2 * ((Model_H - Model_H Mod 2) / 2)
         End If
         ' A sheet taller than it is wide is swapped to landscape. TurnTo_Flage makes 開始繪製 use the
         ' rotated tiling.

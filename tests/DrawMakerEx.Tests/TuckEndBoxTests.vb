@@ -160,6 +160,7 @@ Public Class TuckEndBoxTests
     <Theory>
     <InlineData("雙蓋盒1", 1, 3)>
     <InlineData("上蓋插底盒", 3, 2)>
+    <InlineData("斜蓋盒插底型", 3, 2)>
     Public Sub CopiesKeepTheGapsInsideTheSheet(ByVal title As String, ByVal across As Integer, ByVal down As Integer)
         Dim f = Open(title)
         Try
