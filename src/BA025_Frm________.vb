@@ -232,7 +232,7 @@ Public Class BA025_Frm_插底糊底展示盒
         Dim TonionModel_W As Int16
         ' The number of complete groups of three rows. Seven rows give 2.
         TonionModel_W = (Model_H - Model_H Mod 3) / 3
-        Heig_size = singModel_Hd * Model_H + Gap_W * (Model_H - 1) - uuu - UserCommon_Distance3 * TonionModel_W '長
+        Heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - uuu '長
         Dim sss As Single ''轉向
         ' The longer side always becomes the sheet width. TurnTo_Flage then makes 開始繪製 use 拼版轉向
         ' instead of 拼版.

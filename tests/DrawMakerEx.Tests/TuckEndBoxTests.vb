@@ -161,6 +161,7 @@ Public Class TuckEndBoxTests
     <InlineData("雙蓋盒1", 1, 3)>
     <InlineData("上蓋插底盒", 3, 2)>
     <InlineData("斜蓋盒插底型", 3, 2)>
+    <InlineData("展示盒插底型", 3, 3)>
     Public Sub CopiesKeepTheGapsInsideTheSheet(ByVal title As String, ByVal across As Integer, ByVal down As Integer)
         Dim f = Open(title)
         Try
