@@ -205,7 +205,7 @@ Public Class BA025_Frm_插底糊底展示盒
         UseCommon_distance = (SL + InsertSize) - EarSize
         Dim UseCommon_Distance2 As Single
         Dim UseCommon_Distance1 As Single
-        ' This local is not the field UserCommon_Distance3. Only the field is read by 拼版轉向.
+        ' This local is not the field UserCommon_Distance3.
         Dim UseCommon_Distance3 As Single
         UseCommon_Distance2 = Int(SW / 3 * 100) / 100 * 2
         UseCommon_Distance1 = Int(SH / 4 * 100) / 100
@@ -405,11 +405,10 @@ Public Class BA025_Frm_插底糊底展示盒
             If M = 1 Then
                 MoveY1 = 0
             ElseIf M Mod 2 = 0 Then
-                ' Rows now run along X. Even rows overlap by UseCommon_distance, and later odd
-                ' rows by UserCommon_Distance3.
+                ' Rows now run along X. Even rows overlap by UseCommon_distance, as in 拼版.
                 MoveY1 = MoveY1 + singModel_Hd + Gap_H - UseCommon_distance  '橫放 '如果是插底(有勾插) 否則加長  '塑膠盒， 長邊: 所有有插底部份都 -UserCommon_Distance
             Else
-                MoveY1 = MoveY1 + singModel_Hd + Gap_H - UserCommon_Distance3 '橫放 '如果是插底(有勾插) 否則加長  '塑膠盒， 長邊: 所有有插底部份都 -UserCommon_Distance
+                MoveY1 = MoveY1 + singModel_Hd + Gap_H '橫放
             End If
             If M = 1 Then
                 Movex1 = 0

@@ -155,13 +155,14 @@ Public Class TuckEndBoxTests
 
     ''' <summary>
     ''' 模間留白左右 5、上下 15 (mm) 時排 across × down 模: 每模都在紙內、刀線不互相穿過 (Drawn 查),紙寬兩邊
-    ''' 留的一樣,第一列各模間距一樣。
+    ''' 留的一樣,第一列各模間距一樣。展示盒轉向排三列時,第三列只隔留白,底片不伸進第二列。
     ''' </summary>
     <Theory>
     <InlineData("雙蓋盒1", 1, 3)>
     <InlineData("上蓋插底盒", 3, 2)>
     <InlineData("斜蓋盒插底型", 3, 2)>
     <InlineData("展示盒插底型", 3, 3)>
+    <InlineData("展示盒糊底型", 1, 3)>
     Public Sub CopiesKeepTheGapsInsideTheSheet(ByVal title As String, ByVal across As Integer, ByVal down As Integer)
         Dim f = Open(title)
         Try
