@@ -341,10 +341,10 @@ Public Class BA001_Frm_雙蓋盒
 
 
             Dim SH1 As Double
-            ' Model_W * Model_H copies fit on one sheet. The quotient is formatted to one decimal,
-            ' and any nonzero tenths digit is rounded up to a whole sheet. Example: 1000 boxes at
-            ' 3 per sheet gives 333.3, which becomes 334 sheets.
-            SH1 = Val(Format(CDbl(AppraiseNumber) / CDbl(Model_W * Model_H), "#######.#"))
+            ' Model_W * Model_H copies fit on one sheet. Any fraction of the quotient is rounded up
+            ' to a whole sheet. Example: 1000 boxes at 3 per sheet gives 333.33, which becomes 334
+            ' sheets.
+            SH1 = CDbl(AppraiseNumber) / CDbl(Model_W * Model_H)
             If SH1 * 10.0# Mod 10.0# <> 0.0# Then
                 SH1 = SH1 - (SH1 * 10.0# Mod 10.0#) / 10.0# + 1.0#
             End If

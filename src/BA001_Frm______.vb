@@ -362,13 +362,10 @@ Public Class BA002_Frm_插底糊底盒
             End Select
 
             Dim tpp As Double
-            ' Sheets needed is boxes ordered divided by boxes per sheet. It is rounded to one
-            ' decimal, then pushed up to the next whole sheet if any tenth remains. E.g. 1000 / (2
-            ' × 3) = 166.67 → 166.7 → about 167. A quotient like 166.04 rounds to 166.0 and is not
-            ' pushed up. Model_W and Model_H must be at least 1. Format writes the current
-            ' culture's decimal separator and Val reads only '.', so this rounding relies on a '.'
-            ' culture.
-            tpp = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets needed is boxes ordered divided by boxes per sheet, pushed up to the next whole
+            ' sheet if any fraction remains. E.g. 1000 / (2 × 3) = 166.67 → 167, and 166.04 → 167
+            ' too. Model_W and Model_H must be at least 1.
+            tpp = AppraiseNumber / (Model_W * Model_H)
             If tpp * 10 Mod 10 <> 0 Then tpp = tpp - (tpp * 10 Mod 10) / 10 + 1
             ' Counts go in reams of 500: LabPaper gets the leftover sheets and labLin the whole
             ' reams. E.g. 1167 sheets → 167 sheets and 2 reams; below 500 the ream count is 0.

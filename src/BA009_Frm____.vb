@@ -643,9 +643,9 @@ Public Class BA009_Frm_斜蓋盒
                     pmh = 公分轉台寸(Heig_Size, 3)
             End Select
             Dim PaData As Double
-            ' Sheets per order is the quantity ÷ (columns × rows), rounded to one decimal. Any
-            ' fraction then rounds up to a whole sheet. For 1000 ÷ 6: 166.7 becomes 167.
-            PaData = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets per order is the quantity ÷ (columns × rows). Any fraction rounds up to a
+            ' whole sheet. For 1000 ÷ 6: 166.67 becomes 167.
+            PaData = AppraiseNumber / (Model_W * Model_H)
 
             If ((PaData * 10) Mod 10) <> 0 Then PaData = PaData - ((PaData * 10) Mod 10) / 10 + 1
             ' The count is split into whole 500-sheet lots and the remainder. For 1234: labLin = 2

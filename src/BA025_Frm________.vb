@@ -275,10 +275,9 @@ Public Class BA025_Frm_插底糊底展示盒
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
             Dim AA As Double
-            ' Sheets = order quantity / boxes per sheet, kept to one decimal, then raised to the
-            ' next whole sheet when a tenth remains. 1000 boxes at 6 per sheet go 166.67 → 166.7 →
-            ' 167. A remainder below 0.05 sheet is lost in the format, so 100.01 stays 100.
-            AA = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets = order quantity / boxes per sheet, raised to the next whole sheet when a
+            ' fraction remains. 1000 boxes at 6 per sheet go 166.67 → 167, and 100.01 → 101.
+            AA = AppraiseNumber / (Model_W * Model_H)
             If AA * 10 Mod 10 <> 0 Then
                 AA = AA - (AA * 10 Mod 10) / 10 + 1
             End If

@@ -191,6 +191,23 @@ Public Class TuckEndBoxTests
         End Try
     End Sub
 
+    ''' <summary>2001 個、每張 5 × 8 = 40 模: 50.025 張的零頭也要一張,共 51 張。</summary>
+    <Theory>
+    <InlineData("雙蓋盒1")>
+    <InlineData("上蓋插底盒")>
+    <InlineData("斜蓋盒插底型")>
+    <InlineData("展示盒插底型")>
+    Public Sub SheetsRoundUpAnyFraction(ByVal title As String)
+        Dim f = Open(title)
+        Try
+            f.txtAppraiseNumber.Text = "2001"
+            Assert.Equal(40, f.計算A(5, 8, 0, 0, 0, 0, False))
+            Assert.Equal({"0", "51"}, {f.labLin.Text, f.LabPaper.Text})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     ''' <summary>糊邊: 三段直線的那條子路徑。</summary>
     Private Shared Function Flap(ByVal g As Shape) As SubPath
         Return Paths(g).Single(Function(p) Segs(p).SequenceEqual({3, 0}))
