@@ -246,7 +246,7 @@ Public Class BA001_Frm_雙蓋盒
         End If
         '上蓋零件
         If TongBuckChkBox.Checked Then
-            TonMoveSize = TxtTonWd.Text / 10.0#
+            TonMoveSize = Val(TxtTonWd.Text) / 10.0#
         Else
             TonMoveSize = 0
         End If

@@ -297,6 +297,9 @@ Public Class TuckEndBoxTests
             Dim left = Flap(g)
             Assert.Equal(R(-2, -0.5), R(left.Segments(0).X - left.StartX, left.Segments(0).Y - left.StartY))
             Assert.Equal(Paths(g).Min(Function(p) Xs(p).Min()), left.Segments(0).X, 3)
+            ' 舌高欄清空也照樣列出排版。
+            f.TxtTonWd.Text = ""
+            Assert.NotEqual(Res.無符合印刷機可印尺寸, f.ListBox1.Items(0))
         Finally
             f.Close()
         End Try
