@@ -162,9 +162,7 @@ Public Class BA002_Frm_插底糊底盒
         ' to the even number (2.5 → 2).
         Model_W = Model_W1
         Model_H = Model_H1
-        ' Unlike the Val calls, this converts the text directly, so non-numeric text throws rather
-        ' than reading as 0.
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         ' The grip is entered in the print unit, not mm, and turned into cm. With any other unit
         ' Grip_Size keeps its previous value.
         Select Case Me.bLabPrintUnit

@@ -487,7 +487,7 @@ Public Class BA009_Frm_斜蓋盒
         SL = Val(txt_SizeRL.Text) / 10
         SW = Val(txt_SizeDep.Text) / 10
         SH = Val(txt_SizeHieght.Text) / 10
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
         Select Case bLabPrintUnit
             ' Grip_Size is entered in the chosen print unit and converted to cm here. The gap
             ' fields are always in mm.
