@@ -181,8 +181,8 @@ Public Class BA025_Frm_插底糊底展示盒
         End If
         ' Caps the ear 0.2 under half of SL. With SH 7.5 and SL 8, 4.125 becomes 3.8.
         If EarSize >= (SL / 2) Then EarSize = SL / 2 - 0.2
-        MoveX = SH + (SL / 3 * 2) + Paper_Gap : Movey = -Paper_Gap
         Paper_Gap = Val(Me.txtPaper_Gap.Text) / 10
+        MoveX = SH + (SL / 3 * 2) + Paper_Gap : Movey = -Paper_Gap
         ' The grip is entered in the print unit and converted to cm. A unit that matches no case
         ' leaves Grip_Size at its previous value.
         Select Case Me.bLabPrintUnit
