@@ -142,6 +142,7 @@ Public Class BA025_Frm_插底糊底展示盒
         SW = Val(txt_SizeRL.Text) / 10
         SL = Val(txt_SizeDep.Text) / 10
         SH = Val(txt_SizeHieght.Text) / 10
+        SD = Val(txt_SizeDep.Text) / 10
 
         If Me.TongBuckChkBox.Checked Then
             TonWd = Val(TxtTonHd.Text) / 10
