@@ -373,7 +373,7 @@ Public Class BA001_Frm_雙蓋盒
         Try
             '顯示等待滑鼠
             Cursor = System.Windows.Forms.Cursors.WaitCursor
-            If Not OpenCorelDraw() Then Exit Sub
+            If Not OpenCorelDraw() Then Cursor = System.Windows.Forms.Cursors.Default : Exit Sub
 
             Me.WindowState = FormWindowState.Minimized
 
