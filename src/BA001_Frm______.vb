@@ -1139,7 +1139,7 @@ Public Class BA002_Frm_插底糊底盒
                             If IH = 1 Then
                                 xxx = 0
                             Else
-                                If ChkMale_Female.Checked = True Then
+                                If RadioStyls1.Checked = True And ChkMale_Female.Checked = True Then
                                     xxx = xxx + singModel_Hd + Gap_H - Male_Famale
                                 Else
                                     xxx = xxx + singModel_Hd + Gap_H
