@@ -991,9 +991,9 @@ Public Class BA002_Frm_插底糊底盒
                 For IW = 1 To Model_W
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                     If Not IH Mod 2 = 0 Then    '為單數時全降
-                        ' This rotates the template shape itself, not the copy S1 taken on the
-                        ' line above. The template therefore flips on every odd-row pass, and each
-                        ' later Duplicate starts from whatever orientation it was left in.
+                        ' Shapes("Dstr_BoxGroup") finds the newest shape of that name, the copy S1
+                        ' taken on the line above (renamed only after its move), so this turns the
+                        ' copy and the template keeps its orientation.
                         Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Rotate(180.0) '內盒粘貼圖形
                         If PastLeft_Check.Checked = True Then
                             JW = mod_DrawStar1.SL - YSiZe - Gap_W * (IW - 1)
