@@ -125,11 +125,11 @@ Public Class BA037_三角盒開放式
         '********************
         Aa = 0.8
         InsertSize = 取得糊邊尺寸(SW)
-        ' Math.Sin works in radians, so this factor is sin(45 rad) ≈ 0.851; with a 60 mm depth (SD
-        ' 6) Hd ≈ 5.11 cm.
-        Hd = (SD * Math.Sin(45))
+        ' Math.Sin works in radians, so 45° is Math.PI / 4 and the factor is ≈ 0.707: the two Hd
+        ' sides meet square under the SD-deep lid. With a 60 mm depth (SD 6) Hd ≈ 4.24 cm.
+        Hd = (SD * Math.Sin(Math.PI / 4))
         R = InsertSize * 0.2
-        H2 = (Math.Sin(45)) * R
+        H2 = (Math.Sin(Math.PI / 4)) * R
         '************************
 
         HalfW = SW / 2
@@ -156,9 +156,9 @@ Public Class BA037_三角盒開放式
         TonW = SW / 8 '套蓋分佈面寬
         TonH = TonW * 0.25
 
-        H1 = InsertSize * (Math.Sin(45))
+        H1 = InsertSize * (Math.Sin(Math.PI / 4))
 
-        Paper_Gap = CDbl(txtPaper_Gap.Text) / 10 '模型與模型紙張的距離
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10 '模型與模型紙張的距離
         Select Case bLabPrintUnit
             Case My.Resources.公分 '公分
                 ' Gripper is entered in the print unit and always held in centimetres here.
@@ -181,8 +181,8 @@ Public Class BA037_三角盒開放式
         Mm2 = SD * 0.3
 
 
-        ' Body plus a side panel and a quarter-Hd ear margin each side, e.g. SW 20, Hd 5.11: 20 +
-        ' 10.21 + 2.55 ≈ 32.77 cm.
+        ' Body plus a side panel and a quarter-Hd ear margin each side, e.g. SW 20, Hd 4.24: 20 +
+        ' 8.49 + 2.12 ≈ 30.61 cm.
         SingModel_Wd = SW + (Hd * 2) + ((Hd / 4) * 2)
         singModel_Hd = Hd + Hd + SD + InsertSize + TonH
         ' Origin of the body panel: leaves room below for the Hd panel and the insert flap, and
@@ -388,9 +388,9 @@ Public Class BA037_三角盒開放式
     Public Sub 左右耳朵(ByVal x As Single, ByVal y As Single, ByVal hd As Single, ByVal RL As Integer)
         Dim AX = New Single(15) {}, AY = New Single(15) {}
         Dim R1, R2, R As Single
-        R1 = InsertSize * (Math.Sin(45))
+        R1 = InsertSize * (Math.Sin(Math.PI / 4))
         R = InsertSize * 0.2
-        R2 = (Math.Sin(45)) * R
+        R2 = (Math.Sin(Math.PI / 4)) * R
         AX(0) = x
         AY(0) = y
         ' RL 0 draws the left ear mirrored to the left of x; any other value draws the right ear.

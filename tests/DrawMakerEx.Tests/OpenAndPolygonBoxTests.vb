@@ -153,6 +153,9 @@ Public Class OpenAndPolygonBoxTests
                     Assert.Equal(2, Curves(hole.Curve.SubPaths.Single()))
                     Assert.Equal(Ink(cut), Ink(hole))
                     Assert.Equal({0.25, 2.5}, Size(hole))
+                    ' 底板兩旁斜摺的折線長同蓋深 60: 兩個 Hd 面 (深 × sin 45°) 在蓋下直角相接。
+                    Dim gusset = Member(g, "Dstr_Boxk_Line").Curve.SubPaths.First(Function(p) Extent(p)(0) > 0 AndAlso Extent(p)(0) = Extent(p)(1))
+                    Assert.Equal(6.0, Math.Round(Dist(Pt(gusset, 0), Pt(gusset, 1)), 3))
                 Case "立方盒" ' 六面與八個耳一圈
                     Assert.Equal(24, paths.Single().Segments.Count)
                 Case "錐形盒" ' 兩側片各兩個圓角
