@@ -61,6 +61,7 @@ Partial Public Class BA038_多邊酒盒
         ' Inputs are in mm. Dividing by 10 gives cm, which is the unit used by every size below.
         SW = Val(txt_SizeRL.Text) / 10
         SH = Val(txt_SizeDep.Text) / 10
+        SD = Val(txt_SizeDep.Text) / 10
         SH2 = SH / 2
         SW2 = SW / 2
         Ply = 0.1
@@ -68,8 +69,6 @@ Partial Public Class BA038_多邊酒盒
         ReDim TMP(10)
         ReDim TMPW(10)
         SH1 = 0.8
-        EarSize = SW / 2 - B_Size
-        If EarSize > SW - B_Size Then EarSize = SW - B_Size
 
         If RadioButton1.Checked = True Then
             A_Size = 0
@@ -84,9 +83,11 @@ Partial Public Class BA038_多邊酒盒
             A_Size = Val(TxtUserDefPaperDep.Text) / 10
             B_Size = Val(TxtUserDefPaperDep.Text) / 10
         End If
+        EarSize = SW / 2 - B_Size
+        If EarSize > SW - B_Size Then EarSize = SW - B_Size
 
         InsertSize = 取得糊邊尺寸(SW)
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
 
         ' If the unit matches none of these cases, Grip_Size keeps its previous value.
@@ -120,7 +121,7 @@ Partial Public Class BA038_多邊酒盒
         ' Neighbouring columns share one SW panel, so each extra column adds SingModel_Wd + Gap_W
         ' - SW. With SW = 5, two columns and no gap, that is 30 * 2 - 5 = 55 cm.
         Wid_Size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1) - SW * (Model_W - 1)
-        Heig_size = singModel_Hd * Model_H + Gap_W * (Model_H - 1) - UseCommon_distance * (Model_H - 1)
+        Heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - UseCommon_distance * (Model_H - 1)
 
         ' The layout is kept wider than tall. When it is swapped, TurnTo_Flage sends drawing
         ' through 拼版轉向 instead of 拼版.
