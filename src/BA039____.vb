@@ -68,9 +68,11 @@ Public Class BA039_立方盒
         ' do nothing.
         If InitFlage = False Then Exit Function
 
-        ' The side is entered in mm and used in cm. 60 gives SW = 6 and SW2 = 3.
+        ' The side is entered in mm and used in cm. 60 gives SW = 6 and SW2 = 3. A cube is as deep
+        ' and as high as its side, so the size label shows SD and SH from SW.
         SW = Val(Me.txt_SizeRL.Text) / 10
         SW2 = SW / 2
+        SD = SW : SH = SW
 
 
         Ply = 0.1
@@ -79,7 +81,7 @@ Public Class BA039_立方盒
             TextBoxSL.Text = Val(Me.txt_SizeHieght.Text) - Val(Me.txt_SizeRL.Text) * 0.2
             TextBoxSR.Text = Val(TextBoxSW.Text) / 8
         End If
-        Paper_Gap = txtPaper_Gap.Text / 10
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
 
         '單位轉換================================================
@@ -144,7 +146,7 @@ Public Class BA039_立方盒
         Wid_Size = (SingModel_Wd) * Model_W + Gap_W * (Model_W - 1) - SW * (Model_W - 1)
         ' Rows overlap by UseCommon_distance (SW2), and one SW2 is added back for the raised even
         ' columns. For SW = 6, Model_H = 2 and a zero gap: 33 * 2 + 0 - 3 + 3 = 66.
-        Heig_size = (singModel_Hd) * Model_H + Gap_W * (Model_H - 1) - UseCommon_distance * (Model_H - 1) + SW2
+        Heig_size = (singModel_Hd) * Model_H + Gap_H * (Model_H - 1) - UseCommon_distance * (Model_H - 1) + SW2
 
 
         ' The longer side becomes the sheet width. TurnTo_Flage then makes 開始繪製 use 拼版轉向, which
@@ -362,34 +364,42 @@ Public Class BA039_立方盒
         ' under 1.25 (a side below 25 mm) the circle lies past the tab base.
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(1), Ay(1) - 1.25, 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(4), Ay(4) - 1.25, 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(7), Ay(7) + 1.25, 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(22), Ay(22) + 1.25, 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(10) - 1.25, Ay(10), 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(13) - 1.25, Ay(13), 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(16) + 1.25, Ay(16), 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         SX = Draw.ActiveLayer.CreateEllipse2(Ax(19) + 1.25, Ay(19), 0.25, 0.25, 90, 90, False)
         SetOutLineColor(0, SX)
+        SX.Name = "Dstr_BoxHole"
 
         K線()
 
-        ' Both curves are found by name and grouped as "Dstr_BoxGroup". 拼版 and 拼版轉向 duplicate that
-        ' name, so these three names must stay in step.
-        Draw.ActiveDocument.CreateSelection(Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_BoxTM_Line"), Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_Boxk_Line"))
+        ' Both curves and the circles are found by name and grouped as "Dstr_BoxGroup". 拼版 and
+        ' 拼版轉向 duplicate that name, so these names must stay in step.
+        Draw.ActiveDocument.CreateSelection(Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_BoxTM_Line"), Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_BoxHole"), Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_Boxk_Line"))
         S1 = Draw.ActiveSelection.Group
         S1.Name = "Dstr_BoxGroup"
         Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate
@@ -538,7 +548,7 @@ Public Class BA039_立方盒
                         With Draw.ActivePage.Layers(My.Resources.尺寸台紙)
                             S1 = .Shapes("Dstr_BoxGroup").Duplicate
                             S1.Name = "Dstr_BoxGroup" & Model_num_w
-                            If (Model_num_H Mod 2 = 0) And (Model_num_w Mod 2 = 0) Then S1.Rotate(180)
+                            If Model_num_w Mod 2 = 0 Then S1.Rotate(180)
                             S1.Move(PX, PY)
                         End With
                     End If

@@ -156,8 +156,9 @@ Public Class OpenAndPolygonBoxTests
                     ' 底板兩旁斜摺的折線長同蓋深 60: 兩個 Hd 面 (深 × sin 45°) 在蓋下直角相接。
                     Dim gusset = Member(g, "Dstr_Boxk_Line").Curve.SubPaths.First(Function(p) Extent(p)(0) > 0 AndAlso Extent(p)(0) = Extent(p)(1))
                     Assert.Equal(6.0, Math.Round(Dist(Pt(gusset, 0), Pt(gusset, 1)), 3))
-                Case "立方盒" ' 六面與八個耳一圈
+                Case "立方盒" ' 六面與八個耳一圈,八個小圓孔在同一組裡
                     Assert.Equal(24, paths.Single().Segments.Count)
+                    Assert.Equal(8, g.Members.Where(Function(m) m.Name = "Dstr_BoxHole").Count())
                 Case "錐形盒" ' 兩側片各兩個圓角
                     Assert.Equal(4, paths.Sum(Function(p) Curves(p)))
             End Select
@@ -222,10 +223,13 @@ Public Class OpenAndPolygonBoxTests
     End Function
 
     ''' <summary>
-    ''' 橫間距 0、直間距 10 mm,排 w × h 模畫出來 (轉向與否照 計算A): 每一模都在頁面裡,兩模的刀線不互相穿過。
+    ''' 橫間距 0、直間距 10 mm,排 w × h 模畫出來 (轉向與否照 計算A): 每一模都在頁面裡,兩模的刀線不互相穿過;
+    ''' 立方盒每一模都帶著八個小圓孔。
     ''' </summary>
     <Theory>
     <InlineData("多邊酒盒", 2, 3)>
+    <InlineData("立方盒", 3, 3)>
+    <InlineData("立方盒", 8, 3)>
     Public Sub CopiesStayOnThePageWithTheRowGap(ByVal title As String, ByVal w As Integer, ByVal h As Integer)
         Dim f = Open(title)
         Try
@@ -244,6 +248,7 @@ Public Class OpenAndPolygonBoxTests
                 For Each other In groups.Skip(groups.IndexOf(g) + 1)
                     Assert.False(CutLinesCross(g, other), g.Name & " / " & other.Name)
                 Next
+                If title = "立方盒" Then Assert.Equal(8, g.Members.Where(Function(m) m.Name = "Dstr_BoxHole").Count())
             Next
         Finally
             f.Close()
