@@ -66,9 +66,7 @@ Public Class BA040_錐形盒
             TextBoxSL.Text = Val(txt_SizeHieght.Text) - Val(txt_SizeRL.Text) * 0.2
             TextBoxSR.Text = Val(TextBoxSW.Text) / 8
         End If
-        ' Unlike the Val calls, this converts the text directly, so non-numeric text raises an
-        ' exception instead of giving 0.
-        Paper_Gap = txtPaper_Gap.Text / 10  '紙張與稿目的距離!
+        Paper_Gap = Val(txtPaper_Gap.Text) / 10  '紙張與稿目的距離!
         ' A unit that matches no case leaves Grip_Size at its previous value.
         Select Case bLabPrintUnit
             Case My.Resources.公分
@@ -125,13 +123,14 @@ Public Class BA040_錐形盒
         ' for TW_X, so the two must change together. With the 60 × 100 × 260 defaults and Gap_W 0,
         ' two columns give about 2 × 48.82 − 4.77 = 92.88 cm.
         Wid_Size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1) - ((W3A / 2) - Gap_W * 2) * (Model_W - 1)
-        Heig_size = singModel_Hd * Model_H + Gap_W * (Model_H - 1)
+        Heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1)
         ' Wid_Size is kept as the longer side. TurnTo_Flage then selects 拼版轉向, which turns each
-        ' box by −90°.
+        ' box by −90° and, turning no column 180°, steps columns SingModel_Wd + Gap_W apart
+        ' without the W3A overlap, so the turned sheet height counts whole columns.
         If Heig_size > Wid_Size Then
             Dim tempSize As Single
             tempSize = Heig_size
-            Heig_size = Wid_Size
+            Heig_size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1)
             Wid_Size = tempSize
             TurnTo_Flage = True
         Else

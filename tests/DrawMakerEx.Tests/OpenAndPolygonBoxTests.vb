@@ -230,6 +230,8 @@ Public Class OpenAndPolygonBoxTests
     <InlineData("多邊酒盒", 2, 3)>
     <InlineData("立方盒", 3, 3)>
     <InlineData("立方盒", 8, 3)>
+    <InlineData("錐形盒", 1, 3)>
+    <InlineData("錐形盒", 2, 2)>
     Public Sub CopiesStayOnThePageWithTheRowGap(ByVal title As String, ByVal w As Integer, ByVal h As Integer)
         Dim f = Open(title)
         Try
