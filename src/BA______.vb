@@ -466,8 +466,9 @@ Public Class BA040_錐形盒
                             ' Move offsets count from the first copy, not from the previous one.
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
                             S1.Name = "Dstr_BoxGroup" & Beside
-                            ' In the first row, columns alternate; in later rows, rows alternate.
-                            ' Each even one is turned 180°.
+                            ' Columns alternate, each even one turned 180° so it nests at the
+                            ' step Wid_Size counts; later rows alternate the same way, each even
+                            ' row starting turned.
                             If Beside Mod 2 = 1 Then
                             Else '偶數
                                 S1.Rotate(180.0)
@@ -475,13 +476,12 @@ Public Class BA040_錐形盒
                             S1.Move(TW_X, TIN_Y)
                         End If
                     Else
-                        ' Rows overlap by UseCommon_distance. InsertSize is never assigned in this
-                        ' class, so the overlap is SH + 0.5, and the row step with the defaults is
-                        ' 58.5 − 26.5 + Gap_H = 32 + Gap_H cm.
-                        TIN_Y = TIN_Y + singModel_Hd + Gap_H - UseCommon_distance
+                        ' Rows step a whole model height plus Gap_H, as Heig_size and 拼版轉向
+                        ' count; with the defaults 58.5 + Gap_H cm.
+                        TIN_Y = TIN_Y + singModel_Hd + Gap_H
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
                         S1.Name = "Dstr_BoxGroup" & Beside
-                        If Below Mod 2 = 1 Then
+                        If (Below + Beside) Mod 2 = 0 Then
                         Else '偶數
                             S1.Rotate(180.0)
                         End If

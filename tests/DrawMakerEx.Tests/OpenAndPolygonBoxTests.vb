@@ -223,8 +223,8 @@ Public Class OpenAndPolygonBoxTests
     End Function
 
     ''' <summary>
-    ''' 橫間距 0、直間距 10 mm,排 w × h 模畫出來 (轉向與否照 計算A): 每一模都在頁面裡,兩模的刀線不互相穿過;
-    ''' 立方盒每一模都帶著八個小圓孔。
+    ''' 橫間距 0、直間距 10 mm (給了 size 時先填左右、深度、高度 mm),排 w × h 模畫出來 (轉向與否照 計算A):
+    ''' 每一模都在頁面裡,兩模的刀線不互相穿過;立方盒每一模都帶著八個小圓孔。
     ''' </summary>
     <Theory>
     <InlineData("多邊酒盒", 2, 3)>
@@ -232,9 +232,11 @@ Public Class OpenAndPolygonBoxTests
     <InlineData("立方盒", 8, 3)>
     <InlineData("錐形盒", 1, 3)>
     <InlineData("錐形盒", 2, 2)>
-    Public Sub CopiesStayOnThePageWithTheRowGap(ByVal title As String, ByVal w As Integer, ByVal h As Integer)
+    <InlineData("錐形盒", 3, 2, "40", "100", "200")>
+    Public Sub CopiesStayOnThePageWithTheRowGap(ByVal title As String, ByVal w As Integer, ByVal h As Integer, ParamArray size As String())
         Dim f = Open(title)
         Try
+            If size.Length > 0 Then f.txt_SizeRL.Text = size(0) : f.txt_SizeDep.Text = size(1) : f.txt_SizeHieght.Text = size(2)
             f.txtGap_W.Text = "0" : f.txtGap_H.Text = "10"
             While f.TabControl1.SelectedIndex < f.TabControl1.TabCount - 1
                 f.ButtonNext.PerformClick()
