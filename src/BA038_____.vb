@@ -165,7 +165,7 @@ Partial Public Class BA038_多邊酒盒
             End Select
 
             Dim fix_Appraise As Double
-            fix_Appraise = Val(Format((AppraiseNumber / (Model_W * Model_H)), "#######.#"))
+            fix_Appraise = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
             If fix_Appraise * 10 Mod 10 <> 0 Then
                 fix_Appraise = fix_Appraise - ((fix_Appraise * 10) Mod 10) / 10 + 1
             End If

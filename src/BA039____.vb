@@ -200,9 +200,9 @@ Public Class BA039_立方盒
 
 
             Dim a As Double
-            ' Sheets are rounded up to a whole sheet. Only the first decimal is checked, so 1000 /
-            ' 3 = 333.3 gives 334. A fraction that formats to .0 is not counted up.
-            a = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Sheets are rounded up to a whole sheet, so 1000 / 3 = 333.3 gives 334 and 2001 / 40
+            ' = 50.025 gives 51.
+            a = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
             If (a * 10 Mod 10) <> 0 Then
                 a = a - (a * 10 Mod 10) / 10 + 1
             End If

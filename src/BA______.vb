@@ -163,10 +163,9 @@ Public Class BA040_錐形盒
                     pmw = 公分轉台寸(Wid_Size, 3) : pmh = 公分轉台寸(Heig_size, 3)
             End Select
             Dim AA As Double
-            ' Sheets are rounded to one decimal first, and any tenth left over bumps the count up:
-            ' 1000 boxes at 3 per sheet gives 333.3, then 334. A remainder under 0.05 is lost in
-            ' that rounding.
-            AA = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            ' Any part of a sheet left over bumps the count up: 1000 boxes at 3 per sheet gives
+            ' 333.3, then 334, and 2001 at 40 gives 51.
+            AA = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
             If AA * 10 Mod 10 <> 0 Then AA = AA - (AA * 10 Mod 10) / 10 + 1
             ' LabPaper holds the sheets beyond whole reams of 500 and labLin holds the ream count,
             ' so 1234 sheets show as 2 reams and 234 sheets.

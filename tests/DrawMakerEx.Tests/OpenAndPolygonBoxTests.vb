@@ -259,4 +259,30 @@ Public Class OpenAndPolygonBoxTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' 盒子小到一張排得下二十模以上 (左右、深度、高度 mm,空的不填),選模數最多的排版,訂 50 張又多一盒:
+    ''' 零頭不到 0.05 張也要多一張,共 51 張。
+    ''' </summary>
+    <Theory>
+    <InlineData("三角盒開放式", "100", "30", "")>
+    <InlineData("多邊酒盒", "25", "100", "")>
+    <InlineData("立方盒", "30", "", "")>
+    <InlineData("錐形盒", "20", "30", "80")>
+    Public Sub AnOddBoxOverWholeSheetsTakesOneMoreSheet(ByVal title As String, ByVal rl As String, ByVal dep As String, ByVal hi As String)
+        Dim f = Open(title)
+        Try
+            f.txt_SizeRL.Text = rl
+            If dep <> "" Then f.txt_SizeDep.Text = dep
+            If hi <> "" Then f.txt_SizeHieght.Text = hi
+            Dim items = f.ListBox1.Items.Cast(Of Object)().Select(Function(o) Val(o.ToString().Split(" "c)(3))).ToList()
+            Dim most = items.IndexOf(items.Max())
+            Assert.True(items(most) > 20)
+            f.txtAppraiseNumber.Text = items(most) * 50 + 1
+            f.ListBox1.SelectedIndex = most
+            Assert.Equal({"0", "51"}, {f.labLin.Text, f.LabPaper.Text})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
 End Class
