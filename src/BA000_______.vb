@@ -227,9 +227,9 @@ Public Class BA000_金字塔三角盒
             Dim PaperAll As Double
             ' Sheets needed = run size / copies per sheet, rounded up to a whole sheet. E.g.
             ' 1000 / 6 = 166.7 gives 167, and 166.04 gives 167 too.
-            PaperAll = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-            If PaperAll * 10 Mod 10 <> 0 Then
-                PaperAll = PaperAll - (PaperAll * 10 Mod 10) / 10 + 1
+            PaperAll = AppraiseNumber / (Model_W * Model_H)
+            If PaperAll <> Int(PaperAll) Then
+                PaperAll = Int(PaperAll) + 1
             End If
             ' Split into lots of 500 plus a remainder. E.g. 1167 gives LabPaper 167 and labLin 2;
             ' under 500, labLin is 0.

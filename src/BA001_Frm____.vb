@@ -345,8 +345,8 @@ Public Class BA001_Frm_雙蓋盒
             ' to a whole sheet. Example: 1000 boxes at 3 per sheet gives 333.33, which becomes 334
             ' sheets.
             SH1 = CDbl(AppraiseNumber) / CDbl(Model_W * Model_H)
-            If SH1 * 10.0# Mod 10.0# <> 0.0# Then
-                SH1 = SH1 - (SH1 * 10.0# Mod 10.0#) / 10.0# + 1.0#
+            If SH1 <> Int(SH1) Then
+                SH1 = Int(SH1) + 1
             End If
             ' The sheet total is split into whole lots of 500 (labLin) and the remainder
             ' (LabPaper). Example: 1150 sheets gives labLin 2 and LabPaper 150. Below 500 sheets,

@@ -364,7 +364,7 @@ Public Class BA002_Frm_插底糊底盒
             ' sheet if any fraction remains. E.g. 1000 / (2 × 3) = 166.67 → 167, and 166.04 → 167
             ' too. Model_W and Model_H must be at least 1.
             tpp = AppraiseNumber / (Model_W * Model_H)
-            If tpp * 10 Mod 10 <> 0 Then tpp = tpp - (tpp * 10 Mod 10) / 10 + 1
+            If tpp <> Int(tpp) Then tpp = Int(tpp) + 1
             ' Counts go in reams of 500: LabPaper gets the leftover sheets and labLin the whole
             ' reams. E.g. 1167 sheets → 167 sheets and 2 reams; below 500 the ream count is 0.
             LabPaper.Text = Int(tpp Mod 500)

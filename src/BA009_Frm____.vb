@@ -647,7 +647,7 @@ Public Class BA009_Frm_斜蓋盒
             ' whole sheet. For 1000 ÷ 6: 166.67 becomes 167.
             PaData = AppraiseNumber / (Model_W * Model_H)
 
-            If ((PaData * 10) Mod 10) <> 0 Then PaData = PaData - ((PaData * 10) Mod 10) / 10 + 1
+            If PaData <> Int(PaData) Then PaData = Int(PaData) + 1
             ' The count is split into whole 500-sheet lots and the remainder. For 1234: labLin = 2
             ' and LabPaper = 234.
             LabPaper.Text = Int(PaData Mod 500)

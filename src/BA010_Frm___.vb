@@ -301,12 +301,11 @@ Public Class BA010_Frm_袖套
                 Case My.Resources.寸 : pmw = 公分轉台寸(Wid_size, 3) : pmh = 公分轉台寸(Heig_Size, 3)
                 Case Else : pmw = 公分轉台寸(Wid_size, 3) : pmh = 公分轉台寸(Heig_Size, 3)
             End Select
-            Dim A As Double = Val(Format(AppraiseNumber / (Model_W * Model_H), "#######.#"))
+            Dim A As Double = AppraiseNumber / (Model_W * Model_H)
 
             ' Rounds a fractional sheet count up to the next whole sheet, e.g. 1000 pieces at 6
-            ' per sheet gives 166.7 and then 167. A quotient less than 0.05 above a whole number
-            ' already formats to that whole number on the line above and is not rounded up.
-            If A * 10 Mod 10 <> 0 Then A = A - (A * 10 Mod 10) / 10 + 1
+            ' per sheet gives 166.67 and then 167.
+            If A <> Int(A) Then A = Int(A) + 1
             ' Splits the sheets into 500-sheet reams, with LabPaper holding the leftover sheets
             ' and labLin the whole reams. For example, 1167 sheets show as 2 reams and 167 sheets.
             LabPaper.Text = Int(A Mod 500)

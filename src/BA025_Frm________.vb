@@ -279,8 +279,8 @@ Public Class BA025_Frm_插底糊底展示盒
             ' Sheets = order quantity / boxes per sheet, raised to the next whole sheet when a
             ' fraction remains. 1000 boxes at 6 per sheet go 166.67 → 167, and 100.01 → 101.
             AA = AppraiseNumber / (Model_W * Model_H)
-            If AA * 10 Mod 10 <> 0 Then
-                AA = AA - (AA * 10 Mod 10) / 10 + 1
+            If AA <> Int(AA) Then
+                AA = Int(AA) + 1
             End If
             ' Sheets left over after whole reams of 500. 1167 sheets give 167 here and 2 reams
             ' below.

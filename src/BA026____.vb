@@ -301,8 +301,8 @@ Public Class BA026_開放盒
 
         ' Sheets needed, rounded up to a whole sheet whenever any part of one is left. Example:
         ' 1000 pieces at 3 per sheet gives 333.3, then 334 sheets.
-        COM_Lin = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-        If (COM_Lin * 10) Mod 10 <> 0 Then COM_Lin = COM_Lin - ((COM_Lin * 10) Mod 10 / 10) + 1
+        COM_Lin = AppraiseNumber / (Model_W * Model_H)
+        If COM_Lin <> Int(COM_Lin) Then COM_Lin = Int(COM_Lin) + 1
 
         ' Splits the sheet count into whole blocks of 500 (labLin) and the leftover sheets
         ' (LabPaper). Example: 1234 sheets gives 2 and 234.

@@ -267,12 +267,12 @@ Partial Public Class BA027_畚箕盒
             End Select
 
             '紙用量   
-            Dim a As Double = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
+            Dim a As Double = AppraiseNumber / (Model_W * Model_H)
 
             ' Sheets per box group are rounded up to a whole number. Example: 1000 / (3 × 2) gives
             ' 166.7, which becomes 167.
-            If (a * 10) Mod 10 <> 0 Then
-                a = a - ((a * 10) Mod 10) / 10 + 1
+            If a <> Int(a) Then
+                a = Int(a) + 1
             End If
 
             ' 500 sheets make one ream. Example: 1167 sheets gives 2 reams and 167 sheets.

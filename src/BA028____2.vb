@@ -198,9 +198,9 @@ Public Class BA028_畚箕盒2
             Dim Oy0#
             ' Sheets = quantity / boxes per sheet, rounded up: 1000 / 3 gives 333.3, then 334, and
             ' 100.04 gives 101.
-            Oy0 = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-            If (Oy0 * 10) Mod 10 <> 0 Then
-                Oy0 = Oy0 - (Oy0 * 10 Mod 10) / 10 + 1
+            Oy0 = AppraiseNumber / (Model_W * Model_H)
+            If Oy0 <> Int(Oy0) Then
+                Oy0 = Int(Oy0) + 1
             End If
             ' Splits the count into whole blocks of 500 and the rest, e.g. 1234 gives 2 and 234.
             LabPaper.Text = Int(Oy0 Mod 500)

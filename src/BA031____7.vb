@@ -198,9 +198,9 @@ Public Class BA031_屋頂盒7
                 Dim ss As Double
                 ' Rounds the sheet count up to a whole sheet. For example, 1000 / (2 * 3) = 166.67
                 ' gives 167, and 166.04 gives 167 too.
-                ss = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-                If (((ss * 10) Mod 10) <> 0) Then
-                    ss = ss - (((ss * 10) Mod 10) / 10) + 1
+                ss = AppraiseNumber / (Model_W * Model_H)
+                If ss <> Int(ss) Then
+                    ss = Int(ss) + 1
                 End If
                 ' Splits the sheet count into units of 500 and a remainder. For example, 1167
                 ' gives 167 sheets and (1167 - 167) / 500 = 2 units, and exactly 500 gives 0

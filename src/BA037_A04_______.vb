@@ -231,10 +231,10 @@ Public Class BA037_三角盒開放式
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            g1 = Math.Ceiling(CDbl(AppraiseNumber) / (Model_W * Model_H))
+            g1 = CDbl(AppraiseNumber) / (Model_W * Model_H)
             ' Rounds the sheet count up to a whole sheet, e.g. 1000 boxes / 12 per sheet gives
             ' 83.3, then 84, and 2001 / 40 = 50.025 gives 51.
-            If g1 * 10 Mod 10 <> 0 Then g1 = g1 - ((g1 * 10) Mod 10) / 10 + 1
+            If g1 <> Int(g1) Then g1 = Int(g1) + 1
             ' Splits sheets into full reams of 500 plus the remainder, e.g. 1234 sheets shows 234
             ' sheets and 2 reams.
             LabPaper.Text = Int(g1 Mod 500) '

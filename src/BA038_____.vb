@@ -165,9 +165,9 @@ Partial Public Class BA038_多邊酒盒
             End Select
 
             Dim fix_Appraise As Double
-            fix_Appraise = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-            If fix_Appraise * 10 Mod 10 <> 0 Then
-                fix_Appraise = fix_Appraise - ((fix_Appraise * 10) Mod 10) / 10 + 1
+            fix_Appraise = AppraiseNumber / (Model_W * Model_H)
+            If fix_Appraise <> Int(fix_Appraise) Then
+                fix_Appraise = Int(fix_Appraise) + 1
             End If
 
             ' A ream is 500 sheets. LabPaper holds the loose remainder and labLin the full reams,

@@ -202,9 +202,9 @@ Public Class BA039_立方盒
             Dim a As Double
             ' Sheets are rounded up to a whole sheet, so 1000 / 3 = 333.3 gives 334 and 2001 / 40
             ' = 50.025 gives 51.
-            a = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-            If (a * 10 Mod 10) <> 0 Then
-                a = a - (a * 10 Mod 10) / 10 + 1
+            a = AppraiseNumber / (Model_W * Model_H)
+            If a <> Int(a) Then
+                a = Int(a) + 1
             End If
             ' Sheets are split into full reams of 500 plus a remainder. For a = 1234: LabPaper =
             ' 234 and labLin = (1234 - 234) / 500 = 2.

@@ -165,8 +165,8 @@ Public Class BA040_錐形盒
             Dim AA As Double
             ' Any part of a sheet left over bumps the count up: 1000 boxes at 3 per sheet gives
             ' 333.3, then 334, and 2001 at 40 gives 51.
-            AA = Math.Ceiling(AppraiseNumber / (Model_W * Model_H))
-            If AA * 10 Mod 10 <> 0 Then AA = AA - (AA * 10 Mod 10) / 10 + 1
+            AA = AppraiseNumber / (Model_W * Model_H)
+            If AA <> Int(AA) Then AA = Int(AA) + 1
             ' LabPaper holds the sheets beyond whole reams of 500 and labLin holds the ream count,
             ' so 1234 sheets show as 2 reams and 234 sheets.
             LabPaper.Text = Int(AA Mod 500)

@@ -351,8 +351,8 @@ Public Class G013格板襯底frm
         ' 333.33, then 334.
         Dim a1 As Double = AppraiseNumber / (Model_W * Model_H)
 
-        If a1 * 10 Mod 10 <> 0 Then
-            a1 = a1 - ((a1 * 10) Mod 10) / 10 + 1
+        If a1 <> Int(a1) Then
+            a1 = Int(a1) + 1
         End If
 
         ' The count is split into full 500-sheet runs and the rest. For example, 1200 gives labLin

@@ -987,8 +987,8 @@ Public Class GA001_Frm_左右支架型一
             ' Sheets needed are copies wanted over copies per sheet, raised to the next whole
             ' number when there is a fraction. For 1000 copies at 3 per sheet, 333.33 becomes 334.
             NW = AppraiseNumber / (Model_W * Model_H)
-            If NW * 10 Mod 10 <> 0 Then
-                NW = NW - (NW * 10 Mod 10) / 10 + 1
+            If NW <> Int(NW) Then
+                NW = Int(NW) + 1
             End If
 
             ' Splits the sheets into groups of 500 plus a remainder, so 1234 sheets give LabPaper

@@ -420,8 +420,8 @@ Public Class GA003_Frm_隔板襯底
             Dim CTM As Double = AppraiseNumber / (Model_W * Model_H)
             ' This rounds a fractional sheet count up. For example, 1000 pieces at 6 per sheet
             ' gives 166.67, which becomes 167, and 100.03 becomes 101.
-            If (CTM * 10) Mod 10 <> 0 Then
-                CTM = CTM - ((CTM * 10) Mod 10) / 10 + 1
+            If CTM <> Int(CTM) Then
+                CTM = Int(CTM) + 1
             End If
             ' The count is split into whole 500s and a remainder: 1167 sheets show as 2 in labLin
             ' and 167 in LabPaper.
