@@ -209,19 +209,6 @@ Public Class OpenAndPolygonBoxTests
         End Try
     End Sub
 
-    ''' <summary>兩組的刀線有沒有互相穿過 (段都當直線;端點相接、疊在一起的邊不算)。</summary>
-    Private Shared Function CutLinesCross(ByVal a As CorelDRAW.Shape, ByVal b As CorelDRAW.Shape) As Boolean
-        Dim lines = Function(g As CorelDRAW.Shape) Member(g, "Dstr_BoxTM_Line").Curve.SubPaths.SelectMany(Function(p) p.Segments.Select(Function(q, i) Pt(p, i).Concat({q.X, q.Y}).ToArray())).ToList()
-        Dim lb = lines(b)
-        Return lines(a).Any(Function(s) lb.Any(Function(u)
-                                                   Dim d = (s(2) - s(0)) * (u(3) - u(1)) - (s(3) - s(1)) * (u(2) - u(0))
-                                                   If Math.Abs(d) < 0.000001 Then Return False
-                                                   Dim t = ((u(0) - s(0)) * (u(3) - u(1)) - (u(1) - s(1)) * (u(2) - u(0))) / d
-                                                   Dim v = ((u(0) - s(0)) * (s(3) - s(1)) - (u(1) - s(1)) * (s(2) - s(0))) / d
-                                                   Return t > 0.001 And t < 0.999 And v > 0.001 And v < 0.999
-                                               End Function))
-    End Function
-
     ''' <summary>
     ''' 橫間距 0、直間距 10 mm (給了 size 時先填左右、深度、高度 mm),排 w × h 模畫出來 (轉向與否照 計算A):
     ''' 每一模都在頁面裡,兩模的刀線不互相穿過;立方盒每一模都帶著八個小圓孔。

@@ -68,4 +68,17 @@ Friend Module Drawing
         Return paths.SelectMany(Function(p) {key(p.StartX, p.StartY), key(p.Segments.Last.X, p.Segments.Last.Y)}).GroupBy(Function(e) e).Where(Function(e) e.Count() Mod 2 = 1).Select(Function(e) e.Key)
     End Function
 
+    ''' <summary>兩模的刀線有沒有互相穿過 (段都當直線;端點相接、疊在一起的邊不算)。</summary>
+    Function CutLinesCross(ByVal a As CorelDRAW.Shape, ByVal b As CorelDRAW.Shape) As Boolean
+        Dim lines = Function(g As CorelDRAW.Shape) g.Members.Single(Function(m) m.Name.EndsWith("TM_Line")).Curve.SubPaths.SelectMany(Function(p) p.Segments.Select(Function(q, i) {If(i = 0, p.StartX, p.Segments(i - 1).X), If(i = 0, p.StartY, p.Segments(i - 1).Y), q.X, q.Y})).ToList()
+        Dim lb = lines(b)
+        Return lines(a).Any(Function(s) lb.Any(Function(u)
+                                                   Dim d = (s(2) - s(0)) * (u(3) - u(1)) - (s(3) - s(1)) * (u(2) - u(0))
+                                                   If Math.Abs(d) < 0.000001 Then Return False
+                                                   Dim t = ((u(0) - s(0)) * (u(3) - u(1)) - (u(1) - s(1)) * (u(2) - u(0))) / d
+                                                   Dim v = ((u(0) - s(0)) * (s(3) - s(1)) - (u(1) - s(1)) * (s(2) - s(0))) / d
+                                                   Return t > 0.001 And t < 0.999 And v > 0.001 And v < 0.999
+                                               End Function))
+    End Function
+
 End Module

@@ -40,7 +40,7 @@ Public Class TuckEndBoxTests
             Assert.Equal({0, 100, 0, 0}, {crease.C, crease.M, crease.Y, crease.K})
             ' 舌片、底片都伸不進別一模: 兩模的刀線不互相穿過。
             For Each other In groups.Skip(groups.IndexOf(g) + 1)
-                Assert.False(Cross(g, other), g.Name & " / " & other.Name)
+                Assert.False(CutLinesCross(g, other), g.Name & " / " & other.Name)
             Next
         Next
         Return groups.OrderBy(Function(g) g.Name <> "Dstr_BoxGroup").ToList()
@@ -51,19 +51,6 @@ Public Class TuckEndBoxTests
         Dim x0, y0, x1, y1 As Double
         g.GetBounds(x0, y0, x1, y1)
         Return R(x0, y0, x1, y1)
-    End Function
-
-    ''' <summary>兩模的刀線有沒有互相穿過 (段都當直線;端點相接、疊在一起的邊不算)。</summary>
-    Private Shared Function Cross(ByVal a As Shape, ByVal b As Shape) As Boolean
-        Dim lines = Function(g As Shape) Paths(g).SelectMany(Function(p) p.Segments.Select(Function(q, i) {If(i = 0, p.StartX, p.Segments(i - 1).X), If(i = 0, p.StartY, p.Segments(i - 1).Y), q.X, q.Y})).ToList()
-        Dim lb = lines(b)
-        Return lines(a).Any(Function(s) lb.Any(Function(u)
-                                                   Dim d = (s(2) - s(0)) * (u(3) - u(1)) - (s(3) - s(1)) * (u(2) - u(0))
-                                                   If Math.Abs(d) < 0.000001 Then Return False
-                                                   Dim t = ((u(0) - s(0)) * (u(3) - u(1)) - (u(1) - s(1)) * (u(2) - u(0))) / d
-                                                   Dim v = ((u(0) - s(0)) * (s(3) - s(1)) - (u(1) - s(1)) * (s(2) - s(0))) / d
-                                                   Return t > 0.001 And t < 0.999 And v > 0.001 And v < 0.999
-                                               End Function))
     End Function
 
     Private Shared Function Paths(ByVal g As Shape, Optional ByVal name As String = "TM_Line") As List(Of SubPath)
