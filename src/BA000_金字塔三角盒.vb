@@ -267,10 +267,10 @@ Public Class BA000_金字塔三角盒
 
             Me.WindowState = FormWindowState.Minimized
             計算A(Val(Me.labModel_W.Text), Val(Me.labModel_H.Text), W1, H1, Me.Lin1, Me.Paper1, True)
-            mod_Module1.Draw.Unit = 4
+            mod_Module1.Draw.Unit = cdrCentimeter
 
             SX = Draw.CreateDocument
-            SX.Unit = 4
+            SX.Unit = cdrCentimeter
             SX.MasterPage.SetSize(Wid_Size, Heig_size)
 
             LR1 = SX.Pages(1).CreateLayer(My.Resources.尺寸台紙)

@@ -102,10 +102,10 @@ Public Class BA013_Frm_開窗蓋盒
 
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), Model_W1, Model_H1, Lin1, Paper1, True)
 
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
             Dim S3 As Object
             S3 = Draw.CreateDocument
-            S3.Unit = 4
+            S3.Unit = cdrCentimeter
 
             S3.MasterPage.SetSize(Wid_Size, Heig_size)
             LR1 = S3.Pages(1).CreateLayer(My.Resources.尺寸台紙)

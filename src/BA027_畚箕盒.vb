@@ -296,9 +296,9 @@ Partial Public Class BA027_畚箕盒
             Dim H As Single = 0
             Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
             計算A(Val(Me.labModel_W.Text), Val(Me.labModel_H.Text), W, H, Lin1, Paper1, True)
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
             Dim newDoc = Draw.CreateDocument
-            newDoc.Unit = 4
+            newDoc.Unit = cdrCentimeter
             ' Wid_Size and Heig_size must come from the 計算A call just above, so that call has to
             ' run first.
             newDoc.MasterPage.SetSize(Wid_Size, Heig_size)

@@ -222,10 +222,10 @@ Public Class BA028_畚箕盒2
             WindowState = FormWindowState.Minimized
 
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), pmw1, pmh1, mLin1, mPaper1, True)
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
 
             myDoc = Draw.CreateDocument
-            myDoc.Unit = 4
+            myDoc.Unit = cdrCentimeter
             myDoc.MasterPage.SetSize(Wid_Size, Heig_size) '設定繪圖頁面尺寸
             LR1 = myDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙) 'definging a layer
             UsersName(0.3, -1, CStr(SD * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) &

@@ -585,11 +585,11 @@ Public Class BA031_屋頂盒7
             WindowState = FormWindowState.Minimized
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), pw, pH, LinNum1, PaperNum1, True)
 
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
 
             Dim SW1 As Object
             SW1 = Draw.CreateDocument
-            SW1.Unit = 4
+            SW1.Unit = cdrCentimeter
             ' The page is sized from the sheet dimensions computed by 計算A just above, so that call
             ' must come first.
             SW1.MasterPage.SetSize(wid_size, heig_size)

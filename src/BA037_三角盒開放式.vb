@@ -260,10 +260,10 @@ Public Class BA037_三角盒開放式
             Y = 0
             WindowState = FormWindowState.Minimized
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), X, Y, Lin1, Paper1, True)
-            Draw.Unit = 4 '單位設定成"公分"  
+            Draw.Unit = cdrCentimeter '單位設定成"公分"  
 
             Doc01 = Draw.CreateDocument '建立文件
-            Doc01.Unit = 4 '單位設定成"公分" 
+            Doc01.Unit = cdrCentimeter '單位設定成"公分" 
             Doc01.MasterPage.SetSize(Wid_Size, Heig_size) '台紙大小 
             LR1 = Doc01.Pages(1).CreateLayer(My.Resources.尺寸台紙) '剪裁線
             UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm" & "  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)

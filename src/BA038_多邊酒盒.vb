@@ -204,9 +204,9 @@ Partial Public Class BA038_多邊酒盒
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), Paper_W, Paper_H, Lin1, Paper1, True)
 
             '定義使用單位
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
             Doc = Draw.CreateDocument
-            Doc.Unit = 4
+            Doc.Unit = cdrCentimeter
             ' The page takes the sheet size set by the 計算A call above, so that call must come
             ' first.
             Doc.MasterPage.SetSize(Wid_Size, Heig_size)

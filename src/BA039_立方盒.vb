@@ -234,10 +234,10 @@ Public Class BA039_立方盒
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), PaperWd, PaperHd, Lin1, Paper1, True)
 
 
-        Draw.Unit = 4
+        Draw.Unit = cdrCentimeter
         Dim doc1
         doc1 = Draw.CreateDocument
-        doc1.Unit = 4   'cdrInch
+        doc1.Unit = cdrCentimeter
 
         doc1.MasterPage.SetSize(Wid_Size, Heig_size)
         LR1 = doc1.Pages(1).CreateLayer(My.Resources.尺寸台紙) '建立該頁面之背景層

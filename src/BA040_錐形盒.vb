@@ -189,9 +189,9 @@ Public Class BA040_錐形盒
             ' This only recomputes the geometry. aI and bI are throwaway outputs, and TotalLin and
             ' TotalPaper stay unchanged because isPicture is True.
             Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), aI, bI, TotalLin, TotalPaper, True)
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
             DOC = Draw.CreateDocument() ' 開啟新文件
-            DOC.Unit = 4
+            DOC.Unit = cdrCentimeter
             DOC.MasterPage.SetSize(Wid_Size, Heig_size)
             LR1 = DOC.Pages(1).CreateLayer(My.Resources.尺寸台紙) ' 建立新圖層
             Call UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  " & "紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)

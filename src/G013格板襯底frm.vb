@@ -136,9 +136,9 @@ Public Class G013格板襯底frm
             ' the layout chosen in 分析 or clicked in the list.
             Call 計算()
 
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
             docNev = Draw.CreateDocument
-            docNev.Unit = 4
+            docNev.Unit = cdrCentimeter
             docNev.MasterPage.SetSize(Wid_size, Heig_size)
 
             lr1 = docNev.Pages(1).CreateLayer(My.Resources.尺寸台紙)

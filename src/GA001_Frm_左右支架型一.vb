@@ -835,9 +835,9 @@ Public Class GA001_Frm_左右支架型一
             WindowState = FormWindowState.Minimized
             計算A(Val(labModel_W.Text), Val(labModel_H.Text), Wid_Size1, Heig_Size1, Lin1, Paper1, True)
 
-            Draw.Unit = 4
+            Draw.Unit = cdrCentimeter
             Dim Doc As Object = Draw.CreateDocument()
-            Doc.Unit = 4
+            Doc.Unit = cdrCentimeter
             ' Page size is the full sheet from 計算A, already swapped when TurnTo_Flage is set.
             Doc.MasterPage.SetSize(Wid_Size, Heig_Size)
             LR1 = Doc.Pages(1).CreateLayer(My.Resources.尺寸台紙)

@@ -81,10 +81,10 @@ Public Class GA003_Frm_隔板襯底
 
             計算A(Val(Me.labModel_W.Text), Val(Me.labModel_H.Text), pmw, pmh, Lin1, Paper1, True)
 
-            Draw.Unit = 4 '設定單位
+            Draw.Unit = cdrCentimeter '設定單位
             '==========
             pg = Draw.CreateDocument
-            pg.Unit = 4
+            pg.Unit = cdrCentimeter
             ' Wid_size and Heig_size come from the 計算A call above, including the swap for a turned
             ' layout.
             pg.MasterPage.SetSize(Wid_size, Heig_size)
