@@ -105,7 +105,7 @@ Public Class GA001_Frm_左右支架型一
         LineGO1(kx, ky, 0, 1, 0)
         kx(2) = kx(1) - R_Angle
         ky(2) = ky(1) - R_Angle
-        LeftRadianaaa(kx(1) - R_Angle, ky(1) - R_Angle, R_Angle, 0, 0, 1)
+        標準圓弧(kx(1) - R_Angle, ky(1) - R_Angle, R_Angle, 0)
         kx(3) = kx(2)
         ' Notch depth Sl / 2 - R_Angle is 2.25 with Sl = 5.5, so Sl must exceed 2 * R_Angle.
         ky(3) = ky(2) - (Sl / 2 - R_Angle)
@@ -114,13 +114,13 @@ Public Class GA001_Frm_左右支架型一
         kx(5) = kx(4)
         ky(5) = ky(4) + (Sl / 2 - R_Angle)
         LineGO1(kx, ky, 2, 5, 0)
-        LeftRadianaaa(kx(5) - R_Angle, ky(5) + R_Angle, R_Angle, 0, 1, 1)
+        標準圓弧(kx(5) - R_Angle, ky(5) + R_Angle, R_Angle, 1)
         kx(6) = kx(5) - R_Angle
         ky(6) = ky(5) + R_Angle
         kx(7) = kx(6) - (Sh - R_Angle * 2)
         ky(7) = ky(6)
         LineGO1(kx, ky, 6, 7, 0)
-        LeftRadianaaa(kx(7) - R_Angle, ky(7) - R_Angle, R_Angle, 0, 0, 1)
+        標準圓弧(kx(7) - R_Angle, ky(7) - R_Angle, R_Angle, 0)
         kx(8) = kx(7) - R_Angle
         ky(8) = ky(7) - R_Angle
         kx(9) = kx(8)
@@ -130,7 +130,7 @@ Public Class GA001_Frm_左右支架型一
         kx(11) = kx(10)
         ky(11) = ky(10) + (Sl / 2 - R_Angle)
         LineGO1(kx, ky, 8, 11, 0)
-        LeftRadianaaa(kx(11) - R_Angle, ky(11) + R_Angle, R_Angle, 0, 1, 1)
+        標準圓弧(kx(11) - R_Angle, ky(11) + R_Angle, R_Angle, 1)
         kx(12) = kx(11) - R_Angle
         ky(12) = ky(11) + R_Angle
         kx(13) = kx(12) - (UPextend - R_Angle - InstrWd)
@@ -157,7 +157,7 @@ Public Class GA001_Frm_左右支架型一
         '------------------------------------------------------------------------------------------------------------------------------------------1
         Lx(0) = ix(2) - (UPextend - R_Angle - InstrWd)
         Ly(0) = iy(2)
-        LeftRadianaaa(Lx(0) - R_Angle, Ly(0) - R_Angle, R_Angle, 0, 0, 1)
+        標準圓弧(Lx(0) - R_Angle, Ly(0) - R_Angle, R_Angle, 0)
         Lx(1) = Lx(0) - R_Angle
         Ly(1) = Ly(0) - R_Angle
         Lx(2) = Lx(1)
@@ -167,13 +167,13 @@ Public Class GA001_Frm_左右支架型一
         Lx(4) = Lx(3)
         Ly(4) = Ly(3) + (Sl / 2 - R_Angle)
         LineGO1(Lx, Ly, 1, 4, 0)
-        LeftRadianaaa(Lx(4) - R_Angle, Ly(4) + R_Angle, R_Angle, 0, 1, 1)
+        標準圓弧(Lx(4) - R_Angle, Ly(4) + R_Angle, R_Angle, 1)
         Lx(5) = Lx(4) - R_Angle
         Ly(5) = Ly(4) + R_Angle
         Lx(6) = Lx(5) - (Sh - R_Angle * 2)
         Ly(6) = Ly(5)
         LineGO1(Lx, Ly, 5, 6, 0)
-        LeftRadianaaa(Lx(6) - R_Angle, Ly(6) - R_Angle, R_Angle, 0, 0, 1)
+        標準圓弧(Lx(6) - R_Angle, Ly(6) - R_Angle, R_Angle, 0)
         Lx(7) = Lx(6) - R_Angle
         Ly(7) = Ly(6) - R_Angle
         Lx(8) = Lx(7)
@@ -183,7 +183,7 @@ Public Class GA001_Frm_左右支架型一
         Lx(10) = Lx(9)
         Ly(10) = Ly(9) + (Sl / 2 - R_Angle)
         LineGO1(Lx, Ly, 7, 10, 0)
-        LeftRadianaaa(Lx(10) - R_Angle, Ly(10) + R_Angle, R_Angle, 0, 1, 1)
+        標準圓弧(Lx(10) - R_Angle, Ly(10) + R_Angle, R_Angle, 1)
         Lx(11) = Lx(10) - R_Angle
         Ly(11) = Ly(10) + R_Angle
         Mx1(2) = Lx(11)
@@ -198,12 +198,12 @@ Public Class GA001_Frm_左右支架型一
         '------------------------------------------------------------------------------------------------------------------------------------------0
         Lx(13) = Lx(12) + R_Angle
         Ly(13) = Ly(12) + R_Angle
-        LeftRadianaaa(Lx(12) + R_Angle, Ly(12) + R_Angle, R_Angle, 0, 2, 1)
+        標準圓弧(Lx(12) + R_Angle, Ly(12) + R_Angle, R_Angle, 2)
         Lx(14) = Lx(13)
         ' Defaults with a 0.2 board: 9.683 - (1 + 2) = 6.683.
         Ly(14) = Ly(13) + HypotenuseA - (R_Angle * 2 + UPextend)
         LineGO1(Lx, Ly, 13, 14, 0)
-        LeftRadianaaa(Lx(14), Ly(14), R_Angle, 0, 0, 1)
+        標準圓弧(Lx(14), Ly(14), R_Angle, 0)
         Lx(15) = Lx(14) + R_Angle
         Ly(15) = Ly(14) + R_Angle
         '------------------------------------------------------------------------------------------------------------------------------------------4
@@ -216,7 +216,7 @@ Public Class GA001_Frm_左右支架型一
         Ox(2) = Ox(1)
         Oy(2) = Oy(1) - UPextend - R_Angle - Paper_Depth
         LineGO1(Ox, Oy, 0, 2, 0)
-        LeftRadianaaa(Ox(2) + R_Angle, Oy(2) - R_Angle, R_Angle, 0, 3, 1)
+        標準圓弧(Ox(2) + R_Angle, Oy(2) - R_Angle, R_Angle, 3)
         Ox(3) = Ox(2) + R_Angle
         Oy(3) = Oy(2) - R_Angle
         ' Run between the two tongues' corners, Sh - 2 * InstrWd - 2 * R_Angle, gives 2 with the
@@ -224,7 +224,7 @@ Public Class GA001_Frm_左右支架型一
         Ox(4) = Ox(3) + Sh - InstrWd * 2 - R_Angle * 2
         Oy(4) = Oy(3)
         LineGO1(Ox, Oy, 3, 4, 0)
-        LeftRadianaaa(Ox(4) + R_Angle, Oy(4) + R_Angle, R_Angle, 0, 2, 1)
+        標準圓弧(Ox(4) + R_Angle, Oy(4) + R_Angle, R_Angle, 2)
         Ox(5) = Ox(4) + R_Angle
         Oy(5) = Oy(4) + R_Angle
         Ox(6) = Ox(5)
@@ -241,13 +241,13 @@ Public Class GA001_Frm_左右支架型一
         '---------------------------------------------------------------------------------------5
         Lx(16) = Lx(15) + Sh - R_Angle * 2 + InstrWd * 2
         Ly(16) = Ly(15)
-        LeftRadianaaa(Lx(16), Ly(16), R_Angle, 0, 1, 1)
+        標準圓弧(Lx(16), Ly(16), R_Angle, 1)
         Lx(17) = Lx(16) + R_Angle
         Ly(17) = Ly(16) - R_Angle
         Lx(18) = Lx(17)
         Ly(18) = Ly(17) - (HypotenuseA - (R_Angle * 2 + UPextend))
         LineGO1(Lx, Ly, 17, 18, 0)
-        LeftRadianaaa(Lx(18) + R_Angle, Ly(18) - R_Angle, R_Angle, 0, 3, 1)
+        標準圓弧(Lx(18) + R_Angle, Ly(18) - R_Angle, R_Angle, 3)
         Lx(19) = Lx(18) + R_Angle
         Ly(19) = Ly(18) - R_Angle
         Mx1(5) = Lx(19)
@@ -338,7 +338,7 @@ Public Class GA001_Frm_左右支架型一
         LineGO1(kx, ky, 0, 1, 0)
         kx(2) = kx(1) - R_Angle
         ky(2) = ky(1) - R_Angle
-        LeftRadianaaa(kx(1), ky(1), R_Angle, 0, 2, 1)
+        標準圓弧(kx(1), ky(1), R_Angle, 2)
         kx(3) = kx(2) - (Sl / 2 - R_Angle)
         ky(3) = ky(2)
         kx(4) = kx(3)
@@ -346,13 +346,13 @@ Public Class GA001_Frm_左右支架型一
         kx(5) = kx(4) + (Sl / 2 - R_Angle)
         ky(5) = ky(4)
         LineGO1(kx, ky, 2, 5, 0)
-        LeftRadianaaa(kx(5), ky(5), R_Angle, 0, 1, 1)
+        標準圓弧(kx(5), ky(5), R_Angle, 1)
         kx(6) = kx(5) + R_Angle
         ky(6) = ky(5) - R_Angle
         kx(7) = kx(6)
         ky(7) = ky(6) - (Sh - R_Angle * 2)
         LineGO1(kx, ky, 6, 7, 0)
-        LeftRadianaaa(kx(7), ky(7), R_Angle, 0, 2, 1)
+        標準圓弧(kx(7), ky(7), R_Angle, 2)
         kx(8) = kx(7) - R_Angle
         ky(8) = ky(7) - R_Angle
         kx(9) = kx(8) - (Sl / 2 - R_Angle)
@@ -362,7 +362,7 @@ Public Class GA001_Frm_左右支架型一
         kx(11) = kx(10) + (Sl / 2 - R_Angle)
         ky(11) = ky(10)
         LineGO1(kx, ky, 8, 11, 0)
-        LeftRadianaaa(kx(11), ky(11), R_Angle, 0, 1, 1)
+        標準圓弧(kx(11), ky(11), R_Angle, 1)
         kx(12) = kx(11) + R_Angle
         ky(12) = ky(11) - R_Angle
         kx(13) = kx(12)
@@ -394,7 +394,7 @@ Public Class GA001_Frm_左右支架型一
         Lx(0) = ix(2)
         Ly(0) = iy(2) - (Baso_Bear - R_Angle - InstrWd)
 
-        LeftRadianaaa(Lx(0), Ly(0), R_Angle, 0, 2, 1)
+        標準圓弧(Lx(0), Ly(0), R_Angle, 2)
         Lx(1) = Lx(0) - R_Angle
         Ly(1) = Ly(0) - R_Angle
         Lx(2) = Lx(1) - (Sl / 2 - R_Angle)
@@ -404,13 +404,13 @@ Public Class GA001_Frm_左右支架型一
         Lx(4) = Lx(3) + (Sl / 2 - R_Angle)
         Ly(4) = Ly(3)
         LineGO1(Lx, Ly, 1, 4, 0)
-        LeftRadianaaa(Lx(4), Ly(4), R_Angle, 0, 1, 1)
+        標準圓弧(Lx(4), Ly(4), R_Angle, 1)
         Lx(5) = Lx(4) + R_Angle
         Ly(5) = Ly(4) - R_Angle
         Lx(6) = Lx(5)
         Ly(6) = Ly(5) - (Sh - R_Angle * 2)
         LineGO1(Lx, Ly, 5, 6, 0)
-        LeftRadianaaa(Lx(6), Ly(6), R_Angle, 0, 2, 1)
+        標準圓弧(Lx(6), Ly(6), R_Angle, 2)
         Lx(7) = Lx(6) - R_Angle
         Ly(7) = Ly(6) - R_Angle
         Lx(8) = Lx(7) - (Sl / 2 - R_Angle)
@@ -420,7 +420,7 @@ Public Class GA001_Frm_左右支架型一
         Lx(10) = Lx(9) + (Sl / 2 - R_Angle)
         Ly(10) = Ly(9)
         LineGO1(Lx, Ly, 7, 10, 0)
-        LeftRadianaaa(Lx(10), Ly(10), R_Angle, 0, 1, 1)
+        標準圓弧(Lx(10), Ly(10), R_Angle, 1)
         Lx(11) = Lx(10) + R_Angle
         Ly(11) = Ly(10) - R_Angle
         Mx1(2) = Lx(11)
@@ -435,11 +435,11 @@ Public Class GA001_Frm_左右支架型一
         '------------------------------------------------------------------------------------------------------------------------------------------0
         Lx(13) = Lx(12) + R_Angle
         Ly(13) = Ly(12) + R_Angle
-        LeftRadianaaa(Lx(12), Ly(12), R_Angle, 0, 0, 1)
+        標準圓弧(Lx(12), Ly(12), R_Angle, 0)
         Lx(14) = Lx(13) + HypotenuseA - (R_Angle * 2 + Baso_Bear)
         Ly(14) = Ly(13)
         LineGO1(Lx, Ly, 13, 14, 0)
-        LeftRadianaaa(Lx(14) + R_Angle, Ly(14) + R_Angle, R_Angle, 0, 2, 1)
+        標準圓弧(Lx(14) + R_Angle, Ly(14) + R_Angle, R_Angle, 2)
         Lx(15) = Lx(14) + R_Angle
         Ly(15) = Ly(14) + R_Angle
         '------------------------------------------------------------------------------------------------------------------------------------------4
@@ -453,14 +453,14 @@ Public Class GA001_Frm_左右支架型一
         Ix1(2) = Ix1(1) - Baso_Bear - R_Angle - Paper_Depth
         Iy1(2) = Iy1(1)
         LineGO1(Ix1, Iy1, 0, 2, 0)
-        LeftRadianaaa(Ix1(2), Iy1(2), R_Angle, 0, 3, 1)
+        標準圓弧(Ix1(2), Iy1(2), R_Angle, 3)
 
         Ix1(3) = Ix1(2) - R_Angle
         Iy1(3) = Iy1(2) + R_Angle
         Ix1(4) = Ix1(3)
         Iy1(4) = Iy1(3) + Sh - InstrWd * 2 - R_Angle * 2
         LineGO1(Ix1, Iy1, 3, 4, 0)
-        LeftRadianaaa(Ix1(4), Iy1(4), R_Angle, 0, 0, 1)
+        標準圓弧(Ix1(4), Iy1(4), R_Angle, 0)
 
         Ix1(5) = Ix1(4) + R_Angle
         Iy1(5) = Iy1(4) + R_Angle
@@ -479,13 +479,13 @@ Public Class GA001_Frm_左右支架型一
         '------------------------------------------------------------------------------------------------------------------------------------------2
         Lx(16) = Lx(15)
         Ly(16) = Ly(15) + Sh - R_Angle * 2 + InstrWd * 2
-        LeftRadianaaa(Lx(16) - R_Angle, Ly(16) + R_Angle, R_Angle, 0, 1, 1)
+        標準圓弧(Lx(16) - R_Angle, Ly(16) + R_Angle, R_Angle, 1)
         Lx(17) = Lx(16) - R_Angle
         Ly(17) = Ly(16) + R_Angle
         Lx(18) = Lx(17) - (HypotenuseA - (R_Angle * 2 + Baso_Bear))
         Ly(18) = Ly(17)
         LineGO1(Lx, Ly, 17, 18, 0)
-        LeftRadianaaa(Lx(18), Ly(18), R_Angle, 0, 3, 1)
+        標準圓弧(Lx(18), Ly(18), R_Angle, 3)
         Lx(19) = Lx(18) - R_Angle
         Ly(19) = Ly(18) + R_Angle
         My1(5) = Ly(19)
@@ -624,23 +624,23 @@ Public Class GA001_Frm_左右支架型一
             sX = .CreateLineSegment(AX(0), AY(0), AX(0), AY(0))
         End With
         LineGO1(AX, AY, 0, 3, 0)
-        LeftRadianaaa(AX(3), AY(3), R_Angle, 0, 0, 1)
+        標準圓弧(AX(3), AY(3), R_Angle, 0)
         LineGO1(AX, AY, 4, 5, 0)
-        LeftRadianaaa(AX(5), AY(5), R_Angle, 0, 1, 1)
+        標準圓弧(AX(5), AY(5), R_Angle, 1)
         LineGO1(AX, AY, 6, 9, 0)
-        LeftRadianaaa(AX(9), AY(9), R_Angle, 0, 0, 1)
+        標準圓弧(AX(9), AY(9), R_Angle, 0)
         LineGO1(AX, AY, 10, 11, 0)
-        LeftRadianaaa(AX(11), AY(11), R_Angle, 0, 1, 1)
+        標準圓弧(AX(11), AY(11), R_Angle, 1)
 
         LineGO1(AX, AY, 12, 17, 0)
-        LeftRadianaaa(AX(17), AY(17), R_Angle, 0, 0, 1)
+        標準圓弧(AX(17), AY(17), R_Angle, 0)
         LineGO1(AX, AY, 18, 19, 0)
-        LeftRadianaaa(AX(19), AY(19), R_Angle, 0, 1, 1)
+        標準圓弧(AX(19), AY(19), R_Angle, 1)
         '
         LineGO1(AX, AY, 20, 23, 0)
-        LeftRadianaaa(AX(23), AY(23), R_Angle, 0, 0, 1)
+        標準圓弧(AX(23), AY(23), R_Angle, 0)
         LineGO1(AX, AY, 24, 25, 0)
-        LeftRadianaaa(AX(25), AY(25), R_Angle, 0, 1, 1)
+        標準圓弧(AX(25), AY(25), R_Angle, 1)
         LineGO1(AX, AY, 26, 29, 0)
         '-------------------------------------------------------------3 4
         AX(30) = AX(29)
@@ -712,21 +712,21 @@ Public Class GA001_Frm_左右支架型一
         AY(56) = AY(55) + Sl
         '---------------------------------------------------------------------------------------------------------------------
         LineGO1(AX, AY, 29, 31, 0)
-        LeftRadianaaa(AX(31), AY(31), R_Angle, 0, 2, 1)
+        標準圓弧(AX(31), AY(31), R_Angle, 2)
         LineGO1(AX, AY, 32, 33, 0)
-        LeftRadianaaa(AX(33), AY(33), R_Angle, 0, 3, 1)
+        標準圓弧(AX(33), AY(33), R_Angle, 3)
         LineGO1(AX, AY, 34, 37, 0)
-        LeftRadianaaa(AX(37), AY(37), R_Angle, 0, 2, 1)
+        標準圓弧(AX(37), AY(37), R_Angle, 2)
         LineGO1(AX, AY, 38, 39, 0)
-        LeftRadianaaa(AX(39), AY(39), R_Angle, 0, 3, 1)
+        標準圓弧(AX(39), AY(39), R_Angle, 3)
         LineGO1(AX, AY, 40, 45, 0)
-        LeftRadianaaa(AX(45), AY(45), R_Angle, 0, 2, 1)
+        標準圓弧(AX(45), AY(45), R_Angle, 2)
         LineGO1(AX, AY, 46, 47, 0)
-        LeftRadianaaa(AX(47), AY(47), R_Angle, 0, 3, 1)
+        標準圓弧(AX(47), AY(47), R_Angle, 3)
         LineGO1(AX, AY, 48, 51, 0)
-        LeftRadianaaa(AX(51), AY(51), R_Angle, 0, 2, 1)
+        標準圓弧(AX(51), AY(51), R_Angle, 2)
         LineGO1(AX, AY, 52, 53, 0)
-        LeftRadianaaa(AX(53), AY(53), R_Angle, 0, 3, 1)
+        標準圓弧(AX(53), AY(53), R_Angle, 3)
         LineGO1(AX, AY, 54, 56, 0)
         '-----------------------------------------------------------------------------------------
         S1 = 插孔(AX(0) + Stw - InstrWd, AY(0) - Sh / 2, InstrWd, Sh * 2, 0, "InsterHole")

@@ -92,11 +92,6 @@ Module mainModule
         End If
     End Sub
 
-    ''' <summary>圓角: 從 (x, y) 起半徑 r 的四分之一圓,加進 crv;corner 同 LeftRadianNew。</summary>
-    Public Sub LeftRadianaaa(ByVal x As Single, ByVal y As Single, ByVal r As Single, ByVal angle As Single, ByVal corner As Integer, ByVal kind As Integer)
-        LeftRadianNew(x, y, r, r, corner, 1)
-    End Sub
-
     ''' <summary>
     ''' 半個插孔 (手指孔的一半): 從耳朵尖端缺口 (x, y) 起,寬 w 的缺口往耳朵裡挖深 h 再以半圓收口,
     ''' dir 0 往下、1 往上;加進 crv。兩個半個對起來是長 2h + w 的插孔。
@@ -106,11 +101,11 @@ Module mainModule
         crv.CreateSubPath(x, y).AppendLineSegment(x, y + s * h)
         crv.CreateSubPath(x + w, y).AppendLineSegment(x + w, y + s * h)
         If dir = 0 Then
-            LeftRadianaaa(x + r, y - h - r, r, 0, 3, 1)
-            LeftRadianaaa(x + w, y - h, r, 0, 2, 1)
+            標準圓弧(x + r, y - h - r, r, 3)
+            標準圓弧(x + w, y - h, r, 2)
         Else
-            LeftRadianaaa(x, y + h, r, 0, 0, 1)
-            LeftRadianaaa(x + r, y + h + r, r, 0, 1, 1)
+            標準圓弧(x, y + h, r, 0)
+            標準圓弧(x + r, y + h + r, r, 1)
         End If
     End Sub
 
