@@ -275,7 +275,7 @@ Public Class BA000_金字塔三角盒
 
             LR1 = SX.Pages(1).CreateLayer(My.Resources.尺寸台紙)
 
-            UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text) '使用者自訂選項
+            寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text) '使用者自訂選項
 
             金字塔三角盒繪製()
             '間隔排列

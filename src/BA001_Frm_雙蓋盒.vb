@@ -388,7 +388,7 @@ Public Class BA001_Frm_雙蓋盒
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
 
             '再增加一個完成尺寸
-            UsersName(0.3, -1, (SL * 10) & " X " & (SW * 10) & " X " & (SH * 10) & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, (SL * 10) & " X " & (SW * 10) & " X " & (SH * 10) & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
 
             ' The layout routines look up the single copy by name, so it must be drawn first.
             TwoLidBOX雙蓋盒()
@@ -476,7 +476,7 @@ Public Class BA001_Frm_雙蓋盒
         KLineX(2) = Kline_X(1) : KLINEY(2) = Kline_Y(1) : KLineX(3) = Kline_X(2) : KLINEY(3) = Kline_Y(2)
 
         If TongBuckChkBox.Checked Then
-            TonugLine1(Ax(20), Ay(20), SW, TonHe, TonWD, 1, "up")
+            TongueLine1(Ax(20), Ay(20), SW, TonHe, TonWD, 1, "up")
 
             KLineX(20) = Kline_X(1) : KLINEY(20) = Kline_Y(1) : KLineX(21) = Kline_X(2) : KLINEY(21) = Kline_Y(2)
             KLineX(22) = Kline_X(3) : KLINEY(22) = Kline_Y(3) : KLineX(23) = Kline_X(4) : KLINEY(23) = Kline_Y(4)
@@ -497,7 +497,7 @@ Public Class BA001_Frm_雙蓋盒
         If RadioButton6.Checked Then
             BX(1) = Ax(24) : BY(1) = Ay(24) : BX(2) = Ax(31) : BY(2) = Ay(31)
             If TongBuckChkBox.Checked Then
-                TonugLine1(BX(2), BY(2), SW, TonHe, TonWD, 1, "down")
+                TongueLine1(BX(2), BY(2), SW, TonHe, TonWD, 1, "down")
 
                 KLineX(24) = Kline_X(1) : KLINEY(24) = Kline_Y(1) : KLineX(25) = Kline_X(2) : KLINEY(25) = Kline_Y(2)
                 KLineX(26) = Kline_X(3) : KLINEY(26) = Kline_Y(3) : KLineX(27) = Kline_X(4) : KLINEY(27) = Kline_Y(4)
@@ -545,7 +545,7 @@ Public Class BA001_Frm_雙蓋盒
             KLineX(4) = Kline_X(1) : KLINEY(4) = Kline_Y(1) : KLineX(5) = Kline_X(2) : KLINEY(5) = Kline_Y(2)
 
             If TongBuckChkBox.Checked Then
-                TonugLine1(Ax(38), Ay(38), SW, TonHe, TonWD, 1, "down")
+                TongueLine1(Ax(38), Ay(38), SW, TonHe, TonWD, 1, "down")
                 KLineX(24) = Kline_X(1) : KLINEY(24) = Kline_Y(1) : KLineX(25) = Kline_X(2) : KLINEY(25) = Kline_Y(2)
                 KLineX(26) = Kline_X(3) : KLINEY(26) = Kline_Y(3) : KLineX(27) = Kline_X(4) : KLINEY(27) = Kline_Y(4)
             Else
@@ -633,7 +633,7 @@ Public Class BA001_Frm_雙蓋盒
         KLineX(0) = Kline_X(1) : KLINEY(0) = Kline_Y(1) : KLineX(1) = Kline_X(2) : KLINEY(1) = Kline_Y(2)
 
         If TongBuckChkBox.Checked Then
-            TonugLine1(Ax(7), Ay(7), SW, TonHe, TonWD, 1, "up")
+            TongueLine1(Ax(7), Ay(7), SW, TonHe, TonWD, 1, "up")
             KLineX(20) = Kline_X(1) : KLINEY(20) = Kline_Y(1) : KLineX(21) = Kline_X(2) : KLINEY(21) = Kline_Y(2)
             KLineX(22) = Kline_X(3) : KLINEY(22) = Kline_Y(3) : KLineX(23) = Kline_X(4) : KLINEY(23) = Kline_Y(4)
         Else
@@ -670,7 +670,7 @@ Public Class BA001_Frm_雙蓋盒
         If Not RadioButton6.Checked Then
             BX(1) = Ax(24) : BY(1) = Ay(24) : BX(2) = Ax(31) : BY(2) = Ay(31)
             If TongBuckChkBox.Checked Then
-                TonugLine1(BX(2), BY(2), SW, TonHe, TonWD, 1, "down")
+                TongueLine1(BX(2), BY(2), SW, TonHe, TonWD, 1, "down")
                 KLineX(24) = Kline_X(1) : KLINEY(24) = Kline_Y(1) : KLineX(25) = Kline_X(2) : KLINEY(25) = Kline_Y(2)
                 KLineX(26) = Kline_X(3) : KLINEY(26) = Kline_Y(3) : KLineX(27) = Kline_X(4) : KLINEY(27) = Kline_Y(4)
 
@@ -717,7 +717,7 @@ Public Class BA001_Frm_雙蓋盒
             KLineX(4) = Kline_X(1) : KLINEY(4) = Kline_Y(1) : KLineX(5) = Kline_X(2) : KLINEY(5) = Kline_Y(2)
 
             If TongBuckChkBox.Checked Then
-                TonugLine1(Ax(38), Ay(38), SW, TonHe, TonWD, 1, "down")
+                TongueLine1(Ax(38), Ay(38), SW, TonHe, TonWD, 1, "down")
                 KLineX(24) = Kline_X(1) : KLINEY(24) = Kline_Y(1) : KLineX(25) = Kline_X(2) : KLINEY(25) = Kline_Y(2)
                 KLineX(26) = Kline_X(3) : KLINEY(26) = Kline_Y(3) : KLineX(27) = Kline_X(4) : KLINEY(27) = Kline_Y(4)
             Else

@@ -406,7 +406,7 @@ Public Class BA002_Frm_插底糊底盒
             End With
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
             ' Dimensions go back to mm for the label, in SL × SW × SH order.
-            UsersName(0.3, -1, CType(mod_DrawStar1.SL * 10, String) & " X " & CType(mod_DrawStar1.SW * 10, String) & " X " & CType(mod_DrawStar1.SH * 10, String) & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, CType(mod_DrawStar1.SL * 10, String) & " X " & CType(mod_DrawStar1.SW * 10, String) & " X " & CType(mod_DrawStar1.SH * 10, String) & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             插底糊底盒1()
 
@@ -578,7 +578,7 @@ Public Class BA002_Frm_插底糊底盒
 
         If TongBuckChkBox.Checked = True Then
 
-            TonugLine1(Ax(13), Ay(13), mod_DrawStar1.SW, TonHe, TonWd, 1, "up")
+            TongueLine1(Ax(13), Ay(13), mod_DrawStar1.SW, TonHe, TonWd, 1, "up")
 
             KLineX(5) = Kline_X(1)
             KLINEY(5) = Kline_Y(1)
@@ -626,15 +626,15 @@ Public Class BA002_Frm_插底糊底盒
             '===============================================================================================新增判斷勾勾
             If chkInsertHook.Checked = True Then
                 '增加勾勾程式
-                InsertdowA(Ax(57), Ay(57), 0, mod_DrawStar1.SW, mod_DrawStar1.SL, _
+                插底底片(Ax(57), Ay(57), 0, mod_DrawStar1.SW, mod_DrawStar1.SL, _
                                   mod_DrawStar1.SH, mod_DrawStar1.B_Size, 1)
             Else
-                InsertdowA(Ax(57), Ay(57), 0, mod_DrawStar1.SW, mod_DrawStar1.SL, _
+                插底底片(Ax(57), Ay(57), 0, mod_DrawStar1.SW, mod_DrawStar1.SL, _
                                   mod_DrawStar1.SH, mod_DrawStar1.B_Size, 0)
             End If
             '以上新增區塊==========================================================================================END新增判斷勾勾
         Else
-            Sdicdown(Ax(57), Ay(57), 0, mod_DrawStar1.SH, mod_DrawStar1.SL, mod_DrawStar1.SW, mod_DrawStar1.A_Size, Me)
+            糊底底片(Ax(57), Ay(57), 0, mod_DrawStar1.SH, mod_DrawStar1.SL, mod_DrawStar1.SW, mod_DrawStar1.A_Size, Me)
 
             KLineX(15) = Kline_X(1) : KLINEY(15) = Kline_Y(1)
             KLineX(16) = Kline_X(2) : KLINEY(16) = Kline_Y(2)
@@ -829,7 +829,7 @@ Public Class BA002_Frm_插底糊底盒
 
         If TongBuckChkBox.Checked = True Then
 
-            TonugLine1(Ax(14), Ay(14), mod_DrawStar1.SW, TonHe, TonWd, 1, "up")
+            TongueLine1(Ax(14), Ay(14), mod_DrawStar1.SW, TonHe, TonWd, 1, "up")
 
             KLineX(5) = Kline_X(1)
             KLINEY(5) = Kline_Y(1)
@@ -863,10 +863,10 @@ Public Class BA002_Frm_插底糊底盒
         End If
         If RadioStyls1.Checked = True Then
 
-            InsertdowA(Ax(57), Ay(57), 1, mod_DrawStar1.SW, mod_DrawStar1.SL, _
+            插底底片(Ax(57), Ay(57), 1, mod_DrawStar1.SW, mod_DrawStar1.SL, _
                                   mod_DrawStar1.SH, mod_DrawStar1.B_Size, 0)
         Else
-            Sdicdown(Ax(57), Ay(57), 1, mod_DrawStar1.SH, mod_DrawStar1.SL, mod_DrawStar1.SW, mod_DrawStar1.A_Size, Me)
+            糊底底片(Ax(57), Ay(57), 1, mod_DrawStar1.SH, mod_DrawStar1.SL, mod_DrawStar1.SW, mod_DrawStar1.A_Size, Me)
             KLineX(15) = Kline_X(1) : KLINEY(15) = Kline_Y(1)
             KLineX(16) = Kline_X(2) : KLINEY(16) = Kline_Y(2)
             KLineX(17) = Kline_X(3) : KLINEY(17) = Kline_Y(3)

@@ -46,7 +46,7 @@ Public Class BA009_Frm_斜蓋盒
             ' The page is sized before drawing, because the name label and the tiling are placed
             ' relative to Wid_Size and Heig_Size.
             mod_Module1.DOC1.MasterPage.SetSize(Wid_Size, Heig_Size)
-            UsersName(0, -(Heig_Size / 2 - 0.5), SL * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm")
+            寫說明文字(0, -(Heig_Size / 2 - 0.5), SL * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm")
             插底糊底盒斜蓋盒()
             If TurnTo_Flage Then
                 拼版轉向()
@@ -223,9 +223,9 @@ Public Class BA009_Frm_斜蓋盒
         LineGO1(Ax, Ay, 30, 31, 0)
 
         If RadioButton5.Checked Then
-            InsertdowA(Ax(39), Ay(39), 0.0, SH, SW, SL, B_Size, 0)
+            插底底片(Ax(39), Ay(39), 0.0, SH, SW, SL, B_Size, 0)
         Else
-            Sdicdown(Ax(39), Ay(39), 0.0, SH, SW, SL, A_Size, Me)
+            糊底底片(Ax(39), Ay(39), 0.0, SH, SW, SL, A_Size, Me)
             KLineX(3) = mod_DrawStar1.Kline_X(1)
             KLineY(3) = mod_DrawStar1.Kline_Y(1)
             KLineX(4) = mod_DrawStar1.Kline_X(2)
@@ -283,7 +283,7 @@ Public Class BA009_Frm_斜蓋盒
 
         PicX(5) = UP_lid1(Ax(12), Ay(12), SL, SW2, InsertSize, TonWd, 0, Kline_X, Kline_Y)
         ' These are copied right after UP_lid1 because Kline_X(1) and Kline_X(2) are read again
-        ' after Sdicdown for KLineX(3) and KLineX(4).
+        ' after 糊底底片 for KLineX(3) and KLineX(4).
         KLineX(1) = mod_DrawStar1.Kline_X(1)
         KLineY(1) = mod_DrawStar1.Kline_Y(1)
         KLineX(2) = mod_DrawStar1.Kline_X(2)
@@ -297,14 +297,14 @@ Public Class BA009_Frm_斜蓋盒
 
         If RadioStyls1.Checked Then
             If chkInsertHook.Checked Then
-                InsertdowA(Ax(39), Ay(39), 0.0, SL, SW, SH, B_Size, 1)
+                插底底片(Ax(39), Ay(39), 0.0, SL, SW, SH, B_Size, 1)
 
             Else
-                InsertdowA(Ax(39), Ay(39), 0.0, SL, SW, SH, B_Size, 0)
+                插底底片(Ax(39), Ay(39), 0.0, SL, SW, SH, B_Size, 0)
 
             End If
         Else
-            PicX(10) = Sdicdown(Ax(39), Ay(39), 0.0, SH, SW, SL, A_Size, Me)
+            PicX(10) = 糊底底片(Ax(39), Ay(39), 0.0, SH, SW, SL, A_Size, Me)
             KLineX(3) = mod_DrawStar1.Kline_X(1)
             KLineY(3) = mod_DrawStar1.Kline_Y(1)
             KLineX(4) = mod_DrawStar1.Kline_X(2)

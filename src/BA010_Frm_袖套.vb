@@ -50,7 +50,7 @@ Public Class BA010_Frm_袖套
             Call SetNewPage()
             DOC1.MasterPage.SetSize(Wid_size, Heig_Size)
             Dim py As Single = (Heig_Size / 2 - 0.5) * -1
-            UsersName(0, py, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm")
+            寫說明文字(0, py, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm")
             Call Sleevebox1()
             If TurnTo_Flage = True Then
                 Call 拼版轉向()

@@ -109,7 +109,7 @@ Public Class BA013_Frm_開窗蓋盒
 
             S3.MasterPage.SetSize(Wid_Size, Heig_size)
             LR1 = S3.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            UsersName(0.3, -1, CStr(SL * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, CStr(SL * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             開窗蓋盒()
 

@@ -104,7 +104,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
             pEnGlish2 = 0.3
 
             ' The sizes are shown in millimetres again, so they are multiplied back by 10.
-            UsersName(pEnglish1, pEnGlish2, Prof_Height * 10 & " X " & Prof_Width * 10 & " X " & Prof_Dh * 10 & "mm")
+            寫說明文字(pEnglish1, pEnGlish2, Prof_Height * 10 & " X " & Prof_Width * 10 & " X " & Prof_Dh * 10 & "mm")
 
             Call 上掀式黏貼盒()
 
@@ -545,7 +545,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
         ' CopyAssign.
         sX = Draw.ActiveLayer.CreateLineSegment(Ax(1), Ay(1), Ax(1), Ay(1))
 
-        Call TonugLine1(Ax(1), Ay(1), Prof_Width, Tongue_height, Tongue_width, Tongue_arc, "up")
+        Call TongueLine1(Ax(1), Ay(1), Prof_Width, Tongue_height, Tongue_width, Tongue_arc, "up")
 
         ' Slots 1 to 4 of Kline_X/Kline_Y hold the crease ends from this tongue call. They are
         ' copied now because each later tongue call is read from the same slots.
@@ -580,7 +580,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
         Call LineGO1(Ax, Ay, 18, 21, 0)
 
-        Call TonugLine1(Ax(22), Ay(22), Prof_Width, Tongue_height, Tongue_width, Tongue_arc, "down")
+        Call TongueLine1(Ax(22), Ay(22), Prof_Width, Tongue_height, Tongue_width, Tongue_arc, "down")
 
         KLineX(5) = Kline_X(1)
         KLiney(5) = Kline_Y(1)
@@ -678,7 +678,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
         '
         '================================================================================
         '
-        ToungLineHolu1(Ax(4), Ay(4), Prof_Width, Tongue_width, "up")
+        TongueLineHole1(Ax(4), Ay(4), Prof_Width, Tongue_width, "up")
 
         KLineX(9) = Kline_X(1)
         KLiney(9) = Kline_Y(1)
@@ -690,7 +690,7 @@ Public Class BA015_Frm_上掀式黏貼盒1
         KLiney(12) = Kline_Y(4)
 
 
-        ToungLineHolu1(Ax(14), Ay(14), Prof_Width, Tongue_width, "down")
+        TongueLineHole1(Ax(14), Ay(14), Prof_Width, Tongue_width, "down")
 
 
         KLineX(13) = Kline_X(1)

@@ -184,7 +184,7 @@ Public Class BA018_Frm_方型中折盒
             DOC1.MasterPage.SetSize(wid_size, heig_size)
 
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
-            UsersName(0.3, -1, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
             Me.WindowState = FormWindowState.Minimized
             方形中摺盒()
             If TurnTo_Flage = True Then

@@ -103,7 +103,7 @@ Public Class BA019_Frm_三角盒
             DOC1.MasterPage.SetSize(wid_size, heig_size)
             Draw.ActivePage.Layers(resources.尺寸台紙).Activate()
             ' Sizes are held in centimetres, so ×10 shows them in millimetres.
-            Call UsersName(0.3, -1, CStr(SL * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  " & "紙大: " & CStr(Val(LabPaperWd.Text)) & " X " & CStr(Val(LabPaperHd.Text)) & comPaperUnit.Text)
+            Call 寫說明文字(0.3, -1, CStr(SL * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  " & "紙大: " & CStr(Val(LabPaperWd.Text)) & " X " & CStr(Val(LabPaperHd.Text)) & comPaperUnit.Text)
 
             Call 三角盒繪製()
 

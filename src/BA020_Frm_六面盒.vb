@@ -501,7 +501,7 @@ Public Class BA020_Frm_六面盒
             SetNewPage()
             ' Sizes are held in centimetres, so they are multiplied by 10 for the millimetre
             ' caption.
-            UsersName(0.3, -1, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & Me.comPaperUnit.Text)
+            寫說明文字(0.3, -1, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & Me.comPaperUnit.Text)
 
             DOC1.MasterPage.SetSize(wid_size, heig_size)
 

@@ -54,40 +54,40 @@ Public Class BA024_Frm_外箱A1斜邊
         Draw.ActivePage.Layers(My.Resources.裁切線).Activate()
         crv = Draw.ActiveDocument.CreateCurve
         SX = Draw.ActiveLayer.CreateLineSegment(AX(1), AY(1) + SH, AX(1), AY(1) + SH)
-        DrawLineArta1(AX(0), AY(0) + H2 + 0.5, 3)
-        DrawLineArta1(AX(1), AY(0) + H2 + 0.5, 3)
-        DrawLineArta1(AX(2), AY(0) + H2 + 0.5, 3)
-        DrawLineArta1(AX(3), AY(0) + H2 + 0.5, 3)
-        DrawLineArta1(AX(4), AY(0) + H2 + 0.5, 3)
+        裁切線記號(AX(0), AY(0) + H2 + 0.5, 3)
+        裁切線記號(AX(1), AY(0) + H2 + 0.5, 3)
+        裁切線記號(AX(2), AY(0) + H2 + 0.5, 3)
+        裁切線記號(AX(3), AY(0) + H2 + 0.5, 3)
+        裁切線記號(AX(4), AY(0) + H2 + 0.5, 3)
         If RadioA1.Checked = True Then
         ElseIf RadioA5.Checked = True Then
-            DrawLineArta1(AX(4), AY(4) + H2, 2)
-            DrawLineArta1(AX(4), AY(5) - H5, 2)
+            裁切線記號(AX(4), AY(4) + H2, 2)
+            裁切線記號(AX(4), AY(5) - H5, 2)
         Else
-            DrawLineArta1(AX(4), AY(4) - H5, 2)
+            裁切線記號(AX(4), AY(4) - H5, 2)
         End If
 
-        DrawLineArta1(AX(4), AY(4) + H1, 2)
-        DrawLineArta1(AX(4), AY(4), 2)
-        DrawLineArta1(AX(5), AY(5), 2)
-        DrawLineArta1(AX(5), AY(5) - H1, 2)
-        DrawLineArta1(AX(5), AY(5) - (H5 + 0.5), 0)
-        DrawLineArta1(AX(6), AY(5) - (H5 + 0.5), 0)
-        DrawLineArta1(AX(7), AY(5) - (H5 + 0.5), 0)
-        DrawLineArta1(AX(8), AY(5) - (H5 + 0.5), 0)
-        DrawLineArta1(AX(9), AY(5) - (H5 + 0.5), 0)
+        裁切線記號(AX(4), AY(4) + H1, 2)
+        裁切線記號(AX(4), AY(4), 2)
+        裁切線記號(AX(5), AY(5), 2)
+        裁切線記號(AX(5), AY(5) - H1, 2)
+        裁切線記號(AX(5), AY(5) - (H5 + 0.5), 0)
+        裁切線記號(AX(6), AY(5) - (H5 + 0.5), 0)
+        裁切線記號(AX(7), AY(5) - (H5 + 0.5), 0)
+        裁切線記號(AX(8), AY(5) - (H5 + 0.5), 0)
+        裁切線記號(AX(9), AY(5) - (H5 + 0.5), 0)
 
         If RadioA1.Checked = True Then
         ElseIf RadioA5.Checked = True Then
-            DrawLineArta1(AX(0) - SW7, AY(0) + H2, 1)
-            DrawLineArta1(AX(9) - SW7, AY(9) - H5, 1)
+            裁切線記號(AX(0) - SW7, AY(0) + H2, 1)
+            裁切線記號(AX(9) - SW7, AY(9) - H5, 1)
         Else
-            DrawLineArta1(AX(9) - SW7, AY(9) - H5, 1)
+            裁切線記號(AX(9) - SW7, AY(9) - H5, 1)
         End If
-        DrawLineArta1(AX(0) - SW7, AY(0) + H1, 1)
-        DrawLineArta1(AX(0) - SW7, AY(0), 1)
-        DrawLineArta1(AX(9) - SW7, AY(9), 1)
-        DrawLineArta1(AX(9) - SW7, AY(9) - H1, 1)
+        裁切線記號(AX(0) - SW7, AY(0) + H1, 1)
+        裁切線記號(AX(0) - SW7, AY(0), 1)
+        裁切線記號(AX(9) - SW7, AY(9), 1)
+        裁切線記號(AX(9) - SW7, AY(9) - H1, 1)
 
         SX.Curve.CopyAssign(crv)
         SX.Fill.ApplyNoFill()

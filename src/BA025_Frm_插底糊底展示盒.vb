@@ -309,7 +309,7 @@ Public Class BA025_Frm_插底糊底展示盒
             DOC = Draw.CreateDocument() : DOC.Unit = cdrUnit.cdrCentimeter
             Call DOC.MasterPage.SetSize(Wid_Size, Heig_size)
             lr1 = DOC.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm" & "  紙大: " & RoundA(Val(Me.LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(Me.LabPaperHd.Text), 2, 0) & ComPaperUnit.Text)
+            寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm" & "  紙大: " & RoundA(Val(Me.LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(Me.LabPaperHd.Text), 2, 0) & ComPaperUnit.Text)
 
             插底糊底展示盒()
             ' Both layout routines duplicate "Dstr_BoxGroup", which exists only after 插底糊底展示盒 has
@@ -514,7 +514,7 @@ Public Class BA025_Frm_插底糊底展示盒
         KLineX(11) = Kline_X(2)
         KLINEY(11) = Kline_Y(2)
         If TongBuckChkBox.Checked Then
-            TonugLine1(Ax(13), Ay(13), SW, TonHe, TonWd, 1, "up")
+            TongueLine1(Ax(13), Ay(13), SW, TonHe, TonWd, 1, "up")
             KLineX(5) = Kline_X(1)
             KLINEY(5) = Kline_Y(1)
             KLineX(6) = Kline_X(2)
@@ -551,12 +551,12 @@ Public Class BA025_Frm_插底糊底展示盒
         End If
         If Me.RadioStyls1.Checked Then
             If chkInsertHook.Checked Then
-                InsertdowA(Ax(57), Ay(57), 0, SW, SL, SH, B_Size, 1)
+                插底底片(Ax(57), Ay(57), 0, SW, SL, SH, B_Size, 1)
             Else
-                InsertdowA(Ax(57), Ay(57), 0, SW, SL, SH, B_Size, 0)
+                插底底片(Ax(57), Ay(57), 0, SW, SL, SH, B_Size, 0)
             End If
         Else
-            S1 = Sdicdown(Ax(57), Ay(57), 0, SH, SL, SW, A_Size, Me)
+            S1 = 糊底底片(Ax(57), Ay(57), 0, SH, SL, SW, A_Size, Me)
             KLineX(15) = Kline_X(1)
             KLINEY(15) = Kline_Y(1)
             KLineX(16) = Kline_X(2)

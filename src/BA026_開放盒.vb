@@ -350,7 +350,7 @@ Public Class BA026_開放盒
             LR1 = myDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
 
             ' Sizes are shown in millimetres, depth first.
-            UsersName(0.3, -1, (SD * 10) & " X " & (SW * 10) & " X " & (SH * 10) & _
+            寫說明文字(0.3, -1, (SD * 10) & " X " & (SW * 10) & " X " & (SH * 10) & _
                     "mm  紙大: " & _
                     RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
 

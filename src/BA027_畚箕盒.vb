@@ -307,7 +307,7 @@ Partial Public Class BA027_畚箕盒
             Dim M1 As Single = 0.3, M2 As Single = -1
 
             ' Sizes are multiplied by 10 to print them back in mm.
-            UsersName(M1, M2, SD * 10 & " X " & SW * 10 & " X " & sH * 10 & "mm" & "  " & "紙大: " & RoundA(Val(Me.LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(Me.LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
+            寫說明文字(M1, M2, SD * 10 & " X " & SW * 10 & " X " & sH * 10 & "mm" & "  " & "紙大: " & RoundA(Val(Me.LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(Me.LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
             畚箕盒繪製()
             If TurnTo_Flage = True Then
                 拼版轉向()

@@ -228,7 +228,7 @@ Public Class BA028_畚箕盒2
             myDoc.Unit = cdrCentimeter
             myDoc.MasterPage.SetSize(Wid_Size, Heig_size) '設定繪圖頁面尺寸
             LR1 = myDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙) 'definging a layer
-            UsersName(0.3, -1, CStr(SD * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) &
+            寫說明文字(0.3, -1, CStr(SD * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) &
                 " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
             畚箕盒繪製()
             If TurnTo_Flage Then

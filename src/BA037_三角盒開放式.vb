@@ -266,7 +266,7 @@ Public Class BA037_三角盒開放式
             Doc01.Unit = cdrCentimeter '單位設定成"公分" 
             Doc01.MasterPage.SetSize(Wid_Size, Heig_size) '台紙大小 
             LR1 = Doc01.Pages(1).CreateLayer(My.Resources.尺寸台紙) '剪裁線
-            UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm" & "  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm" & "  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
 
             三角盒開放式繪製()
 

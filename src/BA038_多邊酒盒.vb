@@ -213,7 +213,7 @@ Partial Public Class BA038_多邊酒盒
 
             'Create Paper Layer.
             LR1 = Doc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
 
 
             多邊酒盒繪製()

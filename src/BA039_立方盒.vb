@@ -241,7 +241,7 @@ Public Class BA039_立方盒
 
         doc1.MasterPage.SetSize(Wid_Size, Heig_size)
         LR1 = doc1.Pages(1).CreateLayer(My.Resources.尺寸台紙) '建立該頁面之背景層
-        UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & _
+        寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & _
         RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
         立方盒繪製()
         If TurnTo_Flage = True Then

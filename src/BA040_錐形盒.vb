@@ -194,7 +194,7 @@ Public Class BA040_錐形盒
             DOC.Unit = cdrCentimeter
             DOC.MasterPage.SetSize(Wid_Size, Heig_size)
             LR1 = DOC.Pages(1).CreateLayer(My.Resources.尺寸台紙) ' 建立新圖層
-            Call UsersName(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  " & "紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
+            Call 寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  " & "紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
             ' This must run before the layout routines, which duplicate the group it names
             ' "Dstr_BoxGroup".
             Call 錐形盒繪製()

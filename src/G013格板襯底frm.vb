@@ -144,7 +144,7 @@ Public Class G013格板襯底frm
             lr1 = docNev.Pages(1).CreateLayer(My.Resources.尺寸台紙)
 
             ' Sizes were divided by 10 to get cm, so they are multiplied back to show mm.
-            UsersName(0.3, -1, (SL * 10) & " X " & Sw * 10 & " X " & SH * 10 & "mm  紙大: " _
+            寫說明文字(0.3, -1, (SL * 10) & " X " & Sw * 10 & " X " & SH * 10 & "mm  紙大: " _
                    & Val(Me.LabPaperWd.Text) & " X " & Val(Me.LabPaperHd.Text) & Me.comPaperUnit.Text)
 
             Call 格板襯底()

@@ -841,7 +841,7 @@ Public Class GA001_Frm_左右支架型一
             ' Page size is the full sheet from 計算A, already swapped when TurnTo_Flage is set.
             Doc.MasterPage.SetSize(Wid_Size, Heig_Size)
             LR1 = Doc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            Call UsersName(0.3, -1, Sl * 10 & " X " & Sw * 10 & " X " & Sh * 10 & "mm  " & "紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            Call 寫說明文字(0.3, -1, Sl * 10 & " X " & Sw * 10 & " X " & Sh * 10 & "mm  " & "紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             Call 支架型一()
 

@@ -110,7 +110,7 @@ Module mainModule
     End Sub
 
     ''' <summary>裁切線記號: 從 (x, y) 往 dir (0 下、1 左、2 右、3 上) 畫 0.5 長的線,加進 crv。</summary>
-    Public Sub DrawLineArta1(ByVal x As Single, ByVal y As Single, ByVal dir As Integer)
+    Public Sub 裁切線記號(ByVal x As Single, ByVal y As Single, ByVal dir As Integer)
         Dim dx As Single = If(dir = 1, -0.5, If(dir = 2, 0.5, 0))
         Dim dy As Single = If(dir = 0, -0.5, If(dir = 3, 0.5, 0))
         crv.CreateSubPath(x, y).AppendLineSegment(x + dx, y + dy)
@@ -269,7 +269,7 @@ Module mainModule
     ''' 對面那一模;舌端兩角是半徑 arc 的圓角 (不大於舌寬的一半與舌高)。舌根的折線填 Kline_X/Kline_Y 1–2,
     ''' 圓角起處的折線 (舌片穿過蓋子的舌孔後,舌端折下扣住) 填 3–4。
     ''' </summary>
-    Public Sub TonugLine1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueHeight As Single, ByVal tongueWidth As Single, ByVal arc As Single, ByVal side As String)
+    Public Sub TongueLine1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueHeight As Single, ByVal tongueWidth As Single, ByVal arc As Single, ByVal side As String)
         Dim s As Integer = If(side = "down", -1, 1)
         tongueHeight = tongueHeight - B_Size / 2
         Dim x1 As Single = x + (width - tongueWidth) / 2, x2 As Single = x1 + tongueWidth
@@ -334,7 +334,7 @@ Module mainModule
     ''' 從 depth 起)。第一面 (蓋子那面) 的底片深 depth / 2,中間凸出深到 插底高度 的梯形公扣;第三面同深,
     ''' 中間留母扣的缺口;兩側面深 depth / 2、兩端斜進。hook 為 1 (勾插底) 時兩側面各多一個倒勾。
     ''' </summary>
-    Public Sub InsertdowA(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal width As Single, ByVal depth As Single, ByVal height As Single, ByVal B_Size As Single, ByVal hook As Integer)
+    Public Sub 插底底片(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal width As Single, ByVal depth As Single, ByVal height As Single, ByVal B_Size As Single, ByVal hook As Integer)
         Dim hh As Single = depth / 2, c As Single = (插底高度(depth, width) - hh) / 2, g As Single = hh / 4
         Call 四面底片(x, y, angle, width, depth, Function(k As Integer, w1 As Single, x0 As Single) As Single()
                                                  Dim q1 As Single = w1 / 4 + c, q3 As Single = w1 * 3 / 4 - c
@@ -354,7 +354,7 @@ Module mainModule
     ''' 從 depth 起)。寬 width 的兩面底片深為深度三分之二 (截到小數兩位),從面的左角斜到底邊中點 (中點在斜邊外時
     ''' 到底邊右端) 的折線隔出糊片,兩條折線填 Kline_X/Kline_Y 1–2、3–4;兩側面深 depth / 2。傳回底片的子路徑。
     ''' </summary>
-    Public Function Sdicdown(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal height As Single, ByVal depth As Single, ByVal width As Single, ByVal A_Size As Single, ByVal form As Object) As Object
+    Public Function 糊底底片(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal height As Single, ByVal depth As Single, ByVal width As Single, ByVal A_Size As Single, ByVal form As Object) As Object
         Dim hc As Single = Int(depth / 3 * 100) / 100 * 2
         Return 四面底片(x, y, angle, width, depth, Function(k As Integer, w1 As Single, x0 As Single) As Single()
                                                       If k Mod 2 = 1 Then Return {0, 0, depth / 4, -depth / 2, w1 - A_Size, -depth / 2, w1, 0}
@@ -422,7 +422,7 @@ Module mainModule
     ''' 蓋片那側。"up" 由 x 往右、蓋片在上;"down" 轉半圈 (由 x 往左、蓋片在下)。兩段折線填
     ''' Kline_X/Kline_Y 1–2、3–4。
     ''' </summary>
-    Public Sub ToungLineHolu1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueWidth As Single, ByVal side As String)
+    Public Sub TongueLineHole1(ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal tongueWidth As Single, ByVal side As String)
         Dim s As Integer = If(side = "down", -1, 1)
         Dim m1 As Single = x + s * (width - tongueWidth) / 2, m2 As Single = m1 + s * tongueWidth
         零件.舌扣插孔(Math.Min(m1, m2), y, tongueWidth, B_Size, If(s = 1, 1, 0))

@@ -38,7 +38,7 @@ Module mod_Module1
     ''' <summary>
     ''' 在頁面 (x, y) 寫上尺寸與紙大的說明文字。
     ''' </summary>
-    Public Sub UsersName(ByVal x As Single, ByVal y As Single, ByVal text As String)
+    Public Sub 寫說明文字(ByVal x As Single, ByVal y As Single, ByVal text As String)
         Draw.ActiveLayer.CreateArtisticText(x, y, text)
     End Sub
 
