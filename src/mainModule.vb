@@ -355,7 +355,7 @@ Module mainModule
     ''' 到底邊右端) 的折線隔出糊片,兩條折線填 Kline_X/Kline_Y 1–2、3–4;兩側面深 depth / 2。傳回底片的子路徑。
     ''' </summary>
     Public Function 糊底底片(ByVal x As Single, ByVal y As Single, ByVal angle As Integer, ByVal height As Single, ByVal depth As Single, ByVal width As Single, ByVal A_Size As Single, ByVal form As Object) As Object
-        Dim hc As Single = Int(depth / 3 * 100) / 100 * 2
+        Dim hc As Single = 插底高度(depth, width)
         Return 四面底片(x, y, angle, width, depth, Function(k As Integer, w1 As Single, x0 As Single) As Single()
                                                       If k Mod 2 = 1 Then Return {0, 0, depth / 4, -depth / 2, w1 - A_Size, -depth / 2, w1, 0}
                                                       Kline_X(k + 1) = x0 : Kline_Y(k + 1) = y
@@ -383,11 +383,12 @@ Module mainModule
         Return path
     End Function
 
-    ''' 圓角方框: 左下角 (x, y)、寬 w、高 h、四角半徑 radius 的窗孔刀線,自成一個圖形傳回 (crv 不動)。
+    ''' <summary>
+    ''' 圓角方框: 左下角 (x, y)、寬 w、高 h、四角半徑 r 的窗孔刀線,自成一個圖形傳回 (crv 不動)。
     ''' </summary>
-    Public Function 圓角方框(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal radius As Single) As Object
-        Dim outline As Object = crv, r As Single = radius
-        ' 順時針一圈的八點: 左上角的弧 0→1、上邊 1→2、右上角的弧 2→3 …,下邊 7→0。
+    Public Function 圓角方框(ByVal x As Single, ByVal y As Single, ByVal w As Single, ByVal h As Single, ByVal r As Single) As Object
+        Dim keep As Object = crv
+        ' 順時針一圈的八點: 左上角的弧 0→1、上邊 1→2、右上角的弧 2→3 …,左邊 7→0。
         Dim px() As Single = {x, x + r, x + w - r, x + w, x + w, x + w - r, x + r, x}
         Dim py() As Single = {y + h - r, y + h, y + h, y + h - r, y + r, y, y, y + r}
         crv = Draw.ActiveDocument.CreateCurve
@@ -397,7 +398,7 @@ Module mainModule
         Next
         圓角方框 = 成形(crv)
         SetOutLineColor(0, 圓角方框)
-        crv = outline
+        crv = keep
     End Function
 
     ''' <summary>
