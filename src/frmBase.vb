@@ -1,6 +1,6 @@
 ''' <summary>
-''' Shared base window for the drawing tools; derived forms override Go開始繪製, EndGo and ShowPicture,
-''' which do nothing here.
+''' Shared base window for the drawing tools; derived forms override Go開始繪製 and ShowPicture,
+''' which do nothing here, and may override ExitSub.
 ''' </summary>
 Public Class frmBase
 
@@ -35,9 +35,6 @@ Public Class frmBase
     End Sub
 
     Private Sub frmbase_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-
         ' Every close path returns to the main menu, including the title-bar close button.
         A000_IconMain.Show()
 
@@ -84,11 +81,11 @@ Public Class frmBase
         End Set
     End Property
 
-    Private Sub ComboBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Comb_CorelVer.Click
+    Private Sub Comb_CorelVer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Comb_CorelVer.Click
 
     End Sub
 
-    Private Sub ComboBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Comb_CorelVer.LostFocus
+    Private Sub Comb_CorelVer_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Comb_CorelVer.LostFocus
 
         ' Keep this mapping identical to SelectedIndexChanged. Text that matches no case,
         ' including empty, uses the unversioned ProgID, as 2018 and 2019 do.
@@ -113,7 +110,7 @@ Public Class frmBase
         End Select
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Comb_CorelVer.SelectedIndexChanged
+    Private Sub Comb_CorelVer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Comb_CorelVer.SelectedIndexChanged
         Select Case Comb_CorelVer.Text
             Case "CorelDraw 12"
                 CorelVer = "CorelDRAW.Application.12"
