@@ -65,7 +65,7 @@ Public Class DrawMakerFrmBas1
     ''' 紙張費用 + 模數 × 100,採用最便宜的,同價時取模數少的。
     ''' </summary>
     Public Sub 分析()
-        Dim kk1, kk2, lin, paper As Single
+        Dim pW, pH, lin, paper As Single
         Dim modl As Integer
         Dim 張數, 價格, 最低價 As Double
         If InitFlage = False Then Exit Sub
@@ -77,16 +77,16 @@ Public Class DrawMakerFrmBas1
             ListBox1.Items.Clear()
             For w1 As Integer = 1 To 15
                 For h1 As Integer = 1 To 15
-                    modl = Me.計算A(w1, h1, kk1, kk2, lin, paper, False)
-                    If kk1 <= Maxw1 And kk2 <= Maxh1 And kk1 >= Minw1 And kk2 >= Minh1 Then
+                    modl = Me.計算A(w1, h1, pW, pH, lin, paper, False)
+                    If pW <= Maxw1 And pH <= Maxh1 And pW >= Minw1 And pH >= Minh1 Then
                         可排數 = 可排數 + 1
-                        ListBox1.Items.Add(kk1 & " X " & kk2 & labPrintUnit.Text & " " & modl & " " & My.Resources.模)
-                        ModpW(可排數) = kk1 : ModpH(可排數) = kk2
+                        ListBox1.Items.Add(pW & " X " & pH & labPrintUnit.Text & " " & modl & " " & My.Resources.模)
+                        ModpW(可排數) = pW : ModpH(可排數) = pH
                         Modw(可排數) = w1 : ModH(可排數) = h1
                         Lin2(可排數) = lin : Paper2(可排數) = paper
 
                         張數 = lin * 500 + paper
-                        價格 = 取得印工價格(張數) + 取得紙張費用(kk1, kk2, labPrintUnit.Text, 張數) + modl * 100
+                        價格 = 取得印工價格(張數) + 取得紙張費用(pW, pH, labPrintUnit.Text, 張數) + modl * 100
                         If 選用 = 0 OrElse 價格 < 最低價 OrElse (價格 = 最低價 And modl < Modw(選用) * ModH(選用)) Then
                             選用 = 可排數
                             最低價 = 價格
@@ -107,12 +107,12 @@ Public Class DrawMakerFrmBas1
         End Try
     End Sub
 
-    Private Sub 採用排版(ByVal po As Integer)
-        選用 = po
-        labModel_W.Text = Modw(po)
-        labModel_H.Text = ModH(po)
-        labLin.Text = Lin2(po)
-        LabPaper.Text = Paper2(po)
+    Private Sub 採用排版(ByVal index As Integer)
+        選用 = index
+        labModel_W.Text = Modw(index)
+        labModel_H.Text = ModH(index)
+        labLin.Text = Lin2(index)
+        LabPaper.Text = Paper2(index)
         Call 顯示紙張()
     End Sub
 
