@@ -29,7 +29,7 @@ Module mod_單位轉換
 
         Dim txt As String
         Dim P As Integer
-        Dim Len1, LenS As Integer
+        Dim Len1 As Integer
         Dim Dig1 As Integer
         Dim i As Integer
 
@@ -42,15 +42,14 @@ Module mod_單位轉換
             If InStr(num, ".") <> 0 Then
 
                 Len1 = Len(Left(Str(num), InStr(Str(num), ".") - 1)) '計算整數位所佔的長度
-                num = Val(Format(num, "########.00")) '將小數化成兩位(目的: 移除冒號多出的內容) 造成進度超過 100%的問題
-                Dig1 = Len(Right(Trim(num), Len(Trim(num)) - InStr(num, "."))) '計算冒號後所佔的位數
+                num = Val(Format(num, "########.00")) '將小數化成兩位(目的: 移除小數點多出的內容) 造成進度超過 100%的問題
+                Dig1 = Len(Right(Trim(num), Len(Trim(num)) - InStr(num, "."))) '計算小數點後所佔的位數
                 num = Left(num, Len1 + Pos1 + 1) '移除小數點後兩位的內容至 Pos1 為止(目的:不進位計算)
 
                 If Dig1 > Pos1 Then Dig1 = Pos1
-                LenS = Dig1
                 ' Rounds one digit at a time from Dig1 places down to one, each Format feeding the
                 ' next; with the default Pos1 of 0 the loop is skipped.
-                For P = LenS To 1 Step -1
+                For P = Dig1 To 1 Step -1
                     txt = "#."
                     For i = 1 To P
                         txt = txt & "0"
