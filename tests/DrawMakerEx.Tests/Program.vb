@@ -1,4 +1,4 @@
-' 表單測試: 一次只開一個視窗,訊息框由 MsgBoxWatch 關掉。
+' 表單測試: 一次只開一個視窗,訊息框由 Messages 關掉。
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -57,7 +57,7 @@ Friend Module Drawing
         Return CorelDRAW.Application.Last.ActiveDocument.ActivePage
     End Function
 
-    ''' <summary>圖層上名為 name 的最上層圖形。</summary>
+    ''' <summary>圖層上名字以 name 開頭的最上層圖形。</summary>
     Function Named(ByVal layer As CorelDRAW.Layer, ByVal name As String) As List(Of CorelDRAW.Shape)
         Return layer.ShapeList.Where(Function(s) s.Name.StartsWith(name)).ToList()
     End Function
