@@ -344,7 +344,7 @@ Public Class BA000_金字塔三角盒
         SX.Selected = False
         SX.Curve.CopyAssign(crv)
         SX.Fill.ApplyNoFill()
-        ' 377 finds this shape by name to build Dstr_BoxGroup. Renaming it breaks the grouping.
+        ' The CreateSelection below finds this shape by name to build Dstr_BoxGroup. Renaming it breaks the grouping.
         SX.Name = "Dstr_BoxTM_Line"
         SX.Selected = True
         SetOutLineColor(0, SX)

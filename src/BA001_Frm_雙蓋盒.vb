@@ -14,7 +14,7 @@ Public Class BA001_Frm_雙蓋盒
     Dim TonWD As Single                          '上蓋扣
     Dim TonHe As Single
 
-    'Check box 換邊用
+    '外框各點座標
     Dim Ax(50), Ay(50) As Single
     ''' <summary>
     ''' Two-point scratch arrays for LineGO1.

@@ -7,7 +7,7 @@ Public Class BA002_Frm_插底糊底盒
     Dim Ay(100) As Single '以 A1 為原點的相對座標 
     Dim Cx(50) As Single '上蓋 勾 座標
     Dim Cy(50) As Single '上蓋 勾 座標
-    Dim Yb As Single '黏貼長度
+    Dim Yb As Single '折線內縮 (A_Size / 2)
     Dim Dx(50) As Single
     Dim Dy(50) As Single
     Dim Bx(50) As Single '第二點的卡榫座標
@@ -15,7 +15,7 @@ Public Class BA002_Frm_插底糊底盒
     Dim InsertSize As Single '插入量
     Dim Wid_Size As Single '出紙寬度
     Dim Heig_Size As Single '出紙高度
-    Dim EarSize As Single '糊邊 大小
+    Dim EarSize As Single '耳翼 大小
     Dim Kline_X1 As Single '上蓋少一邊校正刀線
     Dim Kline_Y1 As Single '上蓋少一邊校正刀線
     Dim Kline_X2 As Single '上蓋少一邊校正刀線
@@ -211,7 +211,7 @@ Public Class BA002_Frm_插底糊底盒
         Yb = mod_DrawStar1.A_Size / 2
         InsertSize = mainModule.取得糊邊尺寸(mod_DrawStar1.SL)
 
-        ' The ear ratio falls as the height grows, and for 2 < SH ≤ 7 it is 0.7 in either branch.
+        ' The ear ratio falls as the height grows, and for 2 < SH < 7 it is 0.7 in either branch.
         ' E.g. SH 8.6 gives 8.6 × 0.55 = 4.73, which stays with SL 9.6 because it is below 4.8.
         If mod_DrawStar1.SH >= 10 Then
             EarSize = mod_DrawStar1.SH * 0.35

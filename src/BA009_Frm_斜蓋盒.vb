@@ -621,9 +621,9 @@ Public Class BA009_Frm_斜蓋盒
         Wid_Size = Wid_Size + (Paper_Gap * 2)
         ' Paper_Gap is added once here and twice across the width. The extra 0.5 plus the grip
         ' edge go only on the height.
-        Heig_Size = Heig_Size + (Paper_Gap) + 0.5 '正負值加0.5mm 上下左右一起共為1mm
+        Heig_Size = Heig_Size + (Paper_Gap) + 0.5 '正負值加0.5cm 上下左右一起共為1cm
         Heig_Size = Heig_Size + Grip_Size
-        If ChkTonToGrp.Checked Then Heig_Size = Heig_Size - 0.5  '同步線是有做拼接時要減去0.5mm
+        If ChkTonToGrp.Checked Then Heig_Size = Heig_Size - 0.5  '同步線是有做拼接時要減去0.5cm
 
         If isPicture = False Then
             pmw = Wid_Size

@@ -324,7 +324,7 @@ Public Class BA010_Frm_袖套
     Private Sub BA010_Frm_袖套_Load1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Text = SoftTitle : txt_SizeRL.Text = 200 : txt_SizeDep.Text = 100 : txt_SizeHieght.Text = 50 ''顯示系統版本及計畫名稱
         GroupBoxStyle.Visible = False : GroupBoxTon1.Visible = False : GroupBoxEarStyle.Visible = False
-        Select Case SoftFunction ''SoftFunction系統變數註解:詳見模組--變數初始化列表
+        Select Case SoftFunction ''SoftFunction系統變數註解:詳見 mod_DrawStar1
             Case 4
             Case 3
             Case 2
