@@ -293,7 +293,7 @@ Public Class BA000_金字塔三角盒
             全螢幕預覽()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
 

@@ -160,8 +160,8 @@ Public Class BA001_Frm_雙蓋盒
 
         Gap_W = Val(txtGap_W.Text) / 10#
         Gap_H = Val(txtGap_H.Text) / 10#
-        Model_W = CInt(Model_W1)
-        Model_H = CInt(Model_H1)
+        Model_W = Model_W1
+        Model_H = Model_H1
         Paper_Gap = Val(txtPaper_Gap.Text) / 10.0#
 
         AppraiseNumber = Val(txtAppraiseNumber.Text)
@@ -344,7 +344,7 @@ Public Class BA001_Frm_雙蓋盒
             ' Model_W * Model_H copies fit on one sheet. Any fraction of the quotient is rounded up
             ' to a whole sheet. Example: 1000 boxes at 3 per sheet gives 333.33, which becomes 334
             ' sheets.
-            SH1 = CDbl(AppraiseNumber) / CDbl(Model_W * Model_H)
+            SH1 = AppraiseNumber / (Model_W * Model_H)
             If SH1 <> Int(SH1) Then
                 SH1 = Int(SH1) + 1
             End If
@@ -794,7 +794,7 @@ Public Class BA001_Frm_雙蓋盒
                     If Vx = 1 Then
                         If hx > 1 Then
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
-                            S1.Name = "Dstr_BoxGroup" & CStr(Vx) & "-" & CStr(hx)
+                            S1.Name = "Dstr_BoxGroup" & Vx & "-" & hx
                             If Vx Mod 2 = 0 Then
                                 S1.Rotate(180.0#)
                             End If
@@ -810,7 +810,7 @@ Public Class BA001_Frm_雙蓋盒
                         Else
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
                         End If
-                        S1.Name = "Dstr_BoxGroup" & CStr(Vx) & "-" & CStr(hx)
+                        S1.Name = "Dstr_BoxGroup" & Vx & "-" & hx
 
                         S1.Move(PositX, PositY)
                     End If
@@ -850,7 +850,7 @@ Public Class BA001_Frm_雙蓋盒
 
                         If hx > 1 Then
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
-                            S1.Name = "Dstr_BoxGroup" & CStr(hx)
+                            S1.Name = "Dstr_BoxGroup" & hx
                             If Vx Mod 2 = 0 Then
                                 S1.Rotate(180.0#)
                             End If
@@ -862,7 +862,7 @@ Public Class BA001_Frm_雙蓋盒
                             PositX = PositX + singModel_Wd + Gap_W
                         End If
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
-                        S1.Name = "Dstr_BoxGroup" & CStr(hx)
+                        S1.Name = "Dstr_BoxGroup" & hx
                         ' With lids on different sides, even rows keep their orientation; with
                         ' same-side lids they are turned 180 degrees.
                         If Vx Mod 2 = 0 Then
@@ -919,7 +919,7 @@ Public Class BA001_Frm_雙蓋盒
 
                         If hx <> 1 Then
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
-                            S1.Name = "Dstr_BoxGroup" & CStr(Vx)
+                            S1.Name = "Dstr_BoxGroup" & Vx
                             If Vx Mod 2 = 0 Then
                                 S1.Rotate(180)
                                 PositX = PositX + singModel_Hd + Gap_W - UseCommon_distance
@@ -939,7 +939,7 @@ Public Class BA001_Frm_雙蓋盒
                         Else
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
                         End If
-                        S1.Name = "Dstr_BoxGroup" & CStr(Vx) & "-" & CStr(hx)
+                        S1.Name = "Dstr_BoxGroup" & Vx & "-" & hx
                         If hx > 1 Then PositX = PositX + singModel_Wd + Gap_W
                         S1.Move(PositY, PositX)
                     End If
@@ -978,7 +978,7 @@ Public Class BA001_Frm_雙蓋盒
 
                         If hx <> 1 Then
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
-                            S1.Name = "Dstr_BoxGroup" & CStr(Vx)
+                            S1.Name = "Dstr_BoxGroup" & Vx
                             If Vx Mod 2 = 0 Then
                                 S1.Rotate(180)
                                 PositX = PositX + singModel_Hd + Gap_W - UseCommon_distance
@@ -994,7 +994,7 @@ Public Class BA001_Frm_雙蓋盒
                         End If
                     Else
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
-                        S1.Name = "Dstr_BoxGroup" & CStr(Vx)
+                        S1.Name = "Dstr_BoxGroup" & Vx
                         If Vx Mod 2 = 0 Then
                             If Not RadioButton5.Checked Then
                                 S1.Rotate(180.0#)

@@ -406,7 +406,7 @@ Public Class BA002_Frm_插底糊底盒
             End With
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
             ' Dimensions go back to mm for the label, in SL × SW × SH order.
-            寫說明文字(0.3, -1, CType(mod_DrawStar1.SL * 10, String) & " X " & CType(mod_DrawStar1.SW * 10, String) & " X " & CType(mod_DrawStar1.SH * 10, String) & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, mod_DrawStar1.SL * 10 & " X " & mod_DrawStar1.SW * 10 & " X " & mod_DrawStar1.SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             插底糊底盒1()
 
@@ -418,7 +418,7 @@ Public Class BA002_Frm_插底糊底盒
             End If
             Draw.ActiveWindow.FullScreen = True
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 #End Region

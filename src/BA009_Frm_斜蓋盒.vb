@@ -498,7 +498,7 @@ Public Class BA009_Frm_斜蓋盒
 
         Gap_W = Val(txtGap_W.Text) / 10
         Gap_H = Val(txtGap_H.Text) / 10
-        AppraiseNumber = CLng(Val(txtAppraiseNumber.Text))
+        AppraiseNumber = Val(txtAppraiseNumber.Text)
         Model_W = Model_W1
         Model_H = Model_H1
         SW2 = (SW) / 2

@@ -246,7 +246,7 @@ Public Class BA010_Frm_袖套
             Case My.Resources.寸 : Grip_Size = 台寸轉公分(Val(txtGrip_Size.Text), 3)
         End Select
 
-        Model_W = CInt(Model_W1) : Model_H = CInt(Model_H1)
+        Model_W = Model_W1 : Model_H = Model_H1
         Gap_W = Val(txtGap_W.Text) / 10 : Gap_H = Val(txtGap_H.Text) / 10
         AppraiseNumber = Val(txtAppraiseNumber.Text)
         SH1 = SH - 0.2

@@ -109,7 +109,7 @@ Public Class BA013_Frm_開窗蓋盒
 
             S3.MasterPage.SetSize(Wid_Size, Heig_size)
             LR1 = S3.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            寫說明文字(0.3, -1, CStr(SL * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, SL * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             開窗蓋盒()
 
@@ -305,13 +305,13 @@ finish:
                 If PModel_H = 1 Then
                     If PModel_W > 1 Then
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(PModel_W)
+                        S1.Name = "Dstr_BoxGroup" & PModel_W
                         S1.Move(DiX, DiY)
                     End If
                 Else
                     DiY = DiY + singModel_Hd + Gap_H - UseCommon_distance
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                    S1.Name = "Dstr_BoxGroup" & CStr(PModel_W)
+                    S1.Name = "Dstr_BoxGroup" & PModel_W
 
                     If PModel_H Mod 2 <> 1 Then
                         S1.Rotate(180.0)
@@ -345,13 +345,13 @@ finish:
                 If PModel_H = 1 Then
                     If PModel_W <> 1 Then
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(PModel_H)
+                        S1.Name = "Dstr_BoxGroup" & PModel_H
                         DiX = DiX + SingModel_Wd + Gap_W
                         S1.Move(DiY, DiX)
                     End If
                 Else
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                    S1.Name = "Dstr_BoxGroup" & CStr(PModel_H)
+                    S1.Name = "Dstr_BoxGroup" & PModel_H
                     If PModel_H Mod 2 = 0 Then
                         S1.Rotate(180.0)
                     End If
