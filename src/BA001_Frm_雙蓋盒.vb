@@ -753,10 +753,7 @@ Public Class BA001_Frm_雙蓋盒
         S1 = Draw.ActiveSelection.Group
         S1.Name = "Dstr_BoxGroup2"
 
-        Dim NxV1 As Object
-        NxV1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙)
-        NxV1.Activate()
-        NxV1 = Nothing
+        Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
     End Sub
     ''' <summary>
     ''' The first row keeps the drawn group as column 1 and duplicates it for the other columns;

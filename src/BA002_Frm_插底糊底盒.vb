@@ -155,9 +155,7 @@ Public Class BA002_Frm_插底糊底盒
         mod_DrawStar1.SW = (Val(txt_SizeRL.Text) / 10)
         mod_DrawStar1.SL = (Val(txt_SizeDep.Text) / 10)
         mod_DrawStar1.SH = (Val(txt_SizeHieght.Text) / 10)
-        Dim TempT As Single '插底
-        TempT = 插底高度(mod_DrawStar1.SL, mod_DrawStar1.SW)
-        InstrD32 = TempT
+        InstrD32 = 插底高度(mod_DrawStar1.SL, mod_DrawStar1.SW) '插底
         ' Model_W and Model_H are Integer, so the Single arguments are rounded, with halves going
         ' to the even number (2.5 → 2).
         Model_W = Model_W1

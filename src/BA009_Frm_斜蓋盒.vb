@@ -262,7 +262,6 @@ Public Class BA009_Frm_斜蓋盒
 
     '插底糊底盒
     Sub 插底糊底盒斜蓋盒()
-        Dim PicX(20) As Object
 
 
         座標值()
@@ -281,7 +280,7 @@ Public Class BA009_Frm_斜蓋盒
         LineGO1(Ax, Ay, 11, 12, 0)
 
 
-        PicX(5) = UP_lid1(Ax(12), Ay(12), SL, SW2, InsertSize, TonWd, 0, Kline_X, Kline_Y)
+        UP_lid1(Ax(12), Ay(12), SL, SW2, InsertSize, TonWd, 0, Kline_X, Kline_Y)
         ' These are copied right after UP_lid1 because Kline_X(1) and Kline_X(2) are read again
         ' after 糊底底片 for KLineX(3) and KLineX(4).
         KLineX(1) = mod_DrawStar1.Kline_X(1)
@@ -304,7 +303,7 @@ Public Class BA009_Frm_斜蓋盒
 
             End If
         Else
-            PicX(10) = 糊底底片(Ax(39), Ay(39), 0.0, SH, SW, SL, A_Size, Me)
+            糊底底片(Ax(39), Ay(39), 0.0, SH, SW, SL, A_Size, Me)
             KLineX(3) = mod_DrawStar1.Kline_X(1)
             KLineY(3) = mod_DrawStar1.Kline_Y(1)
             KLineX(4) = mod_DrawStar1.Kline_X(2)

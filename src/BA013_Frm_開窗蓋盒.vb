@@ -123,8 +123,6 @@ Public Class BA013_Frm_開窗蓋盒
 
 
             '-----------------------------------------------------------------------------
-            GoTo finish
-finish:
             全螢幕預覽()
         Catch ex As Exception
             MsgBox(ex.Message)
