@@ -1,7 +1,3 @@
-Imports DrawMakerEx.mainModule
-Imports DrawMakerEx.mod_單位轉換
-Imports DrawMakerEx.mod_Module1
-Imports DrawMakerEx.mod_DrawStar1
 
 Public Class BA013_Frm_開窗蓋盒
 #Region "宣告變數"
