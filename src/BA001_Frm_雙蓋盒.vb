@@ -340,20 +340,20 @@ Public Class BA001_Frm_雙蓋盒
             End Select
 
 
-            Dim SH1 As Double
+            Dim 張數 As Double
             ' Model_W * Model_H copies fit on one sheet. Any fraction of the quotient is rounded up
             ' to a whole sheet. Example: 1000 boxes at 3 per sheet gives 333.33, which becomes 334
             ' sheets.
-            SH1 = AppraiseNumber / (Model_W * Model_H)
-            If SH1 <> Int(SH1) Then
-                SH1 = Int(SH1) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
             ' The sheet total is split into whole lots of 500 (labLin) and the remainder
             ' (LabPaper). Example: 1150 sheets gives labLin 2 and LabPaper 150. Below 500 sheets,
             ' labLin is 0.
-            LabPaper.Text = Int(SH1 Mod 500)
-            If SH1 >= 500 Then
-                labLin.Text = (SH1 - Val(LabPaper.Text)) / 500.0#
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500.0#
             Else
                 labLin.Text = 0
             End If

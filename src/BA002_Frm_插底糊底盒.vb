@@ -357,17 +357,17 @@ Public Class BA002_Frm_插底糊底盒
                     pmh = 公分轉台寸(Heig_Size, 3)
             End Select
 
-            Dim tpp As Double
+            Dim 張數 As Double
             ' Sheets needed is boxes ordered divided by boxes per sheet, pushed up to the next whole
             ' sheet if any fraction remains. E.g. 1000 / (2 × 3) = 166.67 → 167, and 166.04 → 167
             ' too. Model_W and Model_H must be at least 1.
-            tpp = AppraiseNumber / (Model_W * Model_H)
-            If tpp <> Int(tpp) Then tpp = Int(tpp) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
             ' Counts go in reams of 500: LabPaper gets the leftover sheets and labLin the whole
             ' reams. E.g. 1167 sheets → 167 sheets and 2 reams; below 500 the ream count is 0.
-            LabPaper.Text = Int(tpp Mod 500)
-            If tpp >= 500 Then
-                labLin.Text = (tpp - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

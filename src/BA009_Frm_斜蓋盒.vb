@@ -641,17 +641,17 @@ Public Class BA009_Frm_斜蓋盒
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_Size, 3)
             End Select
-            Dim PaData As Double
+            Dim 張數 As Double
             ' Sheets per order is the quantity ÷ (columns × rows). Any fraction rounds up to a
             ' whole sheet. For 1000 ÷ 6: 166.67 becomes 167.
-            PaData = AppraiseNumber / (Model_W * Model_H)
+            張數 = AppraiseNumber / (Model_W * Model_H)
 
-            If PaData <> Int(PaData) Then PaData = Int(PaData) + 1
+            If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
             ' The count is split into whole 500-sheet lots and the remainder. For 1234: labLin = 2
             ' and LabPaper = 234.
-            LabPaper.Text = Int(PaData Mod 500)
-            If PaData >= 500 Then
-                labLin.Text = (PaData - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

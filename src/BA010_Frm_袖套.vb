@@ -301,16 +301,16 @@ Public Class BA010_Frm_袖套
                 Case My.Resources.寸 : pmw = 公分轉台寸(Wid_size, 3) : pmh = 公分轉台寸(Heig_Size, 3)
                 Case Else : pmw = 公分轉台寸(Wid_size, 3) : pmh = 公分轉台寸(Heig_Size, 3)
             End Select
-            Dim A As Double = AppraiseNumber / (Model_W * Model_H)
+            Dim 張數 As Double = AppraiseNumber / (Model_W * Model_H)
 
             ' Rounds a fractional sheet count up to the next whole sheet, e.g. 1000 pieces at 6
             ' per sheet gives 166.67 and then 167.
-            If A <> Int(A) Then A = Int(A) + 1
+            If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
             ' Splits the sheets into 500-sheet reams, with LabPaper holding the leftover sheets
             ' and labLin the whole reams. For example, 1167 sheets show as 2 reams and 167 sheets.
-            LabPaper.Text = Int(A Mod 500)
-            If A >= 500 Then
-                labLin.Text = ((A - Val(LabPaper.Text)) / 500)
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = ((張數 - Val(LabPaper.Text)) / 500)
             Else
                 labLin.Text = 0
             End If

@@ -262,14 +262,14 @@ Public Class BA013_Frm_開窗蓋盒
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            Dim msg As Double = AppraiseNumber / (Model_W * Model_H)
-            If msg <> Int(msg) Then
-                msg = Int(msg) + 1
+            Dim 張數 As Double = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
 
-            LabPaper.Text = Int(msg Mod 500)
-            If msg >= 500 Then
-                labLin.Text = (msg - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If
