@@ -367,8 +367,8 @@ Public Class BA001_Frm_雙蓋盒
 
     Public Overrides Sub 開始繪製()
 
-        Dim Wtonugsize As Single = 0
-        Dim Htonugsize As Single = 0
+        Dim pW As Single = 0
+        Dim pH As Single = 0
 
         Try
             '顯示等待滑鼠
@@ -377,7 +377,7 @@ Public Class BA001_Frm_雙蓋盒
 
             Me.WindowState = FormWindowState.Minimized
 
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), Wtonugsize, Htonugsize, Lin1, Paper1, True)
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
 
             SetNewPage()
 

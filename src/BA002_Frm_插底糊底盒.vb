@@ -387,7 +387,7 @@ Public Class BA002_Frm_插底糊底盒
     ''' ends in a message box.
     ''' </summary>
     Public Overrides Sub 開始繪製()
-        Dim rValue1 As Single = 0, Wt As Single = 0
+        Dim pW As Single = 0, pH As Single = 0
         Try
             If OpenCorelDraw() = False Then Exit Sub '判斷有沒有CorelDrawv11~14之中之一
 
@@ -395,7 +395,7 @@ Public Class BA002_Frm_插底糊底盒
             Me.WindowState = FormWindowState.Minimized
             '===========================================================================================END新增縮小視窗======2013/07/05===
 
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), rValue1, Wt, Lin1, Paper1, True)
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
 
             ' Must follow 計算A, which sets Wid_Size and Heig_Size in cm.
             SetNewPage() '圖頁設置

@@ -36,12 +36,12 @@ Public Class BA009_Frm_斜蓋盒
     Public Overrides Sub 開始繪製()
 
         Try
-            Dim Lin, Paper As Single
-            Lin = 0.0
-            Paper = 0.0
+            Dim pW, pH As Single
+            pW = 0.0
+            pH = 0.0
             If mainModule.OpenCorelDraw() = False Then Exit Sub
             WindowState = FormWindowState.Minimized
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), Lin, Paper, Lin1, Paper1, True)
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
             SetNewPage()
             ' The page is sized before drawing, because the name label and the tiling are placed
             ' relative to Wid_Size and Heig_Size.

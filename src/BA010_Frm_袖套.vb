@@ -40,13 +40,13 @@ Public Class BA010_Frm_袖套
         End Select
     End Sub
     Public Overrides Sub 開始繪製()
-        Dim isFrmX As Single
-        Dim isFrmY As Single
+        Dim pH As Single
+        Dim pW As Single
         Try
             If OpenCorelDraw() = False Then Exit Sub
-            isFrmY = 0 : isFrmX = 0
+            pW = 0 : pH = 0
             Me.WindowState = FormWindowState.Minimized
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), isFrmY, isFrmX, Lin1, Paper1, True)
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
             Call SetNewPage()
             DOC1.MasterPage.SetSize(Wid_size, Heig_Size)
             Dim py As Single = (Heig_Size / 2 - 0.5) * -1

@@ -90,13 +90,13 @@ Public Class BA013_Frm_開窗蓋盒
             Exit Sub
         End If
         Try
-            Dim Model_W1 As Single
-            Dim Model_H1 As Single
-            Model_W1 = 0.0
-            Model_H1 = 0.0
+            Dim pW As Single
+            Dim pH As Single
+            pW = 0.0
+            pH = 0.0
             Me.WindowState = FormWindowState.Minimized
 
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), Model_W1, Model_H1, Lin1, Paper1, True)
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
 
             Draw.Unit = cdrCentimeter
             Dim S3 As Object
