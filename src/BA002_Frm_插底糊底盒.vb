@@ -1050,18 +1050,18 @@ Public Class BA002_Frm_插底糊底盒
                 End If
             End If
 
-            Dim xxx As Single = 0, yyy As Single = 0
-            yyy = 0
+            Dim PositX As Single = 0, PositY As Single = 0
+            PositY = 0
             ' In the turned layout columns run along y, stepping SingModel_Wd + Gap_W, and rows
             ' run along x.
             For IW = 1 To Model_W
 
-                xxx = 0
+                PositX = 0
                 For IH = 1 To Model_H
                     If IH Mod 2 = 0 Then
-                        xxx = xxx + (singModel_Hd - UseCommon_distance) + Gap_H
+                        PositX = PositX + (singModel_Hd - UseCommon_distance) + Gap_H
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup2").Duplicate
-                        S1.Move(xxx, yyy)
+                        S1.Move(PositX, PositY)
                         S1.OrderToFront()
                         S1.Name = "Dstr_BoxTM_Line_W" & ICount
                     Else
@@ -1071,16 +1071,16 @@ Public Class BA002_Frm_插底糊底盒
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
 
                             If IH = 1 Then
-                                xxx = 0
+                                PositX = 0
                             Else
                                 If RadioStyls1.Checked = True And ChkMale_Female.Checked = True Then
-                                    xxx = xxx + singModel_Hd + TonMoveSize + Gap_H - Male_Famale
+                                    PositX = PositX + singModel_Hd + TonMoveSize + Gap_H - Male_Famale
                                 Else
-                                    xxx = xxx + singModel_Hd + TonMoveSize + Gap_H
+                                    PositX = PositX + singModel_Hd + TonMoveSize + Gap_H
                                 End If
                             End If
 
-                            S1.Move(xxx, yyy)
+                            S1.Move(PositX, PositY)
 
                             S1.OrderToFront()
                             S1.Name = "Dstr_BoxTM_Line_W" & ICount
@@ -1091,7 +1091,7 @@ Public Class BA002_Frm_插底糊底盒
 
 
                 Next
-                yyy = yyy + SingModel_Wd + Gap_W
+                PositY = PositY + SingModel_Wd + Gap_W
             Next
 
             ' Dstr_BoxGroup2 exists here only when 插底糊底盒換邊 ran, that is when Model_H > 1.
@@ -1109,22 +1109,22 @@ Public Class BA002_Frm_插底糊底盒
                 S1.Name = "Dstr_BoxGroup2"
             End If
 
-            Dim xxx As Single = 0, yyy As Single = 0
-            yyy = 0
+            Dim PositX As Single = 0, PositY As Single = 0
+            PositY = 0
             For IW = 1 To Model_W
 
-                xxx = 0
+                PositX = 0
                 For IH = 1 To Model_H
                     If IH Mod 2 = 0 Then
-                        xxx = xxx + (singModel_Hd - UseCommon_distance) + Gap_H + TonMoveSize
+                        PositX = PositX + (singModel_Hd - UseCommon_distance) + Gap_H + TonMoveSize
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup2").Duplicate
                         If CheckBoxChangeSide.Checked = True Then
-                            S1.Move(xxx, yyy + (mod_DrawStar1.SL - InsertSize))
+                            S1.Move(PositX, PositY + (mod_DrawStar1.SL - InsertSize))
                         Else
                             If PastLeft_Check.Checked = True Then
-                                S1.Move(xxx, yyy + (mod_DrawStar1.SL - InsertSize))
+                                S1.Move(PositX, PositY + (mod_DrawStar1.SL - InsertSize))
                             Else
-                                S1.Move(xxx, yyy + (mod_DrawStar1.SL + InsertSize))
+                                S1.Move(PositX, PositY + (mod_DrawStar1.SL + InsertSize))
                             End If
                         End If
                         S1.OrderToFront()
@@ -1135,16 +1135,16 @@ Public Class BA002_Frm_插底糊底盒
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
 
                             If IH = 1 Then
-                                xxx = 0
+                                PositX = 0
                             Else
                                 If RadioStyls1.Checked = True And ChkMale_Female.Checked = True Then
-                                    xxx = xxx + singModel_Hd + Gap_H - Male_Famale
+                                    PositX = PositX + singModel_Hd + Gap_H - Male_Famale
                                 Else
-                                    xxx = xxx + singModel_Hd + Gap_H
+                                    PositX = PositX + singModel_Hd + Gap_H
                                 End If
                             End If
 
-                            S1.Move(xxx, yyy)
+                            S1.Move(PositX, PositY)
 
                             S1.OrderToFront()
                             S1.Name = "Dstr_BoxTM_Line_W" & ICount
@@ -1154,7 +1154,7 @@ Public Class BA002_Frm_插底糊底盒
 
 
                 Next
-                yyy = yyy + SingModel_Wd + Gap_W
+                PositY = PositY + SingModel_Wd + Gap_W
             Next
             If Model_H > 1 Then Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup2").Delete()
         End If
