@@ -225,9 +225,9 @@ Public Class BA013_Frm_開窗蓋盒
 
 
         If Heig_size > Wid_Size Then
-            Dim SingleModeHeight = Heig_size
+            Dim tmp = Heig_size
             Heig_size = Wid_Size
-            Wid_Size = SingleModeHeight
+            Wid_Size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
