@@ -1,4 +1,3 @@
-
 Public Class BA013_Frm_開窗蓋盒
 #Region "宣告變數"
     Dim SL As Single   '要輸入的規格高
