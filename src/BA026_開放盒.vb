@@ -127,7 +127,7 @@ Public Class BA026_開放盒
         ' The group is turned about its centre, which shifts its corner. The move below puts the
         ' lower-left corner back where it was: it shifts by half the width–height difference,
         ' right and down.
-        S1.Rotate(-90.0)  ' Step (1)
+        S1.Rotate(-90.0)
 
         S1.Move((singModel_Hd - SingModel_Wd) / 2, -((singModel_Hd - SingModel_Wd) / 2))
 
@@ -157,7 +157,7 @@ Public Class BA026_開放盒
 
                         pm1w = SingModel_Wd * (i - 1) + Gap_W * (i - 1)
 
-                        S1.Move(y1, pm1w)  ' Step (2.1)
+                        S1.Move(y1, pm1w)
                     End If
                 Else
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
@@ -168,7 +168,7 @@ Public Class BA026_開放盒
                         pm1w = pm1w + SingModel_Wd + Gap_W
                     End If
 
-                    S1.Move(y1, pm1w)  ' Step (2.2)
+                    S1.Move(y1, pm1w)
 
                 End If
 
