@@ -753,9 +753,9 @@ Public Class BA015_Frm_上掀式黏貼盒1
             LineGO1(pX, pY, 1, 2, 1)
 
         Next
-        'B-C(上)
+        '舌根(上)
         LineGO1(KLineX, KLiney, 1, 2, 1)
-        'B-C(下)
+        '舌端(上)
         LineGO1(KLineX, KLiney, 3, 4, 1)
 
         '

@@ -498,9 +498,9 @@ Public Class BA018_Frm_方型中折盒
             wid_size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1) - (TunkoH - PLY / 2) * ((Model_W - Model_W Mod 2) / 2) + (TunkoH - PLY / 2)
         End If
         If Model_H Mod 2 = 1 Then
-            ' Each pair of rows nests, saving UseCommon_distance plus TunkoH. For Model_H = 2,
-            ' cell 41.45, no gap and UseCommon_distance 25, the height is 82.9 - 25 - 1.5 + 1.45 =
-            ' 57.85.
+            ' Each pair of rows nests, saving UseCommon_distance plus TunkoH. For Model_H = 2 (the
+            ' Else branch), cell 41.45, no gap and UseCommon_distance 25, the height is 82.9 - 25 -
+            ' 1.5 + 1.45 = 57.85.
             heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - (UseCommon_distance * ((Model_H - Model_H Mod 2) / 2)) - (TunkoH * ((Model_H - Model_H Mod 2) / 2))
         Else
             heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - (UseCommon_distance * ((Model_H - Model_H Mod 2) / 2)) - (TunkoH * ((Model_H - Model_H Mod 2) / 2)) + (TunkoH - PLY / 2)

@@ -45,7 +45,7 @@ Public Class BA020_Frm_六面盒
         If InitFlage = False Then Exit Function
         '將資料重新載入
         mod_DrawStar1.SW = Val(txt_SizeRL.Text) / 10  '寬度            
-        mod_DrawStar1.SH = Val(txt_SizeHieght.Text) / 10 '高度 100
+        mod_DrawStar1.SH = Val(txt_SizeHieght.Text) / 10 '高度
         mod_DrawStar1.SL = Val(txt_SizeDep.Text) / 10 '深度
         Paper_Gap = Val(txtPaper_Gap.Text) / 10
         Select Case bLabPrintUnit
@@ -168,11 +168,11 @@ Public Class BA020_Frm_六面盒
         AX(5) = AX(4) - (InsertSize - R)
         AY(5) = AY(4)
         AX(6) = AX(5) - R
-        AY(6) = AY(5) + R '4
+        AY(6) = AY(5) + R
         AX(7) = AX(6)
         AY(7) = AY(6) + SW - (R * 2)
         AX(8) = AX(7) + R
-        AY(8) = AY(7) + R ' '6
+        AY(8) = AY(7) + R
         AX(9) = AX(4)
         AY(9) = AY(8)
         AX(10) = AX(9) + SH / 2
@@ -222,7 +222,7 @@ Public Class BA020_Frm_六面盒
         AX(26) = AX(24) + SH
         AY(26) = AY(24)
         AX(27) = AX(26) + (InsertSize - R)
-        AY(27) = AY(26) '
+        AY(27) = AY(26)
         AX(28) = AX(27) + R
         AY(28) = AY(27) - R
 

@@ -375,7 +375,7 @@ Public Class BA025_Frm_插底糊底展示盒
 
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                         S1.Name = "Dstr_BoxGroup" & k
-                        If M Mod 2 = 0 Then  ''奇數列
+                        If M Mod 2 = 0 Then  ''偶數列
                             S1.Rotate(180.0)
                         End If
                         S1.Move(MoveX1, Movey1)
@@ -427,7 +427,7 @@ Public Class BA025_Frm_插底糊底展示盒
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                     S1.Name = "Dstr_BoxGroup" & M
 
-                    If M Mod 2 = 0 Then  ''奇數列
+                    If M Mod 2 = 0 Then  ''偶數列
                         S1.Rotate(180.0)
                     End If
                     If k > 1 Then

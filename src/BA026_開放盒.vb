@@ -572,7 +572,7 @@ Public Class BA026_開放盒
         Dim ToDepH As Single
 
         ' Defaults: 6-0.2 = 5.8.
-        ToDepH = (H - (DepPaper * 2))   ' 18
+        ToDepH = (H - (DepPaper * 2))
         ' The notch is a quarter of the depth, cut 3 board thicknesses deep. The two straight runs
         ' split what is left, so the profile spans exactly D in Y. Defaults: KinK 6.25, NowDepth
         ' (25-1-6.25)/2 = 8.875.
@@ -587,7 +587,7 @@ Public Class BA026_開放盒
                 DX(2) = DX(1) - DepW : DY(2) = DY(1) + DepW
                 DX(3) = DX(2) - ToDepH : DY(3) = DY(2)
 
-                DX(4) = DX(3) : DY(4) = DY(3) + (NowDepth) ' 5
+                DX(4) = DX(3) : DY(4) = DY(3) + (NowDepth)
                 DX(5) = DX(4) - (DepPaper * 3) : DY(5) = DY(4) + (DepPaper)
                 DX(6) = DX(5) : DY(6) = DY(5) + (KinK - (DepPaper * 2))
                 DX(7) = DX(6) + (DepPaper * 3) : DY(7) = DY(6) + (DepPaper)
@@ -603,7 +603,7 @@ Public Class BA026_開放盒
                 DX(2) = DX(1) + DepW : DY(2) = DY(1) + DepW
                 DX(3) = DX(2) + ToDepH : DY(3) = DY(2)
 
-                DX(4) = DX(3) : DY(4) = DY(3) + (NowDepth) ' 5
+                DX(4) = DX(3) : DY(4) = DY(3) + (NowDepth)
                 DX(5) = DX(4) + (DepPaper * 3) : DY(5) = DY(4) + (DepPaper)
                 DX(6) = DX(5) : DY(6) = DY(5) + (KinK - (DepPaper * 2))
                 DX(7) = DX(6) - (DepPaper * 3) : DY(7) = DY(6) + (DepPaper)
