@@ -103,7 +103,7 @@ Public Class BA019_Frm_三角盒
             DOC1.MasterPage.SetSize(wid_size, heig_size)
             Draw.ActivePage.Layers(resources.尺寸台紙).Activate()
             ' Sizes are held in centimetres, so ×10 shows them in millimetres.
-            Call 寫說明文字(0.3, -1, CStr(SL * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  " & "紙大: " & CStr(Val(LabPaperWd.Text)) & " X " & CStr(Val(LabPaperHd.Text)) & comPaperUnit.Text)
+            Call 寫說明文字(0.3, -1, SL * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  " & "紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             Call 三角盒繪製()
 
@@ -542,13 +542,13 @@ Public Class BA019_Frm_三角盒
                         ' original. Move is relative, so each offset is measured from that
                         ' original. The first cell is the original itself and gets no copy.
                         S1 = Draw.ActivePage.Layers(resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(i)
+                        S1.Name = "Dstr_BoxGroup" & i
                         S1.Move(DoMoveX, DoMoveY)
                     End If
                 Else
                     DoMoveY = DoMoveY + singModel_Hd + Gap_H
                     S1 = Draw.ActivePage.Layers(resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                    S1.Name = "Dstr_BoxGroup" & CStr(i)
+                    S1.Name = "Dstr_BoxGroup" & i
                     S1.Move(DoMoveX, DoMoveY)
 
                 End If
@@ -582,13 +582,13 @@ Public Class BA019_Frm_三角盒
                 If i = 1 Then ' 判斷是第一列或非第一列
                     If j <> 1 Then
                         S1 = Draw.ActivePage.Layers(resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(i)
+                        S1.Name = "Dstr_BoxGroup" & i
                         DoMoveX = DoMoveX + SingModel_Wd + Gap_W
                         S1.Move(DoMoveY, DoMoveX)
                     End If
                 Else
                     S1 = Draw.ActivePage.Layers(resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                    S1.Name = "Dstr_BoxGroup" & CStr(i)
+                    S1.Name = "Dstr_BoxGroup" & i
                     If j > 1 Then
                         DoMoveX = DoMoveX + SingModel_Wd + Gap_W
                     End If

@@ -325,7 +325,7 @@ Public Class BA025_Frm_插底糊底展示盒
             全螢幕預覽()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Exit Sub
 
         End Try

@@ -366,7 +366,7 @@ Public Class BA026_開放盒
 
         Catch EX As Exception
 
-            MsgBox(EX.Message.ToString)
+            MsgBox(EX.Message)
 
         End Try
 
@@ -417,7 +417,7 @@ Public Class BA026_開放盒
         SX.Fill.ApplyNoFill
         SX.Name = "Dstr_BoxTM_Line"
         SX.Selected = True
-        Call SetOutLineColor(0, (SX))
+        Call SetOutLineColor(0, SX)
 
         SX.Selected = False
 
@@ -479,7 +479,7 @@ Public Class BA026_開放盒
         SX.Fill.ApplyNoFill
         SX.Name = "Dstr_BoxTM_Line"
         SX.Selected = True
-        Call SetOutLineColor(0, (SX))
+        Call SetOutLineColor(0, SX)
 
         SX.Selected = False
 
@@ -705,7 +705,7 @@ Public Class BA026_開放盒
         SX.Fill.ApplyNoFill
         SX.Name = "Dstr_Boxk_Line"
         SX.Selected = True
-        Call SetOutLineColor(1, (SX))
+        Call SetOutLineColor(1, SX)
 
     End Sub
 
