@@ -97,14 +97,8 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
 
-            Dim pEnglish1, pEnGlish2 As Single
-
-            pEnglish1 = 0.3
-
-            pEnGlish2 = 0.3
-
             ' The sizes are shown in millimetres again, so they are multiplied back by 10.
-            寫說明文字(pEnglish1, pEnGlish2, Prof_Height * 10 & " X " & Prof_Width * 10 & " X " & Prof_Dh * 10 & "mm")
+            寫說明文字(0.3, 0.3, Prof_Height * 10 & " X " & Prof_Width * 10 & " X " & Prof_Dh * 10 & "mm")
 
             Call 上掀式黏貼盒()
 
@@ -279,8 +273,6 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
         Dim movex1 As Single
         Dim movey1 As Single
-        Dim modelsize As Single
-        Dim BrdSize As Single
         Dim j As Integer
 
         movex1 = 0
@@ -344,8 +336,6 @@ Public Class BA015_Frm_上掀式黏貼盒1
         Dim movex1 As Single
         Dim movey1 As Single
 
-        Dim modelsize As Single
-        Dim BrdSize As Single
         Dim j As Integer
 
         movex1 = 0
@@ -731,9 +721,6 @@ Public Class BA015_Frm_上掀式黏貼盒1
     Public Sub K線()
 
         Dim pX(2), pY(2) As Single
-        Dim KLINE1 As Integer
-
-        KLINE1 = 0
 
         crv = Draw.ActiveDocument.CreateCurve
 
@@ -741,8 +728,6 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
         ' The loop steps by 2 and reads i + 1, so index 25 is the last point used.
         For i = 0 To 25 Step 2
-
-            KLINE1 = KLINE1 + 1
 
             pX(1) = BX(i)
             pY(1) = BY(i)

@@ -615,8 +615,7 @@ Public Class BA019_Frm_三角盒
         ' Grip_Size is first read as millimetres. The unit cases below replace it, so a unit
         ' matching none of them keeps the millimetre-to-centimetre value.
         Grip_Size = Val(txtGrip_Size.Text) / 10
-        Dim Paper_Unit As String = bLabPrintUnit
-        Select Case Paper_Unit
+        Select Case bLabPrintUnit
             Case resources.公分
                 Grip_Size = Val(txtGrip_Size.Text)
             Case resources.吋

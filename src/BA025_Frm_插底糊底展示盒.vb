@@ -60,9 +60,7 @@ Public Class BA025_Frm_插底糊底展示盒
     ''' </summary>
     Private Sub BA025_Frm_插底糊底展示盒_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = SoftTitle
-        Me.Text = SoftTitle
         InitFlage = False
-        Me.Text = SoftTitle
         ' The title picks the style: tuck bottom, hook tuck (tuck plus chkInsertHook), or
         ' otherwise glued bottom.
         If SoftTitle = My.Resources.展示盒插底型 Then
@@ -134,7 +132,6 @@ Public Class BA025_Frm_插底糊底展示盒
     End Sub
 
     Public Overrides Function 計算A(ByVal Model_W1 As Single, ByVal Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, ByVal isPicture As Boolean) As Integer
-        Dim Unitleft As String
         ' Returns 0 until Load has finished setting the default sizes.
         If InitFlage = False Then Exit Function
         ' Sizes are entered in millimetres. Dividing by 10 gives the centimetres that 開始繪製 sets
@@ -222,7 +219,6 @@ Public Class BA025_Frm_插底糊底展示盒
         ' Gaps are counted only between columns.
         Wid_Size = SingModel_Wd * Model_W + Gap_W * (Model_W - 1) '寬
         Dim uuu As Single
-        uuu = UseCommon_distance * (Model_H Mod 2)
         ' Gives one overlap per even row, floor(Model_H / 2), matching the pull-back in 拼版. Five
         ' rows give 2 overlaps, and so do four.
         If Model_H Mod 2 = 0 Then
@@ -230,9 +226,6 @@ Public Class BA025_Frm_插底糊底展示盒
         Else
             uuu = UseCommon_distance * ((Model_H - 1) / 2) '有偶数 奇数行多加一行
         End If
-        Dim TonionModel_W As Int16
-        ' The number of complete groups of three rows. Seven rows give 2.
-        TonionModel_W = (Model_H - Model_H Mod 3) / 3
         Heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - uuu '長
         Dim sss As Single ''轉向
         ' The longer side always becomes the sheet width. TurnTo_Flage then makes 開始繪製 use 拼版轉向
@@ -259,8 +252,7 @@ Public Class BA025_Frm_插底糊底展示盒
         If isPicture = False Then
             pmw = Wid_Size
             pmh = Heig_size
-            Unitleft = bLabPrintUnit
-            Select Case Unitleft
+            Select Case bLabPrintUnit
                 Case My.Resources.公分
                     pmw = Wid_Size
                     pmh = Heig_size
@@ -586,14 +578,10 @@ Public Class BA025_Frm_插底糊底展示盒
         Draw.ActiveDocument.CreateSelection(Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_BoxTM_Line"), Draw.ActivePage.Layers(My.Resources.尺寸台紙).SelectableShapes("Dstr_Boxk_Line"))
         S1 = Draw.ActiveSelection.Group
         S1.Name = "Dstr_BoxGroup"
-        Dim SpA
-        SpA = Draw.ActivePage
-        SpA.Layers(My.Resources.尺寸台紙).Activate()
-        SpA = Nothing
+        Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate()
     End Sub
     Public Sub k線()
 
-        Dim f1(15)
         crv = Draw.ActiveDocument.CreateCurve
         ' The start point does not matter, because the curve is replaced by crv below.
         SX = Draw.ActiveLayer.CreateLineSegment(Cx(1), Cy(1), Cx(1), Cy(1))
