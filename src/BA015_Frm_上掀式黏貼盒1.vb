@@ -122,8 +122,8 @@ Public Class BA015_Frm_上掀式黏貼盒1
         ' Returns 0 and leaves every field unchanged until InitFlage is set.
         If InitFlage = False Then Exit Function
 
-        Dim ptemp As Single
-        Dim Appraise As Double
+        Dim tmp As Single
+        Dim 張數 As Double
 
         ' The inputs are in millimetres and are divided by 10, so all the geometry is in
         ' centimetres.
@@ -189,9 +189,9 @@ Public Class BA015_Frm_上掀式黏貼盒1
         ' The longer side always becomes the sheet width. When the sheet is swapped, TurnTo_Flage
         ' makes 開始繪製 use the rotated layout.
         If heig_size > wid_size Then
-            ptemp = heig_size
+            tmp = heig_size
             heig_size = wid_size
-            wid_size = ptemp
+            wid_size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -248,15 +248,15 @@ Public Class BA015_Frm_上掀式黏貼盒1
 
             ' The order quantity is split across the boxes per sheet, and any fraction of a sheet
             ' rounds up. For example, 1000 / 3 gives 333.33, which becomes 334 sheets.
-            Appraise = AppraiseNumber / (Model_W * Model_H)
-            If Appraise <> Int(Appraise) Then
-                Appraise = Int(Appraise) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
             ' LabPaper holds the sheets left over after whole 500-sheet reams, and labLin holds
             ' the ream count. For example, 1234 sheets gives 234 and 2.
-            LabPaper.Text = Int(Appraise Mod 500)
-            If Appraise >= 500 Then
-                labLin.Text = (Appraise - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

@@ -173,12 +173,12 @@ Public Class BA018_Frm_方型中折盒
     End Sub
 
     Public Sub 繪製盒型()
-        Dim W1, H1 As Single
+        Dim pW, pH As Single
         Try
             If OpenCorelDraw() = False Then Exit Sub
-            W1 = 0
-            H1 = 0
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), W1, H1, Lin1, Paper1, True)
+            pW = 0
+            pH = 0
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
             SetNewPage()
             ' The page is the computed sheet, in cm, including gaps and grip.
             DOC1.MasterPage.SetSize(wid_size, heig_size)
@@ -424,8 +424,8 @@ Public Class BA018_Frm_方型中折盒
     End Sub
 
     Public Overrides Function 計算A(ByVal Model_W1 As Single, ByVal Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, ByVal isPicture As Boolean) As Int32
-        Dim aaa As Single
-        Dim cc As Double
+        Dim tmp As Single
+        Dim 張數 As Double
         ' Returns 0 until the Load handler has set InitFlage, so calls made while the form is
         ' still being built compute nothing and leave the labels untouched.
         If InitFlage = False Then
@@ -508,9 +508,9 @@ Public Class BA018_Frm_方型中折盒
         ' The longer side always ends up as the sheet width. TurnTo_Flage then makes 繪製盒型 use 拼版轉向
         ' instead of 拼版.
         If heig_size > wid_size Then
-            aaa = heig_size
+            tmp = heig_size
             heig_size = wid_size
-            wid_size = aaa
+            wid_size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -552,15 +552,15 @@ Public Class BA018_Frm_方型中折盒
             End Select
             ' Any fraction of a sheet is rounded up. For 1000 boxes at 3 per sheet: 333.33 becomes
             ' 334, and 2001 boxes at 40 per sheet: 50.025 becomes 51.
-            cc = AppraiseNumber / (Model_W * Model_H)
-            If cc <> Int(cc) Then
-                cc = Int(cc) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
             ' Splits the count into whole 500-sheet units and leftover sheets. For 1200, LabPaper
             ' is 200 and labLin is 2.
-            LabPaper.Text = Int(cc Mod 500)
-            If cc >= 500 Then
-                labLin.Text = (cc - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

@@ -90,13 +90,13 @@ Public Class BA019_Frm_三角盒
         Try
             ' Nothing is drawn if the drawing program cannot be opened.
             If Not OpenCorelDraw() Then Exit Sub
-            Dim LW, LH As Single
-            LW = 0
-            LH = 0
+            Dim pW, pH As Single
+            pW = 0
+            pH = 0
             WindowState = FormWindowState.Minimized
             ' This must run before the page is sized, since it sets wid_size, heig_size and the
             ' point offsets. Passing isPicture True keeps the sheet count labels unchanged.
-            Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), LW, LH, Lin1, Paper1, True)
+            Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
 
 
             SetNewPage()

@@ -83,13 +83,13 @@ Public Class BA020_Frm_六面盒
             heig_size = (singModel_Hd * Model_H) + (Gap_H * (Model_H - 1)) ' 需算出單模高度
         End If
 
-        Dim aa As Single
+        Dim tmp As Single
         ' After this swap wid_size is never less than heig_size. TurnTo_Flage then makes 繪製盒型 use
         ' 拼版轉向 instead of 拼版.
         If heig_size > wid_size Then
-            aa = heig_size
+            tmp = heig_size
             heig_size = wid_size
-            wid_size = aa
+            wid_size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -125,16 +125,16 @@ Public Class BA020_Frm_六面盒
                     pmw = 公分轉台寸(wid_size, 3)
                     pmh = 公分轉台寸(heig_size, 3)
             End Select
-            Dim aaa As Double
+            Dim 張數 As Double
             ' Any fraction of a sheet rounds up: 100.04 becomes 101, and 1000/3 = 333.33 becomes
             ' 334.
-            aaa = AppraiseNumber / (Model_W * Model_H) '取片數 計算組數'進位10 20 30 40 50進位
-            If aaa <> Int(aaa) Then aaa = Int(aaa) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H) '取片數 計算組數'進位10 20 30 40 50進位
+            If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
             ' LabPaper holds the sheets left over after whole lots of 500, and labLin holds the
             ' number of those lots. 1234 sheets give 2 lots and 234 sheets.
-            LabPaper.Text = Int(aaa Mod 500)
-            If aaa >= 500 Then
-                labLin.Text = (aaa - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If
@@ -491,13 +491,13 @@ Public Class BA020_Frm_六面盒
         Try
             If OpenCorelDraw() = False Then Exit Sub
             Me.WindowState = FormWindowState.Minimized
-            Dim CX, CY As Single
-            CX = 0
-            CY = 0
+            Dim pW, pH As Single
+            pW = 0
+            pH = 0
             ' Recomputes sheet size, offsets and single-box sizes from the current entries, which
-            ' the page size, outline and layout below all read. CX and CY stay 0 because isPicture
+            ' the page size, outline and layout below all read. pW and pH stay 0 because isPicture
             ' is True.
-            Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), CX, CY, LinCount, PaperCount, True)
+            Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, LinCount, PaperCount, True)
             SetNewPage()
             ' Sizes are held in centimetres, so they are multiplied by 10 for the millimetre
             ' caption.

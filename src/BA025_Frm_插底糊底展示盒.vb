@@ -227,13 +227,13 @@ Public Class BA025_Frm_插底糊底展示盒
             uuu = UseCommon_distance * ((Model_H - 1) / 2) '有偶数 奇数行多加一行
         End If
         Heig_size = singModel_Hd * Model_H + Gap_H * (Model_H - 1) - uuu '長
-        Dim sss As Single ''轉向
+        Dim tmp As Single ''轉向
         ' The longer side always becomes the sheet width. TurnTo_Flage then makes 開始繪製 use 拼版轉向
         ' instead of 拼版.
         If Heig_size > Wid_Size Then
-            sss = Heig_size
+            tmp = Heig_size
             Heig_size = Wid_Size
-            Wid_Size = sss
+            Wid_Size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -267,18 +267,18 @@ Public Class BA025_Frm_插底糊底展示盒
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            Dim AA As Double
+            Dim 張數 As Double
             ' Sheets = order quantity / boxes per sheet, raised to the next whole sheet when a
             ' fraction remains. 1000 boxes at 6 per sheet go 166.67 → 167, and 100.01 → 101.
-            AA = AppraiseNumber / (Model_W * Model_H)
-            If AA <> Int(AA) Then
-                AA = Int(AA) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
             ' Sheets left over after whole reams of 500. 1167 sheets give 167 here and 2 reams
             ' below.
-            Me.LabPaper.Text = Int(AA Mod 500)
-            If AA >= 500 Then
-                Me.labLin.Text = (AA - Val(Me.LabPaper.Text)) / 500
+            Me.LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                Me.labLin.Text = (張數 - Val(Me.LabPaper.Text)) / 500
             Else
                 Me.labLin.Text = 0
             End If
@@ -293,10 +293,10 @@ Public Class BA025_Frm_插底糊底展示盒
         If OpenCorelDraw() = False Then Exit Sub
         Dim DOC
         Try
-            Dim Lin As Single
-            Dim Paper As Single
-            Lin = 0 : Paper = 0 : Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), Lin, Paper, Lin1, Paper1, True)
+            Dim pW As Single
+            Dim pH As Single
+            pW = 0 : pH = 0 : Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
             Draw.Unit = cdrUnit.cdrCentimeter
             DOC = Draw.CreateDocument() : DOC.Unit = cdrUnit.cdrCentimeter
             Call DOC.MasterPage.SetSize(Wid_Size, Heig_size)

@@ -180,9 +180,9 @@ Public Class BA026_開放盒
                                     ByRef pmw As Single, ByRef pmh As Single, _
                                     ByRef LIN1 As Single, ByRef PAPER1 As Single, isPicture As Boolean) As Integer
         Dim 單位 As String
-        Dim YY As Single
+        Dim tmp As Single
         Dim Myunit As String
-        Dim COM_Lin As Double
+        Dim 張數 As Double
 
 
         ' Returns 0 and sets nothing until Load has finished.
@@ -259,9 +259,9 @@ Public Class BA026_開放盒
         ' Wid_Size is kept as the longer side. TurnTo_Flage then makes 開始繪製 lay the copies out
         ' turned with 拼版轉向.
         If Heig_size > Wid_Size Then
-            YY = Heig_size
+            tmp = Heig_size
             Heig_size = Wid_Size
-            Wid_Size = YY
+            Wid_Size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -301,14 +301,14 @@ Public Class BA026_開放盒
 
         ' Sheets needed, rounded up to a whole sheet whenever any part of one is left. Example:
         ' 1000 pieces at 3 per sheet gives 333.3, then 334 sheets.
-        COM_Lin = AppraiseNumber / (Model_W * Model_H)
-        If COM_Lin <> Int(COM_Lin) Then COM_Lin = Int(COM_Lin) + 1
+        張數 = AppraiseNumber / (Model_W * Model_H)
+        If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
 
         ' Splits the sheet count into whole blocks of 500 (labLin) and the leftover sheets
         ' (LabPaper). Example: 1234 sheets gives 2 and 234.
-        LabPaper.Text = Int(COM_Lin Mod 500)
-        If COM_Lin >= 500 Then
-            labLin.Text = (COM_Lin - Val(LabPaper.Text)) / 500
+        LabPaper.Text = Int(張數 Mod 500)
+        If 張數 >= 500 Then
+            labLin.Text = (張數 - Val(LabPaper.Text)) / 500
         Else
             labLin.Text = 0
 
@@ -328,19 +328,19 @@ Public Class BA026_開放盒
     Public Overrides Sub 開始繪製()
 
         Dim myDoc As Object
-        Dim MW As Single
-        Dim MH As Single
+        Dim pW As Single
+        Dim pH As Single
 
         If OpenCorelDraw() = False Then Exit Sub
         Try
 
 
-            MW = 0
-            MH = 0
+            pW = 0
+            pH = 0
 
             WindowState = FormWindowState.Minimized
 
-            計算A(Val(labModel_W.Text), Val(labModel_H.Text), MW, MH, Lin1, Paper1, True)
+            計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, Lin1, Paper1, True)
 
             Draw.Unit = cdrCentimeter
             myDoc = Draw.CreateDocument
