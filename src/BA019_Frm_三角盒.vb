@@ -243,13 +243,13 @@ Public Class BA019_Frm_三角盒
         AY(33) = AY(32)
 
         ' This is the side flap, SideSize (1.5) wide, with a 0.5 taper at each end.
-        AX(34) = AX(33) - 1.5
+        AX(34) = AX(33) - SideSize
         AY(34) = AY(33) + 0.5
 
         AX(35) = AX(34)
         AY(35) = AY(34) + SH - Ply * 2 - 1
 
-        AX(36) = AX(35) + 1.5
+        AX(36) = AX(35) + SideSize
         AY(36) = AY(35) + 0.5
 
         AX(37) = AX(36)
