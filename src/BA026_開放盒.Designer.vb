@@ -1,8 +1,3 @@
-Imports System.Math
-Imports System.Array
-Imports VB = Microsoft.VisualBasic
-Imports System.Type
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BA026_開放盒
     Inherits DrawMakerEx.DrawMakerFrmBas1

@@ -1,8 +1,3 @@
-Imports System.Math
-Imports System.Array
-Imports VB = Microsoft.VisualBasic
-Imports System.Type
-
 Public Class BA026_開放盒
     Dim Gap_W As Single
     Dim Gap_H As Single
