@@ -267,18 +267,18 @@ Partial Public Class BA027_畚箕盒
             End Select
 
             '紙用量   
-            Dim a As Double = AppraiseNumber / (Model_W * Model_H)
+            Dim 張數 As Double = AppraiseNumber / (Model_W * Model_H)
 
             ' Sheets per box group are rounded up to a whole number. Example: 1000 / (3 × 2) gives
             ' 166.7, which becomes 167.
-            If a <> Int(a) Then
-                a = Int(a) + 1
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
 
             ' 500 sheets make one ream. Example: 1167 sheets gives 2 reams and 167 sheets.
-            LabPaper.Text = Int(a Mod 500)
-            If a >= 500 Then
-                labLin.Text = (a - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

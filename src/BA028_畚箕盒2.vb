@@ -195,17 +195,17 @@ Public Class BA028_畚箕盒2
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            Dim Oy0#
+            Dim 張數#
             ' Sheets = quantity / boxes per sheet, rounded up: 1000 / 3 gives 333.3, then 334, and
             ' 100.04 gives 101.
-            Oy0 = AppraiseNumber / (Model_W * Model_H)
-            If Oy0 <> Int(Oy0) Then
-                Oy0 = Int(Oy0) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
             ' Splits the count into whole blocks of 500 and the rest, e.g. 1234 gives 2 and 234.
-            LabPaper.Text = Int(Oy0 Mod 500)
-            If Oy0 >= 500 Then
-                labLin.Text = (Oy0 - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

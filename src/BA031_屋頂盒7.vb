@@ -83,10 +83,10 @@ Public Class BA031_屋頂盒7
             Dim Ht As Single = (HD - Mh) / 2
             Dim Wt As Single = Math.Abs(Ht / Math.Tan(90))
             InsertSize = 取得糊邊尺寸(SW)
-            Dim aa1 As Single = (SW / 2)
+            Dim EarSize As Single = (SW / 2)
             ' This clamp runs before A_Size is set from the radio buttons below, so it sees the
             ' value left by the previous call. The clamp is repeated after A_Size is set.
-            If aa1 > SH - A_Size Then aa1 = SH - A_Size
+            If EarSize > SH - A_Size Then EarSize = SH - A_Size
             '---塊蓋耳A1設定---------------------
             If RadioButton1.Checked = True Then '用面寬
                 A_Size = 0
@@ -131,8 +131,8 @@ Public Class BA031_屋頂盒7
             AppraiseNumber = CLng(Val(txtAppraiseNumber.Text))
             '-------------------------------
             Ply = 0.1
-            aa1 = (SW / 2)
-            If aa1 > SH - A_Size Then aa1 = SH - A_Size
+            EarSize = (SW / 2)
+            If EarSize > SH - A_Size Then EarSize = SH - A_Size
             Dim w_a As Single = SW * 0.3
             Dim h_a As Single = SD * 0.3
             W1 = (SD - SW) / 2
@@ -195,19 +195,19 @@ Public Class BA031_屋頂盒7
                         pmw = 公分轉台寸(wid_size, 3)
                         pmh = 公分轉台寸(heig_size, 3)
                 End Select
-                Dim ss As Double
+                Dim 張數 As Double
                 ' Rounds the sheet count up to a whole sheet. For example, 1000 / (2 * 3) = 166.67
                 ' gives 167, and 166.04 gives 167 too.
-                ss = AppraiseNumber / (Model_W * Model_H)
-                If ss <> Int(ss) Then
-                    ss = Int(ss) + 1
+                張數 = AppraiseNumber / (Model_W * Model_H)
+                If 張數 <> Int(張數) Then
+                    張數 = Int(張數) + 1
                 End If
                 ' Splits the sheet count into units of 500 and a remainder. For example, 1167
                 ' gives 167 sheets and (1167 - 167) / 500 = 2 units, and exactly 500 gives 0
                 ' sheets and 1 unit.
-                LabPaper.Text = Int(ss Mod 500)
-                If ss >= 500 Then
-                    labLin.Text = (ss - Val(LabPaper.Text)) / 500
+                LabPaper.Text = Int(張數 Mod 500)
+                If 張數 >= 500 Then
+                    labLin.Text = (張數 - Val(LabPaper.Text)) / 500
                 Else
                     labLin.Text = 0
                 End If
@@ -221,7 +221,7 @@ Public Class BA031_屋頂盒7
     Public Sub 屋頂盒繪製()
         Ply = 0.1
         ' Repeats the derivation in 計算A. Both must stay identical, or the drawn outline will not
-        ' match the page size and tiling offsets. aa1 uses the A_Size set by the last 計算A call.
+        ' match the page size and tiling offsets. EarSize uses the A_Size set by the last 計算A call.
         Dim A_Size_real(10), B_Size_Real(10) As Single
         Dim TP_1 As Single = 0.8
         TW = SW * 0.25 'T舌片=100*0.25=25
@@ -231,8 +231,8 @@ Public Class BA031_屋頂盒7
         Dim Ht As Single = (HD - Mh) / 2
         Dim Wt As Single = Math.Abs(Ht / Math.Tan(90))
         InsertSize = 取得糊邊尺寸(SW)
-        Dim aa1 As Single = (SW / 2)
-        If aa1 > SH - A_Size Then aa1 = SH - A_Size
+        Dim EarSize As Single = (SW / 2)
+        If EarSize > SH - A_Size Then EarSize = SH - A_Size
         ' MoveX leaves a 1 cm margin. MoveY raises the base line so the bottom flaps, which reach
         ' SH below it, stay on the page. This overrides the MoveX and MoveY set in 計算A.
         MoveY = (SH + SD + InsertSize + 1)
@@ -293,9 +293,9 @@ Public Class BA031_屋頂盒7
         Call 黏貼邊(AX(6), AY(6), InsertSize, SH + HD)
         '-------------------------------------------
         LineGO1(AX, AY, 7, 8, 0)
-        BoxEarNew2(AX(8) + SD, AY(8), aa1, SD, A_Size, B_Size, 2, 0)
+        BoxEarNew2(AX(8) + SD, AY(8), EarSize, SD, A_Size, B_Size, 2, 0)
         Call UP_lid1(AX(9), AY(9), SW, SD, InsertSize, 0, 1, Kline_X, Kline_Y)
-        BoxEarNew2(AX(9) + SD, AY(9), aa1, SD, A_Size, B_Size, 3, 0)
+        BoxEarNew2(AX(9) + SD, AY(9), EarSize, SD, A_Size, B_Size, 3, 0)
 
         LineGO1(AX, AY, 10, 11, 0)
 
@@ -587,13 +587,13 @@ Public Class BA031_屋頂盒7
 
             Draw.Unit = cdrCentimeter
 
-            Dim SW1 As Object
-            SW1 = Draw.CreateDocument
-            SW1.Unit = cdrCentimeter
+            Dim newDoc As Object
+            newDoc = Draw.CreateDocument
+            newDoc.Unit = cdrCentimeter
             ' The page is sized from the sheet dimensions computed by 計算A just above, so that call
             ' must come first.
-            SW1.MasterPage.SetSize(wid_size, heig_size)
-            LR1 = SW1.Pages(1).CreateLayer(My.Resources.尺寸台紙)
+            newDoc.MasterPage.SetSize(wid_size, heig_size)
+            LR1 = newDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
             Dim P1_Size As Single = 0.3
             Dim P1_MoveX As Single = -1
             ' Values are converted back to mm for the label, in the order depth X width X height.

@@ -19,7 +19,7 @@ Public Class BA037_三角盒開放式
     Private AX(50), AY(50) As Single
     Private Hd, TonW, TonH, R As Single
 
-    Private Sub B037_三角盒開放是_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub BA037_三角盒開放式_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = My.Resources.三角盒開放式
         PictureBox1.Image = My.Resources.PIC_三角盒開放式平面圖
         txt_SizeRL.Text = 60 '寬度
@@ -111,7 +111,7 @@ Public Class BA037_三角盒開放式
     Public Overrides Function 計算A(Model_W1 As Single, Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, isPicture As Boolean) As Integer
         Dim Aa As Single
         Dim HalfW As Single
-        Dim g1 As Double
+        Dim 張數 As Double
         Dim rR As Single
         Dim Mm1, Mm2 As Single
         ' Until Load sets InitFlage, returns 0 and leaves the ByRef outputs unchanged, so control
@@ -231,15 +231,15 @@ Public Class BA037_三角盒開放式
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            g1 = CDbl(AppraiseNumber) / (Model_W * Model_H)
+            張數 = CDbl(AppraiseNumber) / (Model_W * Model_H)
             ' Rounds the sheet count up to a whole sheet, e.g. 1000 boxes / 12 per sheet gives
             ' 83.3, then 84, and 2001 / 40 = 50.025 gives 51.
-            If g1 <> Int(g1) Then g1 = Int(g1) + 1
+            If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
             ' Splits sheets into full reams of 500 plus the remainder, e.g. 1234 sheets shows 234
             ' sheets and 2 reams.
-            LabPaper.Text = Int(g1 Mod 500) '
-            If g1 >= 500 Then
-                labLin.Text = (g1 - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500) '
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

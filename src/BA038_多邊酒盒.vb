@@ -164,17 +164,17 @@ Partial Public Class BA038_多邊酒盒
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
 
-            Dim fix_Appraise As Double
-            fix_Appraise = AppraiseNumber / (Model_W * Model_H)
-            If fix_Appraise <> Int(fix_Appraise) Then
-                fix_Appraise = Int(fix_Appraise) + 1
+            Dim 張數 As Double
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
 
             ' A ream is 500 sheets. LabPaper holds the loose remainder and labLin the full reams,
             ' so 1334 sheets shows as 2 reams and 334 sheets.
-            LabPaper.Text = Int(fix_Appraise Mod 500)
-            If fix_Appraise >= 500 Then
-                labLin.Text = (fix_Appraise - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

@@ -199,19 +199,19 @@ Public Class BA039_立方盒
             '單位轉換================================================
 
 
-            Dim a As Double
+            Dim 張數 As Double
             ' Sheets are rounded up to a whole sheet, so 1000 / 3 = 333.3 gives 334 and 2001 / 40
             ' = 50.025 gives 51.
-            a = AppraiseNumber / (Model_W * Model_H)
-            If a <> Int(a) Then
-                a = Int(a) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
-            ' Sheets are split into full reams of 500 plus a remainder. For a = 1234: LabPaper =
+            ' Sheets are split into full reams of 500 plus a remainder. For 張數 = 1234: LabPaper =
             ' 234 and labLin = (1234 - 234) / 500 = 2.
-            LabPaper.Text = Int(a Mod 500)
+            LabPaper.Text = Int(張數 Mod 500)
 
-            If a >= 500 Then
-                labLin.Text = (a - Val(LabPaper.Text)) / 500
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If

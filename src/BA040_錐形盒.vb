@@ -162,15 +162,15 @@ Public Class BA040_錐形盒
                 Case Else
                     pmw = 公分轉台寸(Wid_Size, 3) : pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            Dim AA As Double
+            Dim 張數 As Double
             ' Any part of a sheet left over bumps the count up: 1000 boxes at 3 per sheet gives
             ' 333.3, then 334, and 2001 at 40 gives 51.
-            AA = AppraiseNumber / (Model_W * Model_H)
-            If AA <> Int(AA) Then AA = Int(AA) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
             ' LabPaper holds the sheets beyond whole reams of 500 and labLin holds the ream count,
             ' so 1234 sheets show as 2 reams and 234 sheets.
-            LabPaper.Text = Int(AA Mod 500)
-            If AA >= 500 Then labLin.Text = (AA - Val(LabPaper.Text)) / 500 Else labLin.Text = 0
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then labLin.Text = (張數 - Val(LabPaper.Text)) / 500 Else labLin.Text = 0
             LIN1 = Val(labLin.Text)
             PAPER1 = Val(LabPaper.Text)
         End If
@@ -182,13 +182,13 @@ Public Class BA040_錐形盒
         If Not OpenCorelDraw() Then Exit Sub
         Try
             Dim DOC As Object
-            Dim aI, bI As Single
-            aI = 0
-            bI = 0
+            Dim pW, pH As Single
+            pW = 0
+            pH = 0
             Me.WindowState = System.Windows.Forms.FormWindowState.Minimized
-            ' This only recomputes the geometry. aI and bI are throwaway outputs, and TotalLin and
+            ' This only recomputes the geometry. pW and pH are throwaway outputs, and TotalLin and
             ' TotalPaper stay unchanged because isPicture is True.
-            Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), aI, bI, TotalLin, TotalPaper, True)
+            Call 計算A(Val(labModel_W.Text), Val(labModel_H.Text), pW, pH, TotalLin, TotalPaper, True)
             Draw.Unit = cdrCentimeter
             DOC = Draw.CreateDocument() ' 開啟新文件
             DOC.Unit = cdrCentimeter
