@@ -197,7 +197,7 @@ Partial Public Class BA027_畚箕盒
         MoveX = 0 + Paper_Gap
         '-----------------尺寸單位---------------------------------------------------------
         Select Case Me.bLabPrintUnit
-            Case CStr(My.Resources.公分)
+            Case My.Resources.公分
                 ' If the print unit matches none of the cases, Grip_Size keeps its previous value.
                 Grip_Size = (Val(txtGrip_Size.Text))
             Case My.Resources.吋
@@ -251,7 +251,7 @@ Partial Public Class BA027_畚箕盒
             pmh = Heig_size
 
             Select Case Me.bLabPrintUnit
-                Case CStr(My.Resources.公分)
+                Case My.Resources.公分
                     pmw = Wid_Size
                     pmh = Heig_size
                 Case My.Resources.吋

@@ -45,14 +45,14 @@ Public Class BA028_畚箕盒2
                         ' The first cell is the original group itself, so it is never duplicated.
                         If M > 1 Then
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                            S1.Name = "Dstr_BoxGroup" & CStr(M)
+                            S1.Name = "Dstr_BoxGroup" & M
                             S1.Move(Gx, Gy)
                         End If
                     Else
                         ' Offsets are from the original, on which each copy starts out.
                         Gy = singModel_Hd * (N - 1) + Gap_H * (N - 1) - UseCommon_distance * (N - 1)
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(M)
+                        S1.Name = "Dstr_BoxGroup" & M
                         S1.Move(Gx, Gy)
                     End If
                 Next
@@ -81,7 +81,7 @@ Public Class BA028_畚箕盒2
 
                     If J <> 1 Then
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(I)
+                        S1.Name = "Dstr_BoxGroup" & I
                         Gx = SingModel_Wd * (J - 1) + Gap_W * (J - 1)
                         ' The sheet is turned, so the row offset goes on x and the column offset
                         ' on y.
@@ -89,7 +89,7 @@ Public Class BA028_畚箕盒2
                     End If
                 Else
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                    S1.Name = "Dstr_BoxGroup" & CStr(I)
+                    S1.Name = "Dstr_BoxGroup" & I
                     If J > 1 Then
                         ' Later rows build the column offset step by step rather than from J.
                         Gx = Gx + SingModel_Wd + Gap_W
@@ -153,7 +153,7 @@ Public Class BA028_畚箕盒2
         Model_H = Model_H1
         Gap_W = Val(txtGap_W.Text) / 10
         Gap_H = Val(txtGap_H.Text) / 10
-        AppraiseNumber = CLng(Val(txtAppraiseNumber.Text))
+        AppraiseNumber = Val(txtAppraiseNumber.Text)
         Ply = 0.1
         ' One box spans the base plus a side flap each way, e.g. SW 20 and SH 6 give 32 cm.
         SingModel_Wd = SW + (SH * 2)
@@ -228,7 +228,7 @@ Public Class BA028_畚箕盒2
             myDoc.Unit = cdrCentimeter
             myDoc.MasterPage.SetSize(Wid_Size, Heig_size) '設定繪圖頁面尺寸
             LR1 = myDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙) 'definging a layer
-            寫說明文字(0.3, -1, CStr(SD * 10) & " X " & CStr(SW * 10) & " X " & CStr(SH * 10) & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) &
+            寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & SH * 10 & "mm  紙大: " & RoundA(Val(LabPaperWd.Text), 2, 0) &
                 " X " & RoundA(Val(LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
             畚箕盒繪製()
             If TurnTo_Flage Then

@@ -128,7 +128,7 @@ Public Class BA031_屋頂盒7
             Model_H = Model_H1
             Gap_W = Val(txtGap_W.Text) / 10
             Gap_H = Val(txtGap_H.Text) / 10
-            AppraiseNumber = CLng(Val(txtAppraiseNumber.Text))
+            AppraiseNumber = Val(txtAppraiseNumber.Text)
             '-------------------------------
             Ply = 0.1
             EarSize = (SW / 2)
@@ -637,7 +637,7 @@ Public Class BA031_屋頂盒7
                             ' Each copy is renamed so that only the unmoved original keeps the
                             ' name Dstr_BoxGroup. Copy names repeat within a column.
                             S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                            S1.Name = "Dstr_BoxGroup" & CStr(i)
+                            S1.Name = "Dstr_BoxGroup" & i
                             If (i Mod 2) <> 1 Then
                                 S1.Rotate(180.0)
                             End If
@@ -646,7 +646,7 @@ Public Class BA031_屋頂盒7
                     Else
                         M2 = M2 + singModel_Hd + Gap_H - UseCommon_distance
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(i)
+                        S1.Name = "Dstr_BoxGroup" & i
                         If (ii Mod 2) <> 1 Then
                             S1.Rotate(180.0)
                         End If
@@ -683,7 +683,7 @@ Public Class BA031_屋頂盒7
                 If ii = 1 Then
                     If i <> 1 Then
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                        S1.Name = "Dstr_BoxGroup" & CStr(ii)
+                        S1.Name = "Dstr_BoxGroup" & ii
                         xPos = xPos + SingModel_Wd + Gap_W
                         S1.Move(yPos, xPos)
                     End If
@@ -691,7 +691,7 @@ Public Class BA031_屋頂盒7
                     ' In rows 2 and later, odd-numbered rows are turned 180 degrees. Row 1 copies
                     ' are never turned.
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
-                    S1.Name = "Dstr_BoxGroup" & CStr(ii)
+                    S1.Name = "Dstr_BoxGroup" & ii
                     If (ii Mod 2) = 1 Then
                         S1.Rotate(180.0)
                     End If

@@ -231,7 +231,7 @@ Public Class BA037_三角盒開放式
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_size, 3)
             End Select
-            張數 = CDbl(AppraiseNumber) / (Model_W * Model_H)
+            張數 = AppraiseNumber / (Model_W * Model_H)
             ' Rounds the sheet count up to a whole sheet, e.g. 1000 boxes / 12 per sheet gives
             ' 83.3, then 84, and 2001 / 40 = 50.025 gives 51.
             If 張數 <> Int(張數) Then 張數 = Int(張數) + 1
