@@ -594,10 +594,8 @@ Public Class BA031_屋頂盒7
             ' must come first.
             newDoc.MasterPage.SetSize(wid_size, heig_size)
             LR1 = newDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            Dim P1_Size As Single = 0.3
-            Dim P1_MoveX As Single = -1
             ' Values are converted back to mm for the label, in the order depth X width X height.
-            寫說明文字(P1_Size, P1_MoveX, CStr(SD * 10) + " X " + CStr(SW * 10) + " X " + CStr(SH * 10) + "mm  紙大: " + CStr(RoundA(Val(LabPaperWd.Text), 2, 0)) + " X " + CStr(RoundA(Val(LabPaperHd.Text), 2, 0)) + comPaperUnit.Text)
+            寫說明文字(0.3, -1, CStr(SD * 10) + " X " + CStr(SW * 10) + " X " + CStr(SH * 10) + "mm  紙大: " + CStr(RoundA(Val(LabPaperWd.Text), 2, 0)) + " X " + CStr(RoundA(Val(LabPaperHd.Text), 2, 0)) + comPaperUnit.Text)
             屋頂盒繪製()
             If TurnTo_Flage = True Then Call 拼版轉向() Else Call 拼版()
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Editable = False
