@@ -166,11 +166,6 @@ Partial Public Class BA027_畚箕盒
         sH = Val(txt_SizeDep.Text) / 10
         SD = Val(txt_SizeHieght.Text) / 10
         Ply = 0.1
-        Dim M1() As Single
-        Dim M2() As Single
-        ReDim M1(10)
-        ReDim M2(10)
-        Dim R As Single = 0.8
         ' If no radio button is checked, A_Size and B_Size keep their previous values.
         If Me.RadioButton1.Checked = True Then
             A_Size = 0

@@ -108,8 +108,6 @@ Public Class BA028_畚箕盒2
         SH = Val(txt_SizeDep.Text) / 10
         SD = Val(txt_SizeHieght.Text) / 10 '備註寬 X 深 X 高
         Ply = 0.1
-        Dim X1(10), Y1(10) As Single
-        Dim Taper As Single = 0.8
         ' If no option is checked, A_Size and B_Size keep their values from the previous call.
         If RadioButton1.Checked Then
             A_Size = 0
@@ -124,7 +122,6 @@ Public Class BA028_畚箕盒2
             A_Size = Val(TxtUserDefPaperDep.Text) / 10
             B_Size = Val(TxtUserDefPaperDep.Text) / 10
         End If
-        Dim Z1 As Single = (B_Size / 2)
         EarSize = SH - B_Size
 
         Wid_Size = SW + (SH * 2) + 2
@@ -132,7 +129,6 @@ Public Class BA028_畚箕盒2
         Movey = SD + 1
         MoveX = 1
         Ply = 0.1
-        Taper = 0.8
         Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
         ' The drawing origin sits one margin in from the page edge and SD higher, because the side
@@ -300,7 +296,6 @@ Public Class BA028_畚箕盒2
         Dim FBX(10), FBY(10) As Single '前面寬度
         ' Corner curve size is a quarter of the side height, e.g. SH 6 gives 1.5.
         Dim M As Single = H / 4
-        Dim PaperD As Single = PaperDep / 2
         ' RL 0 draws the left side going left, RL 1 mirrors it to the right.
         Select Case RL
             Case 0

@@ -72,8 +72,6 @@ Public Class BA031_屋頂盒7
             SW = Val(txt_SizeRL.Text) / 10
             SD = Val(txt_SizeHieght.Text) / 10
             Ply = 0.1
-            Dim A_Size_real(10), B_Size_Real(10) As Single
-            Dim TP_1 As Single = 0.8
             TW = SW * 0.25 'T舌片=100*0.25=25
             Mh = SD * 0.6 '上蓋去掉T舌片高:Mh=60*0.6=36
             Dim HalfD As Single = SD / 2
@@ -133,8 +131,6 @@ Public Class BA031_屋頂盒7
             Ply = 0.1
             EarSize = (SW / 2)
             If EarSize > SH - A_Size Then EarSize = SH - A_Size
-            Dim w_a As Single = SW * 0.3
-            Dim h_a As Single = SD * 0.3
             W1 = (SD - SW) / 2
             R1 = W1 / SH
             R2 = R1 * 2
@@ -222,8 +218,6 @@ Public Class BA031_屋頂盒7
         Ply = 0.1
         ' Repeats the derivation in 計算A. Both must stay identical, or the drawn outline will not
         ' match the page size and tiling offsets. EarSize uses the A_Size set by the last 計算A call.
-        Dim A_Size_real(10), B_Size_Real(10) As Single
-        Dim TP_1 As Single = 0.8
         TW = SW * 0.25 'T舌片=100*0.25=25
         Mh = SD * 0.6 '上蓋去掉T舌片高:Mh=60*0.6=36
         Dim HalfD As Single = SD / 2

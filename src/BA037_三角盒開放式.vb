@@ -109,11 +109,8 @@ Public Class BA037_三角盒開放式
     End Sub
 
     Public Overrides Function 計算A(Model_W1 As Single, Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, isPicture As Boolean) As Integer
-        Dim Aa As Single
-        Dim HalfW As Single
         Dim 張數 As Double
         Dim rR As Single
-        Dim Mm1, Mm2 As Single
         ' Until Load sets InitFlage, returns 0 and leaves the ByRef outputs unchanged, so control
         ' events raised while the form loads compute nothing.
         If Not InitFlage Then Exit Function
@@ -121,9 +118,7 @@ Public Class BA037_三角盒開放式
         SW = Val(txt_SizeRL.Text) / 10 '模型寬度
         SD = Val(txt_SizeDep.Text) / 10 ' 模型深度
         Ply = 0.1
-        Dim C(10), D(10) As Single
         '********************
-        Aa = 0.8
         InsertSize = 取得糊邊尺寸(SW)
         ' Math.Sin works in radians, so 45° is Math.PI / 4 and the factor is ≈ 0.707: the two Hd
         ' sides meet square under the SD-deep lid. With a 60 mm depth (SD 6) Hd ≈ 4.24 cm.
@@ -132,8 +127,6 @@ Public Class BA037_三角盒開放式
         H2 = (Math.Sin(Math.PI / 4)) * R
         '************************
 
-        HalfW = SW / 2
-        If HalfW > SH - A_Size Then HalfW = SH - A_Size
         If RadioButton1.Checked Then
             A_Size = 0
             B_Size = 0.1
@@ -175,10 +168,6 @@ Public Class BA037_三角盒開放式
         AppraiseNumber = Val(txtAppraiseNumber.Text)
         Ply = 0.1
 
-        HalfW = SW / 2
-        If HalfW > SH - A_Size Then HalfW = SH - A_Size
-        Mm1 = SW * 0.3
-        Mm2 = SD * 0.3
 
 
         ' Body plus a side panel and a quarter-Hd ear margin each side, e.g. SW 20, Hd 4.24: 20 +

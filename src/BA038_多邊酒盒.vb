@@ -53,10 +53,7 @@ Partial Public Class BA038_多邊酒盒
         If InitFlage = False Then Return Nothing
 
 
-        Dim SH1 As Single
         Dim TMP_Amount As Single
-        Dim TMP() As Single
-        Dim TMPW() As Single
 
         ' Inputs are in mm. Dividing by 10 gives cm, which is the unit used by every size below.
         SW = Val(txt_SizeRL.Text) / 10
@@ -66,9 +63,6 @@ Partial Public Class BA038_多邊酒盒
         SW2 = SW / 2
         Ply = 0.1
 
-        ReDim TMP(10)
-        ReDim TMPW(10)
-        SH1 = 0.8
 
         If RadioButton1.Checked = True Then
             A_Size = 0

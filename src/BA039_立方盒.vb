@@ -107,13 +107,7 @@ Public Class BA039_立方盒
 
         Ply = 0.1
 
-        Dim bx(10) As Single, by(10) As Single
-        Dim Windsz As Single = 0.8
 
-        Dim SW1 As Single
-        Dim SD1 As Single
-        SW1 = SW * 0.3
-        SD1 = SD * 0.3
         If RadioButton1.Checked = True Then
             A_Size = 0
             B_Size = 0.1
@@ -263,8 +257,6 @@ Public Class BA039_立方盒
 
     Public Sub 立方盒繪製()
         Ply = 0.1
-        Dim bx(10) As Single, by(10) As Single
-        Dim Windsz As Single = 0.8
 
         Draw.ActivePage.Layers(My.Resources.尺寸台紙).Activate
 

@@ -50,7 +50,6 @@ Public Class BA040_錐形盒
         分析()
     End Sub
     Public Overrides Function 計算A(ByVal Model_W1 As Single, ByVal Model_H1 As Single, ByRef pmw As Single, ByRef pmh As Single, ByRef LIN1 As Single, ByRef PAPER1 As Single, ByVal isPicture As Boolean) As Integer
-        Dim EdgeW As Single
         ' Until Load sets InitFlage, this returns 0 and leaves the ByRef outputs unchanged.
         If Not InitFlage Then Exit Function
         ' Sizes are typed in mm and kept in cm.
@@ -82,13 +81,6 @@ Public Class BA040_錐形盒
         Gap_H = Val(txtGap_H.Text) / 10 '模組直間距mm公分
         AppraiseNumber = Val(txtAppraiseNumber.Text) '總數
         Ply = 0.1 '紙厚
-        Dim X(10), Y(10) As Single
-        Dim KS, TabW As Single
-        EdgeW = 0.8
-        KS = SW / 2
-        If KS > SH - A_Size Then KS = SH - A_Size
-        TabW = SW * 0.3
-        Dim TabD As Single = SD * 0.3
         ' If no option is checked, A_Size and B_Size keep their previous values.
         If RadioButton1.Checked Then
             A_Size = 0 : B_Size = 0.1
@@ -212,7 +204,6 @@ Public Class BA040_錐形盒
 
     Sub 錐形盒繪製()
         Ply = 0.1 '紙厚
-        Dim X(10), Y(10) As Single
         Dim TabW As Single = SW * 0.3
         Dim TabD As Single = SD * 0.3
         Draw.ActiveDocument.MasterPage.SetSize(Wid_Size, Heig_size)
@@ -287,18 +278,13 @@ Public Class BA040_錐形盒
     Sub 上耳朵(ByVal X As Single, ByVal Y As Single, ByVal RL As Integer)
         ' These locals shadow the fields of the same names. Local R1 is the half-difference that
         ' field W1 holds, local R2 equals field R1, and local W1 is 70% of SW.
-        Dim H1, H2 As Double
-        Dim R1, R2, W1, W2, W3 As Double
+        Dim R1, R2, W1 As Double
         Dim Ha As Single
         Dim PtX(20), PtY(20) As Single
         Dim KS As Single
         KS = SW / 2
         R1 = (SD - SW) / 2
         R2 = (R1 / SH)
-        H1 = Sin(R2 * 2) * SW
-        H2 = Sin(R2 * 2) * SD
-        W2 = SW * Cos(R2 * 2)
-        W3 = SD * Cos(R2 * 2)
         W1 = SW * 0.7
         ' This raises the flap tip to follow the side's angle; the defaults give tan(0.1538) × 4.2
         ' ≈ 0.65 cm.
