@@ -125,7 +125,7 @@ Partial Public Class BA027_畚箕盒
             If Y = 1 Then
                 X1 = 0
             End If
-            ' X1 restarts for each row and is built up cumulatively at 168.
+            ' X1 restarts for each row and is built up cumulatively in later rows.
             X1 = 0
             For X As Integer = 1 To Model_W
                 '-----------------槽型側板----------------------------

@@ -300,15 +300,15 @@ Public Class BA028_畚箕盒2
         Select Case RL
             Case 0
                 FBX(0) = X
-                FBY(0) = Y    '200
+                FBY(0) = Y
                 FBX(1) = FBX(0) - SH
-                FBY(1) = FBY(0)    '200
+                FBY(1) = FBY(0)
                 FBX(2) = FBX(1)
                 FBY(2) = FBY(1) - (D - M)
                 FBX(3) = FBX(2) + M
                 FBY(3) = FBY(2) - M
                 FBX(4) = FBX(3) + (H - M)
-                FBY(4) = FBY(3)      '440
+                FBY(4) = FBY(3)
                 Call LineGO1(FBX, FBY, 0, 2, 0)
                 With crv.CreateSubPath(FBX(2), FBY(2))
                     ' The control point is the sharp corner itself, so the side is rounded between
@@ -318,15 +318,15 @@ Public Class BA028_畚箕盒2
                 Call LineGO1(FBX, FBY, 3, 4, 0)
             Case 1
                 FBX(0) = X
-                FBY(0) = Y        '200
+                FBY(0) = Y
                 FBX(1) = FBX(0) + SH
-                FBY(1) = FBY(0)   '200
+                FBY(1) = FBY(0)
                 FBX(2) = FBX(1)
                 FBY(2) = FBY(1) - (D - M)
                 FBX(3) = FBX(2) - M
                 FBY(3) = FBY(2) - M
                 FBX(4) = FBX(3) - (H - M)
-                FBY(4) = FBY(3)      '440
+                FBY(4) = FBY(3)
                 Call LineGO1(FBX, FBY, 0, 2, 0)
                 With crv.CreateSubPath(FBX(2), FBY(2))
                     .AppendCurveSegment2(FBX(3), FBY(3), FBX(2), FBY(2) - M, FBX(3), FBY(3))
@@ -354,13 +354,13 @@ Public Class BA028_畚箕盒2
         Call LineGO1(FBX, FBY, 3, 4, 1)
 
         FBX(5) = AX(0) + SH
-        FBY(5) = AY(0) '200
+        FBY(5) = AY(0)
         FBX(6) = FBX(5) + SW
-        FBY(6) = FBY(5)      '440
+        FBY(6) = FBY(5)
         Call LineGO1(FBX, FBY, 5, 6, 1)
 
         FBX(7) = AX(0) + SH
-        FBY(7) = AY(0) '200
+        FBY(7) = AY(0)
         FBX(8) = FBX(7)
         FBY(8) = FBY(7) - SD
         Call LineGO1(FBX, FBY, 7, 8, 1)

@@ -86,10 +86,10 @@ Public Class BA031_屋頂盒7
             ' value left by the previous call. The clamp is repeated after A_Size is set.
             If EarSize > SH - A_Size Then EarSize = SH - A_Size
             '---塊蓋耳A1設定---------------------
-            If RadioButton1.Checked = True Then '用面寬
+            If RadioButton1.Checked = True Then '薄
                 A_Size = 0
                 B_Size = 0.1
-            ElseIf RadioButton2.Checked = True Then '所有寬除5
+            ElseIf RadioButton2.Checked = True Then '中
                 A_Size = 0.15
                 B_Size = 0.15
             ElseIf RadioButton3.Checked = True Then '改為0.2公分
@@ -228,7 +228,7 @@ Public Class BA031_屋頂盒7
         Dim EarSize As Single = (SW / 2)
         If EarSize > SH - A_Size Then EarSize = SH - A_Size
         ' MoveX leaves a 1 cm margin. MoveY raises the base line so the bottom flaps, which reach
-        ' SH below it, stay on the page. This overrides the MoveX and MoveY set in 計算A.
+        ' SH + SD + InsertSize below it, stay on the page. This overrides the MoveX and MoveY set in 計算A.
         MoveY = (SH + SD + InsertSize + 1)
         MoveX = 1
 

@@ -8,7 +8,7 @@ Public Class BA037_三角盒開放式
     Private AppraiseNumber As Long '出貨束數量
     Private Ply As Single, SX As Object, SD As Single
     Private W1, R1, R2, R3, H1, H2, W2, W3 As Double
-    Private Ha1, Ha2 As Single, TurnTo_Flage As Boolean '紙板厚度
+    Private Ha1, Ha2 As Single, TurnTo_Flage As Boolean '是否拼版轉向
     Private Wid_Size, Heig_size As Single
     Private MoveX, Movey As Single
     Private SingModel_Wd, singModel_Hd As Single
@@ -23,11 +23,11 @@ Public Class BA037_三角盒開放式
         Me.Text = My.Resources.三角盒開放式
         PictureBox1.Image = My.Resources.PIC_三角盒開放式平面圖
         txt_SizeRL.Text = 60 '寬度
-        TxtUserDefPaperDep.Text = 2 '印刷模型摺痕 
+        TxtUserDefPaperDep.Text = 2 '自訂紙厚
         GroupBoxStyle.Visible = False '緊壓面型式分類
         GroupBoxTon1.Visible = False
         GroupBoxEarStyle.Visible = False '印刷模型類別_榫部型式分類
-        txt_SizeDep.Text = 60 '厚度
+        txt_SizeDep.Text = 60 '深度
         txt_SizeRL.Text = 200 '長度
         txt_SizeHieght.Visible = False '高度
         Label6.Visible = False
@@ -240,7 +240,7 @@ Public Class BA037_三角盒開放式
     End Function
 
     Public Overrides Sub 開始繪製()
-        Dim Doc01 As Object '文件編號
+        Dim Doc01 As Object '新文件
         Dim X As Single
         Dim Y As Single
         If Not OpenCorelDraw() Then Exit Sub '檢查Corel

@@ -358,7 +358,7 @@ Partial Public Class BA038_多邊酒盒
         AY(12) = AY(0)
         AX(13) = AX(12) - SW
         AY(13) = AY(0)
-        ' Points 14 to 19 sit at mid-height SH2 and are used as crease ends in K線.
+        ' Points 14 to 19 sit at mid-height SH2; K線 uses 14 as a crease end.
         AX(14) = AX(8) + SW2
         AY(14) = AY(1)
         AX(15) = AX(1) + SW

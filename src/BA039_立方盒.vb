@@ -8,7 +8,7 @@ Public Class BA039_立方盒
 
     Dim Gap_W As Single
     Dim Gap_H As Single
-    Dim SW2 As Single '車位
+    Dim SW2 As Single '邊長的一半
 
 
     Dim Paper_Gap As Single
@@ -20,7 +20,7 @@ Public Class BA039_立方盒
     Dim Ply As Single
 
     Dim SX
-    Dim SD As Single '綁帶距離
+    Dim SD As Single '深度,等於 SW
     Dim W1 As Double, R1 As Double, R2 As Double, R3 As Double, H1 As Double, H2 As Double, W2 As Double, W3 As Double
 
 

@@ -22,9 +22,9 @@ Public Class BA040_錐形盒
     Dim singModel_Hd As Single
     Dim UseCommon_distance As Single
     Dim InsertSize As Single
-    Dim TotalLin As Single '線
+    Dim TotalLin As Single '令
     Dim TotalPaper As Single '紙
-    Dim Lin2(230) As Single '線
+    Dim Lin2(230) As Single '令
     Dim Paper2(230) As Single '紙
     Dim Ax(60), Ay(60) As Single '計算
     Dim W3A As Single
@@ -385,28 +385,27 @@ Public Class BA040_錐形盒
         PtX(1) = Ax(0) : PtY(1) = Ay(0) : PtX(2) = Ax(9) : PtY(2) = Ay(9)
         LineGO1(PtX, PtY, 1, 2, 1)
         PtX(3) = Ax(1) : PtY(3) = Ay(1) : PtX(4) = Ax(8) : PtY(4) = Ay(8)
-        LineGO1(PtX, PtY, 3, 4, 1)  '1
+        LineGO1(PtX, PtY, 3, 4, 1)
         PtX(5) = Ax(9) : PtY(5) = Ay(9) : PtX(6) = Ax(10) : PtY(6) = Ay(10)
         LineGO1(PtX, PtY, 5, 6, 1)
         PtX(7) = Ax(0) : PtY(7) = Ay(0) : PtX(8) = Ax(23) : PtY(8) = Ay(23)
-        LineGO1(PtX, PtY, 7, 8, 1)  '2
+        LineGO1(PtX, PtY, 7, 8, 1)
         PtX(9) = Ax(9) : PtY(9) = Ay(9) : PtX(10) = Ax(12) : PtY(10) = Ay(12)
         LineGO1(PtX, PtY, 9, 10, 1)
         PtX(11) = Ax(0) : PtY(11) = Ay(0) : PtX(12) = Ax(21) : PtY(12) = Ay(21)
-        LineGO1(PtX, PtY, 11, 12, 1)  '3
+        LineGO1(PtX, PtY, 11, 12, 1)
         PtX(13) = Ax(12) : PtY(13) = Ay(12) : PtX(14) = Ax(21) : PtY(14) = Ay(21)
         LineGO1(PtX, PtY, 13, 14, 1)
         PtX(15) = Ax(11) : PtY(15) = Ay(11) : PtX(16) = Ax(12) : PtY(16) = Ay(12)
-        LineGO1(PtX, PtY, 15, 16, 1) '4
+        LineGO1(PtX, PtY, 15, 16, 1)
         PtX(17) = Ax(21) : PtY(17) = Ay(21) : PtX(18) = Ax(22) : PtY(18) = Ay(22)
         LineGO1(PtX, PtY, 17, 18, 1)
         PtX(19) = Ax(13) : PtY(19) = Ay(13) : PtX(20) = Ax(20) : PtY(20) = Ay(20)
         LineGO1(PtX, PtY, 19, 20, 1)
         PtX(21) = Ax(10) : PtY(21) = Ay(10) : PtX(22) = Ax(11) : PtY(22) = Ay(11)
-        LineGO1(PtX, PtY, 21, 22, 1) '5
+        LineGO1(PtX, PtY, 21, 22, 1)
         PtX(23) = Ax(23) : PtY(23) = Ay(23) : PtX(24) = Ax(22) : PtY(24) = Ay(22)
         LineGO1(PtX, PtY, 23, 24, 1)
-        '6
         SX.Curve.CopyAssign(crv)
         SX.Fill.ApplyNoFill()
         SX.Name = "Dstr_Boxk_Line"
@@ -467,7 +466,7 @@ Public Class BA040_錐形盒
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate()
                         S1.Name = "Dstr_BoxGroup" & Beside
                         If (Below + Beside) Mod 2 = 0 Then
-                        Else '偶數
+                        Else '奇數
                             S1.Rotate(180.0)
                         End If
                         S1.Move(TW_X, TIN_Y)
