@@ -1,5 +1,3 @@
-Imports System.ComponentModel ，System.Array
-Imports System.Drawing.Drawing2D ，System.Drawing.Printing
 Public Class BA031_屋頂盒7
     Dim AX(50) As Single
     Dim AY(50) As Single

@@ -1,7 +1,6 @@
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
-Imports System.xml
 Public Class BA039_立方盒
     Inherits DrawMakerFrmBas1
 
