@@ -304,7 +304,6 @@ Public Class BA031_屋頂盒7
         SX.Selected = True
         SetOutLineColor(0, SX)
         SX.Selected = False
-        SX.Selected = False
         ' K線 replaces crv and SX, so it must run only after the outline curve has been copied into
         ' SX and named.
         Call K線()

@@ -262,11 +262,8 @@ Public Class BA040_錐形盒
         SX.Selected = True
         Call SetOutLineColor(0, SX)
         SX.Selected = False
-        SX.Curve.CopyAssign(crv)
-        SX.Fill.ApplyNoFill()
         SX.Name = "Dstr_BoxTM_Line"
         SX.Selected = True
-        Call SetOutLineColor(0, SX)
         Call K線()
         ' The outline and fold curves are found by these names, and the layout routines find the
         ' group by "Dstr_BoxGroup", so all three names must stay as they are.
@@ -411,9 +408,6 @@ Public Class BA040_錐形盒
         SX.Name = "Dstr_Boxk_Line"
         SX.Selected = True
         Call SetOutLineColor(1, SX)
-        SX.Curve.CopyAssign(crv)
-        SX.Fill.ApplyNoFill()
-        SX.Name = "Dstr_Boxk_Line"
     End Sub
 
     Sub 拼版()
