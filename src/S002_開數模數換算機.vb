@@ -4,7 +4,7 @@
 ''' </summary>
 Friend Class S002_開數模數換算機
 	Inherits System.Windows.Forms.Form
-	Dim IsInitializing As Boolean
+	Dim IsLoaded As Boolean
 
 
 
@@ -415,7 +415,7 @@ Friend Class S002_開數模數換算機
     Private Sub frm開數模數換算機_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' Set before 紙張尺寸 so the preset text it writes triggers 分析 through the TextChanged
         ' handlers.
-        IsInitializing = True
+        IsLoaded = True
         紙張尺寸()
     End Sub
 
@@ -478,7 +478,7 @@ Friend Class S002_開數模數換算機
     Private Sub Text1_0_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1_0.TextChanged
         ' Text set by ApplyResources inside InitializeComponent fires this before Load, and the
         ' flag is still False then, so it is skipped.
-        If Not IsInitializing Then Exit Sub
+        If Not IsLoaded Then Exit Sub
         分析()
     End Sub
 
@@ -491,12 +491,12 @@ Friend Class S002_開數模數換算機
     End Sub
 
     Private Sub Text1_1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Text1_1.TextChanged
-        If Not IsInitializing Then Exit Sub
+        If Not IsLoaded Then Exit Sub
         分析()
     End Sub
 
     Private Sub Combo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo2.Click
-        If IsInitializing Then Exit Sub
+        If IsLoaded Then Exit Sub
         紙張尺寸()
         Label1_5.Text = Combo2.Text
         分析()
@@ -507,12 +507,12 @@ Friend Class S002_開數模數換算機
     End Sub
 
     Private Sub Text1_2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not IsInitializing Then Exit Sub
+        If Not IsLoaded Then Exit Sub
         分析()
     End Sub
 
     Private Sub Text1_3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not IsInitializing Then Exit Sub
+        If Not IsLoaded Then Exit Sub
         分析()
     End Sub
 
@@ -520,7 +520,7 @@ Friend Class S002_開數模數換算機
     ''' A unit change reloads the presets, relabels the unit and recomputes.
     ''' </summary>
     Private Sub Combo2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo2.TextChanged
-        If Not IsInitializing Then Exit Sub
+        If Not IsLoaded Then Exit Sub
         紙張尺寸()
         Label1_5.Text = Combo2.Text
         分析()
@@ -531,7 +531,7 @@ Friend Class S002_開數模數換算機
     ''' presets.
     ''' </summary>
     Private Sub Combo1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Combo1.TextChanged
-        If IsInitializing Then
+        If IsLoaded Then
             If Combo1.Text = "自訂" Then
                 Text1_0.Enabled = True
                 Text1_1.Enabled = True
