@@ -23,8 +23,8 @@ Friend Class S002_開數模數換算機
         Dim T As Single
         Dim C_pen As New Pen(Color.Blue, 2)
 
-        Dim Paperwidth, PaperHeight As Single
         Dim PeW, PeH As Single
+        Dim PaperWidth, PaperHeight As Single
 
         Dim W_Rem, H_Rem As Single
         Dim W_Remainder, H_Remainder As Single
@@ -33,12 +33,12 @@ Friend Class S002_開數模數換算機
 
         ' Val yields 0 for empty or non-numeric text, so blank boxes are caught by the zero check
         ' below.
-        PeW = Val(Text1_0.Text)
-        PeH = Val(Text1_1.Text)
-        Paperwidth = Val(Text1_2.Text)
-        PaperHeight = Val(Text1_3.Text)
+        PaperWidth = Val(Text1_0.Text)
+        PaperHeight = Val(Text1_1.Text)
+        PeW = Val(Text1_2.Text)
+        PeH = Val(Text1_3.Text)
 
-        If PeW = 0 Or Paperwidth = 0 Or PeH = 0 Or PaperHeight = 0 Then
+        If PaperWidth = 0 Or PeW = 0 Or PaperHeight = 0 Or PeH = 0 Then
             MsgBox("值為零")
             Call s.Clear(Color.White)
             Exit Sub
@@ -54,7 +54,7 @@ Friend Class S002_開數模數換算機
         ' Example: sheet 31×43 and piece 10×15 give 3 across and 2 down, so 6 pieces, with W_Rem 1
         ' and H_Rem 13.
         Dim reverse, Reverse2 As Boolean
-        一裁數 = 垂直法模數(PeW, PeH, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+        一裁數 = 垂直法模數(PaperWidth, PaperHeight, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
         ' The model and remainder variables are shared ByRef outputs, so each result is copied out
         ' before the next call overwrites it.
         W_Rem = W_Remainder : H_Rem = H_Remainder
@@ -70,9 +70,9 @@ Friend Class S002_開數模數換算機
             ' orientations are counted in it and the other leftover is dropped.
             If W_Rem >= H_Rem Then
                 'check sizes
-                甲裁數 = 垂直法模數(W_Rem, PeH, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+                甲裁數 = 垂直法模數(W_Rem, PaperHeight, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
                 W甲 = W_Model : H甲 = H_Model
-                乙裁數 = 垂直法模數(PeH, W_Rem, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+                乙裁數 = 垂直法模數(PaperHeight, W_Rem, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
                 W乙 = W_Model : H乙 = H_Model
 
                 If 甲裁數 > 乙裁數 Then
@@ -84,9 +84,9 @@ Friend Class S002_開數模數換算機
                 End If
             Else
                 'check sizes
-                甲裁數 = 垂直法模數(PeW, H_Rem, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+                甲裁數 = 垂直法模數(PaperWidth, H_Rem, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
                 W甲 = W_Model : H甲 = H_Model
-                乙裁數 = 垂直法模數(H_Rem, PeW, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+                乙裁數 = 垂直法模數(H_Rem, PaperWidth, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
                 W乙 = W_Model : H乙 = H_Model
 
                 If 甲裁數 > 乙裁數 Then
@@ -99,7 +99,7 @@ Friend Class S002_開數模數換算機
 
             End If
         End If
-        三裁數 = 垂直法模數(PeH, PeW, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+        三裁數 = 垂直法模數(PaperHeight, PaperWidth, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
         ' The call above passes the sheet sides swapped, which counts the piece turned 90°. In the
         ' example this gives 4 × 2 = 8 with W_Rem 3 and H_Rem 1.
         W_Rem = W_Remainder : H_Rem = H_Remainder
@@ -111,9 +111,9 @@ Friend Class S002_開數模數換算機
             四裁數 = 0 : W4_Model = 0 : H4_Model = 0
         ElseIf H_Rem >= W_Rem Then
             'check sizes
-            甲裁數 = 垂直法模數(PeH, H_Rem, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+            甲裁數 = 垂直法模數(PaperHeight, H_Rem, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
             W甲 = W_Model : H甲 = H_Model
-            乙裁數 = 垂直法模數(H_Rem, PeH, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+            乙裁數 = 垂直法模數(H_Rem, PaperHeight, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
             W乙 = W_Model : H乙 = H_Model
 
             If 甲裁數 > 乙裁數 Then
@@ -126,9 +126,9 @@ Friend Class S002_開數模數換算機
         Else
 
             'check sizes
-            甲裁數 = 垂直法模數(PeW, W_Rem, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+            甲裁數 = 垂直法模數(PaperWidth, W_Rem, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
             W甲 = W_Model : H甲 = H_Model
-            乙裁數 = 垂直法模數(W_Rem, PeW, Paperwidth, PaperHeight, W_Model, H_Model, W_Remainder, H_Remainder)
+            乙裁數 = 垂直法模數(W_Rem, PaperWidth, PeW, PeH, W_Model, H_Model, W_Remainder, H_Remainder)
             W乙 = W_Model : H乙 = H_Model
 
             If 甲裁數 > 乙裁數 Then
@@ -150,18 +150,18 @@ Friend Class S002_開數模數換算機
         If (一裁數 + 二裁數) > (三裁數 + 四裁數) Then
             R1 = W1_Model
             R2 = H1_Model
-            Rr1 = Paperwidth
-            Rr2 = PaperHeight
+            Rr1 = PeW
+            Rr2 = PeH
             R3 = W2_Model
             R4 = H2_Model
             R_Reverse = reverse
         Else
             ' The turned counts are mapped back onto the unturned sheet frame. Columns come from
-            ' H3 with cell width PaperHeight, and rows from W3 with cell height Paperwidth.
+            ' H3 with cell width PeH, and rows from W3 with cell height PeW.
             R1 = H3_Model
             R2 = W3_Model
-            Rr1 = PaperHeight
-            Rr2 = Paperwidth
+            Rr1 = PeH
+            Rr2 = PeW
             R4 = W4_Model
             R3 = H4_Model
             R_Reverse = Reverse2
@@ -192,7 +192,7 @@ Friend Class S002_開數模數換算機
         Call s.Clear(Color.White)
         ' The sheet outline is drawn in blue and the pieces in SandyBrown after the pen colour
         ' changes.
-        Call s.DrawRectangle(C_pen, bb, bb, PeW * T, PeH * T)
+        Call s.DrawRectangle(C_pen, bb, bb, PaperWidth * T, PaperHeight * T)
         C_pen.Color = Color.SandyBrown
 
         Dim W_r, WAR As Single
