@@ -29,7 +29,6 @@ Friend Class S002_開數模數換算機
         Dim W_Rem, H_Rem As Single
         Dim W_Remainder, H_Remainder As Single
         Dim i, j As Single
-        Dim M As Single
 
         ' Val yields 0 for empty or non-numeric text, so blank boxes are caught by the zero check
         ' below.
@@ -170,12 +169,6 @@ Friend Class S002_開數模數換算機
         ' The shown count is R1*R2 + R3*R4, in Integer so that it may pass 32767.
         Label2.Text = CStr(R1 * R2 + R3 * R4)
 
-        '----- Text1computing format
-        If Val(Text1_0.Text) > Val(Text1_1.Text) Then
-            M = Val(Text1_0.Text)
-        Else
-            M = Val(Text1_1.Text)
-        End If
 
         ' Scale in pixels per unit is fitted to the height first and falls back to the width if
         ' the sheet would overflow. Example: a 200 px high box and a sheet height of 43 give T =
@@ -423,8 +416,6 @@ Friend Class S002_開數模數換算機
     End Sub
 
     Private Sub frm開數模數換算機_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
-        Dim s As PictureBox = Me.Picture2
-        s = Nothing
     End Sub
 
     Private Sub Picture2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -448,8 +439,6 @@ Friend Class S002_開數模數換算機
     End Sub
 
     Private Sub 開數模數計算機frm_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 
         A000_IconMain.Show()
     End Sub
