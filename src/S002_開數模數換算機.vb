@@ -376,8 +376,7 @@ Friend Class S002_開數模數換算機
     End Sub
 
     ''' <summary>
-    ''' Turns every keystroke into Chr(0) and marks it handled, so the combo text changes only by
-    ''' picking from the list.
+    ''' Would swallow every keystroke, but no event is wired to it or to Combo2_KeyPress.
     ''' </summary>
     Private Sub Combo1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
