@@ -125,7 +125,7 @@ Public Class G013格板襯底frm
         Try
 
 
-            Dim docNev
+            Dim doc
 
             ' Nothing is drawn if CorelDRAW cannot be opened.
             If OpenCorelDraw() = False Then Exit Sub
@@ -137,11 +137,11 @@ Public Class G013格板襯底frm
             Call 計算()
 
             Draw.Unit = cdrCentimeter
-            docNev = Draw.CreateDocument
-            docNev.Unit = cdrCentimeter
-            docNev.MasterPage.SetSize(Wid_size, Heig_size)
+            doc = Draw.CreateDocument
+            doc.Unit = cdrCentimeter
+            doc.MasterPage.SetSize(Wid_size, Heig_size)
 
-            lr1 = docNev.Pages(1).CreateLayer(My.Resources.尺寸台紙)
+            lr1 = doc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
 
             ' Sizes were divided by 10 to get cm, so they are multiplied back to show mm.
             寫說明文字(0.3, -1, (SL * 10) & " X " & Sw * 10 & " X " & SH * 10 & "mm  紙大: " _
@@ -710,7 +710,7 @@ Public Class G013格板襯底frm
     ''' </summary>
     Sub 分析()
         Dim ko As Boolean
-        Dim errs As Double
+        Dim 最低價 As Double
         Dim Maxw1 As Single   '印刷機最大寬
         Dim Maxh1 As Single    '印刷機最大長
         Dim Minw1 As Single   '印刷機最小寬
@@ -720,17 +720,17 @@ Public Class G013格板襯底frm
         Dim kk1 As Single
         Dim kk2 As Single
         Dim tmp As String
-        Dim totals As Integer
+        Dim 選用 As Integer
 
         Dim a1 As Double
         Dim a2 As Double
         Dim a3 As Double
 
-        Dim total1 As Double
+        Dim 價格 As Double
 
         If InitFlage = False Then Exit Sub
         ko = False
-        errs = 0
+        最低價 = 0
 
         Maxw1 = Val(TexPrintMaxWd.Text)   '印刷機最大寬
         Maxh1 = Val(TexPrintMaxHd.Text)    '印刷機最大長
@@ -742,8 +742,8 @@ Public Class G013格板襯底frm
         modl = 0
         Totalmod = 0
         For w1 As Integer = 1 To 15
-            For s2 As Integer = 1 To 15
-                modl = Me.計算A(w1, s2, kk1, kk2, Me.Lin1, Me.Paper1)
+            For h1 As Integer = 1 To 15
+                modl = Me.計算A(w1, h1, kk1, kk2, Me.Lin1, Me.Paper1)
                 If kk1 <= Maxw1 And kk2 <= Maxh1 And kk1 >= Minw1 And kk2 >= Minh1 Then
                     po = po + 1
                     ko = True
@@ -754,7 +754,7 @@ Public Class G013格板襯底frm
                     Me.ModpW(po) = kk1
                     Me.ModpH(po) = kk2
                     Modw(po) = w1
-                    ModH(po) = s2
+                    ModH(po) = h1
                     Lin2(po) = Me.Lin1
                     Paper2(po) = Me.Paper1
 
@@ -765,30 +765,30 @@ Public Class G013格板襯底frm
                     a2 = 取得紙張費用(kk1, kk2, Me.labPrintUnit.Text, a3)
                     a3 = modl * 100
 
-                    total1 = a1 + a2 + a3
+                    價格 = a1 + a2 + a3
 
-                    Debug.Print(modl & " --" & total1)
+                    Debug.Print(modl & " --" & 價格)
 
-                    ' errs = 0 marks that no candidate has been priced yet.
-                    If errs = 0 Then    '第一筆數
+                    ' 最低價 = 0 marks that no candidate has been priced yet.
+                    If 最低價 = 0 Then    '第一筆數
                         Totalmod = modl
                         Me.ListBox1.Text = tmp
-                        errs = total1
-                        totals = po
+                        最低價 = 價格
+                        選用 = po
                     Else
-                        If total1 = errs Then
+                        If 價格 = 最低價 Then
                             If modl < Totalmod Then
                                 Totalmod = modl
                                 Me.ListBox1.Text = tmp
-                                errs = total1
-                                totals = po
+                                最低價 = 價格
+                                選用 = po
                             End If
                         Else
-                            If total1 < errs Then
+                            If 價格 < 最低價 Then
                                 Totalmod = modl
                                 Me.ListBox1.Text = tmp
-                                totals = po
-                                errs = total1
+                                選用 = po
+                                最低價 = 價格
                             End If
                         End If
 
@@ -798,16 +798,16 @@ Public Class G013格板襯底frm
             Next
         Next
 
-        ' totals stays 0 when nothing fits, so the index-0 zeros are shown.
-        Me.labModel_W.Text = Modw(totals)
-        Me.labModel_H.Text = ModH(totals)
+        ' 選用 stays 0 when nothing fits, so the index-0 zeros are shown.
+        Me.labModel_W.Text = Modw(選用)
+        Me.labModel_H.Text = ModH(選用)
         ' 計算A overwrote these labels for every candidate, so they are reset to the chosen one.
-        labLin.Text = Me.Lin2(totals)
-        labPaper.Text = Me.Paper2(totals)
+        labLin.Text = Me.Lin2(選用)
+        labPaper.Text = Me.Paper2(選用)
 
-        mainModule.顯示紙張尺寸(labPrintUnit.Text, comPaperUnit.Text, ModpW(totals), ModpH(totals), LabPaperWd, LabPaperHd)
+        mainModule.顯示紙張尺寸(labPrintUnit.Text, comPaperUnit.Text, ModpW(選用), ModpH(選用), LabPaperWd, LabPaperHd)
 
-        Me.LabSuggestionMessage.Text = My.Resources.印刷紙大 & ": " & Me.ModpW(totals) & " X " & Me.ModpH(totals) & " " & Me.labPrintUnit.Text & My.Resources.模數 & ": " & (Me.Modw(totals) & " X " & ModH(totals) & " = " & Totalmod & " " & My.Resources.模)
+        Me.LabSuggestionMessage.Text = My.Resources.印刷紙大 & ": " & Me.ModpW(選用) & " X " & Me.ModpH(選用) & " " & Me.labPrintUnit.Text & My.Resources.模數 & ": " & (Me.Modw(選用) & " X " & ModH(選用) & " = " & Totalmod & " " & My.Resources.模)
 
         If ko = False Then
             Me.ListBox1.Items.Add(My.Resources.無符合印刷機可印尺寸)
@@ -823,9 +823,9 @@ Public Class G013格板襯底frm
     ''' </summary>
     Function 取得印工價格(ByVal printNumber As Double) As Double
         If printNumber < 1000 Then printNumber = 1000
-        Dim temp_Int As Nullable(Of Decimal) = Me.印工TableAdapter.GetPrintNumberDoll(printNumber, printNumber)
+        Dim 單價 As Nullable(Of Decimal) = Me.印工TableAdapter.GetPrintNumberDoll(printNumber, printNumber)
 
-        取得印工價格 = Val(temp_Int.ToString) * (printNumber / 1000) * 4
+        取得印工價格 = Val(單價.ToString) * (printNumber / 1000) * 4
 
     End Function
 
