@@ -88,8 +88,6 @@ Public Class G013格板襯底frm
 
         My.Settings.UnitSet = Me.comPaperUnit.Text
 
-        Dim Cancel As Boolean = eventArgs.Cancel
-        Dim CloseReason As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 
         ' Closing always brings back the main form, whichever way the form is closed.
         A000_IconMain.Show()
