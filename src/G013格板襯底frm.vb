@@ -845,11 +845,11 @@ Public Class G013格板襯底frm
 
     End Sub
 
-    Private Sub txtGrip_Size_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGap_W.TextChanged, txtPaper_Gap.TextChanged
+    Private Sub Gap_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGap_W.TextChanged, txtPaper_Gap.TextChanged
         Call Me.分析()
     End Sub
 
-    Private Sub CheckBox9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkTonToGrp.CheckedChanged
+    Private Sub ChkTonToGrp_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkTonToGrp.CheckedChanged
         Call Me.分析()
     End Sub
 
