@@ -918,7 +918,6 @@ Public Class GA001_Frm_左右支架型一
         Deltoid_C = (Deltoid_L + InstrWd) / (Sl + Baso_Bear) * Baso_Bear
         '
         '斜邊
-        HypotenuseA = 0
         ' Slant of a triangle with legs Sl + Baso_Bear and Deltoid_L + InstrWd: sqrt(7.5^2 +
         ' 6.125^2) = 9.683 with the defaults.
         HypotenuseA = Math.Sqrt((Sl + Baso_Bear) ^ 2 + (Deltoid_L + InstrWd) ^ 2)
