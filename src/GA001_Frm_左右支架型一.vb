@@ -1012,18 +1012,18 @@ Public Class GA001_Frm_左右支架型一
     ''' </summary>
     Public Sub 拼版()
         Dim at As Integer
-        Dim MoveX As Single = 0
-        Dim MoveY As Single = 0
+        Dim OffsetX As Single = 0
+        Dim OffsetY As Single = 0
         For i As Integer = 1 To Model_H
             If at = 1 And i = 1 Then
-                MoveX = 0
+                OffsetX = 0
             Else
                 If i = 1 Then
-                    MoveX = 0
+                    OffsetX = 0
                 Else
                     ' The row pitch overlaps rows by UseCommon_distance.
-                    MoveY = MoveY + singModel_Hd + Gap_H - UseCommon_distance
-                    MoveX = 0
+                    OffsetY = OffsetY + singModel_Hd + Gap_H - UseCommon_distance
+                    OffsetX = 0
                 End If
             End If
 
@@ -1032,18 +1032,18 @@ Public Class GA001_Frm_左右支架型一
                     If at > 1 Then
                         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                         S1.Name = "Dstr_BoxGroup" & at
-                        MoveX = MoveX + SingModel_Wd + Gap_W
-                        S1.Move(MoveX, MoveY)
+                        OffsetX = OffsetX + SingModel_Wd + Gap_W
+                        S1.Move(OffsetX, OffsetY)
                     End If
                 Else
-                    If at > 1 Then MoveX = MoveX + SingModel_Wd + Gap_W
+                    If at > 1 Then OffsetX = OffsetX + SingModel_Wd + Gap_W
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
                     S1.Name = "Dstr_BoxGroup" & at
                     ' Every second row is turned 180° before its move.
                     If i Mod 2 = 0 Then
                         S1.Rotate(180.0)
                     End If
-                    S1.Move(MoveX, MoveY)
+                    S1.Move(OffsetX, OffsetY)
                 End If
             Next
         Next
@@ -1053,8 +1053,8 @@ Public Class GA001_Frm_左右支架型一
     ''' counts copies along y.
     ''' </summary>
     Public Sub 拼版轉向()
-        Dim MoveX As Single = 0
-        Dim MoveY As Single = 0
+        Dim OffsetX As Single = 0
+        Dim OffsetY As Single = 0
         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup")
         S1.Rotate(-90.0)
         ' A quarter turn about the centre shifts the corner of a SingModel_Wd by singModel_Hd
@@ -1063,17 +1063,17 @@ Public Class GA001_Frm_左右支架型一
         S1.Move((singModel_Hd - SingModel_Wd) / 2, -(singModel_Hd - SingModel_Wd) / 2)
         For i As Integer = 1 To Model_H
             If i = 1 Then
-                MoveX = 0
+                OffsetX = 0
             Else
                 ' The column pitch uses singModel_Hd because after the quarter turn the height
                 ' runs along x.
-                MoveX = MoveX + singModel_Hd + Gap_H - UseCommon_distance
+                OffsetX = OffsetX + singModel_Hd + Gap_H - UseCommon_distance
             End If
 
             If i Mod 2 = 0 Then
-                MoveY = 0
+                OffsetY = 0
             Else
-                MoveY = 0
+                OffsetY = 0
             End If
 
             For at As Integer = 1 To Model_W
@@ -1083,16 +1083,16 @@ Public Class GA001_Frm_左右支架型一
                         S1.Name = "Dstr_BoxGroup" & i
                         If i Mod 2 = 0 Then
                             S1.Rotate(180)
-                            MoveY = MoveY + singModel_Hd + Gap_W - UseCommon_distance
+                            OffsetY = OffsetY + singModel_Hd + Gap_W - UseCommon_distance
                         Else
                             If at Mod 2 = 0 Then
-                                MoveY = MoveY + SingModel_Wd + Gap_W
+                                OffsetY = OffsetY + SingModel_Wd + Gap_W
                             Else
-                                MoveY = MoveY + SingModel_Wd + Gap_W
+                                OffsetY = OffsetY + SingModel_Wd + Gap_W
                             End If
                         End If
                         '===
-                        S1.Move(MoveX, MoveY)
+                        S1.Move(OffsetX, OffsetY)
                     End If
                 Else
                     S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup").Duplicate
@@ -1105,9 +1105,9 @@ Public Class GA001_Frm_左右支架型一
                     If at > 1 Then
                         ' Copies within a column step by the board's width, which now runs along
                         ' y.
-                        MoveY = MoveY + SingModel_Wd + Gap_W
+                        OffsetY = OffsetY + SingModel_Wd + Gap_W
                     End If
-                    S1.Move(MoveX, MoveY)
+                    S1.Move(OffsetX, OffsetY)
                 End If
 
             Next
