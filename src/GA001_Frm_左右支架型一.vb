@@ -7,7 +7,7 @@ Public Class GA001_Frm_左右支架型一
     Dim InstrWd As Single               '插舌寬度
     Dim Deltoid_L As Single             '斜邊
     Dim Deltoid_C As Single             'R角三角寬度
-    Dim Baso_Bear As Single             '厚度
+    Dim Baso_Bear As Single             '延伸尺寸
     Dim R_Angle As Single               'R
     Dim Stw As Single                   '加強版
     Dim Wid_Size As Single
