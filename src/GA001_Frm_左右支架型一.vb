@@ -981,21 +981,21 @@ Public Class GA001_Frm_左右支架型一
                     pmw = 公分轉台寸(Wid_Size, 3)
                     pmh = 公分轉台寸(Heig_Size, 3)
             End Select
-            Dim NW As Double
+            Dim 張數 As Double
 
             ' Sheets needed are copies wanted over copies per sheet, raised to the next whole
             ' number when there is a fraction. For 1000 copies at 3 per sheet, 333.33 becomes 334.
-            NW = AppraiseNumber / (Model_W * Model_H)
-            If NW <> Int(NW) Then
-                NW = Int(NW) + 1
+            張數 = AppraiseNumber / (Model_W * Model_H)
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
 
             ' Splits the sheets into groups of 500 plus a remainder, so 1234 sheets give LabPaper
             ' 234 and labLin 2.
-            LabPaper.Text = Int(NW Mod 500)
+            LabPaper.Text = Int(張數 Mod 500)
 
-            If NW >= 500 Then
-                labLin.Text = (NW - Val(LabPaper.Text)) / 500
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If
