@@ -90,9 +90,7 @@ Public Class GA003_Frm_隔板襯底
             pg.MasterPage.SetSize(Wid_size, Heig_size)
             '=========繪製底層
             lr1 = pg.Pages(1).CreateLayer(My.Resources.尺寸台紙)
-            Dim y1 As Single = 0.3
-            Dim X1 As Single = -1
-            寫說明文字(y1, X1, SL * 10 & " X " & Sw * 10 & " X " & SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
+            寫說明文字(0.3, -1, SL * 10 & " X " & Sw * 10 & " X " & SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             格板襯底()
             If TurnTo_Flage = True Then
