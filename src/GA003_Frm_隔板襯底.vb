@@ -51,7 +51,7 @@ Public Class GA003_Frm_隔板襯底
     Dim Paper2(230) As Single
 
     Public Overrides Sub 開始繪製()
-        Dim pg
+        Dim doc
         Try
             SH = Val(Me.txt_SizeHieght.Text) / 10
             sh1 = Val(Me.TextBoxSR.Text) / 10
@@ -83,13 +83,13 @@ Public Class GA003_Frm_隔板襯底
 
             Draw.Unit = cdrCentimeter '設定單位
             '==========
-            pg = Draw.CreateDocument
-            pg.Unit = cdrCentimeter
+            doc = Draw.CreateDocument
+            doc.Unit = cdrCentimeter
             ' Wid_size and Heig_size come from the 計算A call above, including the swap for a turned
             ' layout.
-            pg.MasterPage.SetSize(Wid_size, Heig_size)
+            doc.MasterPage.SetSize(Wid_size, Heig_size)
             '=========繪製底層
-            lr1 = pg.Pages(1).CreateLayer(My.Resources.尺寸台紙)
+            lr1 = doc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
             寫說明文字(0.3, -1, SL * 10 & " X " & Sw * 10 & " X " & SH * 10 & "mm  紙大: " & Val(LabPaperWd.Text) & " X " & Val(LabPaperHd.Text) & comPaperUnit.Text)
 
             格板襯底()
@@ -374,11 +374,11 @@ Public Class GA003_Frm_隔板襯底
         ' A sheet taller than wide is swapped so the sheet is always the wider way. TurnTo_Flage
         ' then makes 開始繪製 tile with turned copies.
         If Heig_size > Wid_size Then
-            Dim Waid_Flage As Single
+            Dim tmp As Single
 
-            Waid_Flage = Heig_size
+            tmp = Heig_size
             Heig_size = Wid_size
-            Wid_size = Waid_Flage
+            Wid_size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -415,17 +415,17 @@ Public Class GA003_Frm_隔板襯底
             End Select
 
             '計算一張紙上面有幾個單元，再計算晒幾張 
-            Dim CTM As Double = AppraiseNumber / (Model_W * Model_H)
+            Dim 張數 As Double = AppraiseNumber / (Model_W * Model_H)
             ' This rounds a fractional sheet count up. For example, 1000 pieces at 6 per sheet
             ' gives 166.67, which becomes 167, and 100.03 becomes 101.
-            If CTM <> Int(CTM) Then
-                CTM = Int(CTM) + 1
+            If 張數 <> Int(張數) Then
+                張數 = Int(張數) + 1
             End If
             ' The count is split into whole 500s and a remainder: 1167 sheets show as 2 in labLin
             ' and 167 in LabPaper.
-            LabPaper.Text = Int(CTM Mod 500)
-            If CTM >= 500 Then
-                labLin.Text = (CTM - Val(LabPaper.Text)) / 500
+            LabPaper.Text = Int(張數 Mod 500)
+            If 張數 >= 500 Then
+                labLin.Text = (張數 - Val(LabPaper.Text)) / 500
             Else
                 labLin.Text = 0
             End If
