@@ -209,14 +209,10 @@ Public Class GA003_Frm_隔板襯底
     End Sub
     Sub 拼版()
         Dim Page As Integer
-        Dim RowsAmount As Integer
         Dim ROW As Integer
         Dim COLM As Integer
         Dim Adjust_W As Single
         Dim Adjust_H As Single
-        Dim A1 As Single, A2 As Single
-        A1 = 0
-        A2 = 0
         For ROW = 1 To Model_H
             If Page = 1 And ROW = 1 Then
                 Adjust_W = 0
@@ -256,15 +252,10 @@ Public Class GA003_Frm_隔板襯底
     End Sub
 
     Sub 拼版轉向()
-        Dim Page As Integer
-        Dim RowsAmount As Integer
         Dim ROW As Integer
         Dim COLM As Integer
         Dim Adjust_W As Single = 0
         Dim Adjust_H As Single = 0
-        Dim A1 As Single, A2 As Single
-        A1 = 0
-        A2 = 0
 
         '----產生第一個物件 轉向
         S1 = Draw.ActivePage.Layers(My.Resources.尺寸台紙).Shapes("Dstr_BoxGroup")
