@@ -1,4 +1,3 @@
-Imports MASTER
 
 Public Class GA003_Frm_隔板襯底
 
@@ -457,7 +456,7 @@ Public Class GA003_Frm_隔板襯底
         With GroupWinSize
             .Left = 237
             .Top = GroupBox6.Top
-            .Width = 222 + 0
+            .Width = 222
             .Height = 118
             .Visible = True
         End With
