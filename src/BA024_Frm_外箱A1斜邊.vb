@@ -1,35 +1,4 @@
 Imports System.Math
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' 函式中的不是所有的路徑都會傳回值。
 
 Public Class BA024_Frm_外箱A1斜邊
 
@@ -636,34 +605,3 @@ Public Class BA024_Frm_外箱A1斜邊
         End If
     End Sub
 End Class
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' Function doesn't return a value on all code paths
-#Enable Warning BC42105 ' 函式中的不是所有的路徑都會傳回值。
