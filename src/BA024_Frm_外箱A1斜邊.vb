@@ -15,11 +15,9 @@ Public Class BA024_Frm_外箱A1斜邊
     Dim H1 As Single, H2 As Single, H3 As Single, H4 As Single, H5 As Single, H6 As Single, H7 As Single, H8 As Single
     '-------------------
     Public Sub 裁切線()
-        Dim SW7 As Single
         ' Cut marks sit 0.5 beyond the flap tips at every fold X. Further marks sit beside the
         ' flap tips and creases, to the right of AX(4) and to the left of the glue tab. AX(9) -
-        ' SW7 equals AX(0) - InsertSize because AX(9) = AX(0).
-        SW7 = InsertSize
+        ' InsertSize equals AX(0) - InsertSize because AX(9) = AX(0).
         Draw.ActivePage.Layers(My.Resources.裁切線).Activate()
         crv = Draw.ActiveDocument.CreateCurve
         SX = Draw.ActiveLayer.CreateLineSegment(AX(1), AY(1) + SH, AX(1), AY(1) + SH)
@@ -48,15 +46,15 @@ Public Class BA024_Frm_外箱A1斜邊
 
         If RadioA1.Checked = True Then
         ElseIf RadioA5.Checked = True Then
-            裁切線記號(AX(0) - SW7, AY(0) + H2, 1)
-            裁切線記號(AX(9) - SW7, AY(9) - H5, 1)
+            裁切線記號(AX(0) - InsertSize, AY(0) + H2, 1)
+            裁切線記號(AX(9) - InsertSize, AY(9) - H5, 1)
         Else
-            裁切線記號(AX(9) - SW7, AY(9) - H5, 1)
+            裁切線記號(AX(9) - InsertSize, AY(9) - H5, 1)
         End If
-        裁切線記號(AX(0) - SW7, AY(0) + H1, 1)
-        裁切線記號(AX(0) - SW7, AY(0), 1)
-        裁切線記號(AX(9) - SW7, AY(9), 1)
-        裁切線記號(AX(9) - SW7, AY(9) - H1, 1)
+        裁切線記號(AX(0) - InsertSize, AY(0) + H1, 1)
+        裁切線記號(AX(0) - InsertSize, AY(0), 1)
+        裁切線記號(AX(9) - InsertSize, AY(9), 1)
+        裁切線記號(AX(9) - InsertSize, AY(9) - H1, 1)
 
         SX.Curve.CopyAssign(crv)
         SX.Fill.ApplyNoFill()
