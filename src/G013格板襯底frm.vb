@@ -347,18 +347,18 @@ Public Class G013格板襯底frm
 
         ' Sheets needed, rounded up to whole sheets. For example, 1000 pieces on 3 x 1 gives
         ' 333.33, then 334.
-        Dim a1 As Double = AppraiseNumber / (Model_W * Model_H)
+        Dim 張數 As Double = AppraiseNumber / (Model_W * Model_H)
 
-        If a1 <> Int(a1) Then
-            a1 = Int(a1) + 1
+        If 張數 <> Int(張數) Then
+            張數 = Int(張數) + 1
         End If
 
         ' The count is split into full 500-sheet runs and the rest. For example, 1200 gives labLin
         ' 2 and labPaper 200. These labels are overwritten on every candidate, so 分析 restores them
         ' for the chosen one.
-        labPaper.Text = Int(a1 Mod 500)
-        If a1 >= 500 Then
-            labLin.Text = (a1 - Val(labPaper.Text)) / 500
+        labPaper.Text = Int(張數 Mod 500)
+        If 張數 >= 500 Then
+            labLin.Text = (張數 - Val(labPaper.Text)) / 500
         Else
             labLin.Text = 0
         End If
