@@ -88,7 +88,6 @@ Public Class G013格板襯底frm
 
         My.Settings.UnitSet = Me.comPaperUnit.Text
 
-
         ' Closing always brings back the main form, whichever way the form is closed.
         A000_IconMain.Show()
 
@@ -223,12 +222,10 @@ Public Class G013格板襯底frm
 
         ' Keeps Wid_size as the longer side.
         If Heig_size > Wid_size Then
-            ' This A is local to the If block. After End If, A is again the bite length field,
-            ' which Movey uses.
-            Dim A As Single
-            A = Heig_size
+            Dim tmp As Single
+            tmp = Heig_size
             Heig_size = Wid_size
-            Wid_size = A
+            Wid_size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -304,10 +301,10 @@ Public Class G013格板襯底frm
         Heig_size = singModel_Hd * Model_H + (Gap_H * (Model_H - 1)) - (UseCommon_distance * (Model_H - 1))   '紙板長
 
         If Heig_size > Wid_size Then
-            Dim A As Single
-            A = Heig_size
+            Dim tmp As Single
+            tmp = Heig_size
             Heig_size = Wid_size
-            Wid_size = A
+            Wid_size = tmp
             TurnTo_Flage = True
         Else
             TurnTo_Flage = False
@@ -715,8 +712,8 @@ Public Class G013格板襯底frm
         Dim Minh1 As Single  '印刷機最小長
         Dim po As Integer
 
-        Dim kk1 As Single
-        Dim kk2 As Single
+        Dim pW As Single
+        Dim pH As Single
         Dim tmp As String
         Dim 選用 As Integer
 
@@ -741,16 +738,16 @@ Public Class G013格板襯底frm
         Totalmod = 0
         For w1 As Integer = 1 To 15
             For h1 As Integer = 1 To 15
-                modl = Me.計算A(w1, h1, kk1, kk2, Me.Lin1, Me.Paper1)
-                If kk1 <= Maxw1 And kk2 <= Maxh1 And kk1 >= Minw1 And kk2 >= Minh1 Then
+                modl = Me.計算A(w1, h1, pW, pH, Me.Lin1, Me.Paper1)
+                If pW <= Maxw1 And pH <= Maxh1 And pW >= Minw1 And pH >= Minh1 Then
                     po = po + 1
                     ko = True
 
-                    tmp = kk1 & " X " & kk2 & Me.labPrintUnit.Text & " " & modl & " " & My.Resources.模
+                    tmp = pW & " X " & pH & Me.labPrintUnit.Text & " " & modl & " " & My.Resources.模
 
                     Me.ListBox1.Items.Add(tmp)
-                    Me.ModpW(po) = kk1
-                    Me.ModpH(po) = kk2
+                    Me.ModpW(po) = pW
+                    Me.ModpH(po) = pH
                     Modw(po) = w1
                     ModH(po) = h1
                     Lin2(po) = Me.Lin1
@@ -760,7 +757,7 @@ Public Class G013格板襯底frm
                     a3 = Me.Lin1 * 500 + Me.Paper1
 
                     a1 = 取得印工價格(a3)
-                    a2 = 取得紙張費用(kk1, kk2, Me.labPrintUnit.Text, a3)
+                    a2 = 取得紙張費用(pW, pH, Me.labPrintUnit.Text, a3)
                     a3 = modl * 100
 
                     價格 = a1 + a2 + a3
