@@ -299,7 +299,6 @@ Partial Public Class BA027_畚箕盒
             newDoc.MasterPage.SetSize(Wid_Size, Heig_size)
             LR1 = newDoc.Pages(1).CreateLayer(My.Resources.尺寸台紙)
 
-
             ' Sizes are multiplied by 10 to print them back in mm.
             寫說明文字(0.3, -1, SD * 10 & " X " & SW * 10 & " X " & sH * 10 & "mm" & "  " & "紙大: " & RoundA(Val(Me.LabPaperWd.Text), 2, 0) & " X " & RoundA(Val(Me.LabPaperHd.Text), 2, 0) & comPaperUnit.Text)
             畚箕盒繪製()

@@ -168,8 +168,6 @@ Public Class BA037_三角盒開放式
         AppraiseNumber = Val(txtAppraiseNumber.Text)
         Ply = 0.1
 
-
-
         ' Body plus a side panel and a quarter-Hd ear margin each side, e.g. SW 20, Hd 4.24: 20 +
         ' 8.49 + 2.12 ≈ 30.61 cm.
         SingModel_Wd = SW + (Hd * 2) + ((Hd / 4) * 2)

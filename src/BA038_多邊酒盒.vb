@@ -52,7 +52,6 @@ Partial Public Class BA038_多邊酒盒
         ' finished.
         If InitFlage = False Then Return Nothing
 
-
         Dim TMP_Amount As Single
 
         ' Inputs are in mm. Dividing by 10 gives cm, which is the unit used by every size below.

@@ -1,4 +1,3 @@
-
 Public Class GA003_Frm_隔板襯底
 
     Dim lr1

@@ -169,7 +169,6 @@ Friend Class S002_開數模數換算機
         ' The shown count is R1*R2 + R3*R4, in Integer so that it may pass 32767.
         Label2.Text = CStr(R1 * R2 + R3 * R4)
 
-
         ' Scale in pixels per unit is fitted to the height first and falls back to the width if
         ' the sheet would overflow. Example: a 200 px high box and a sheet height of 43 give T =
         ' 180 / 43 ≈ 4.19.
@@ -438,7 +437,6 @@ Friend Class S002_開數模數換算機
     End Sub
 
     Private Sub 開數模數計算機frm_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-
         A000_IconMain.Show()
     End Sub
 
