@@ -313,7 +313,7 @@ Partial Public Class BA027_畚箕盒
             全螢幕預覽()
             '-------------------------------------------------------------------
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub 畚箕盒繪製()

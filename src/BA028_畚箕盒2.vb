@@ -236,7 +236,7 @@ Public Class BA028_畚箕盒2
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Editable = False
             全螢幕預覽()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -268,7 +268,7 @@ Public Class BA037_三角盒開放式
             全螢幕預覽()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

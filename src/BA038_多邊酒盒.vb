@@ -221,7 +221,7 @@ Partial Public Class BA038_多邊酒盒
             全螢幕預覽()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

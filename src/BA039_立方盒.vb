@@ -249,7 +249,7 @@ Public Class BA039_立方盒
         全螢幕預覽()
 
         Catch Err As Exception
-            MsgBox(Err.Message.ToString)
+            MsgBox(Err.Message)
         End Try
 
     End Sub

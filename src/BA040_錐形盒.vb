@@ -198,7 +198,7 @@ Public Class BA040_錐形盒
             Draw.ActivePage.Layers(My.Resources.尺寸台紙).Editable = False
             Call 全螢幕預覽()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

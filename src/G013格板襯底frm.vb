@@ -155,7 +155,7 @@ Public Class G013格板襯底frm
             End If
             全螢幕預覽()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -99,7 +99,7 @@ Public Class GA003_Frm_隔板襯底
 
             全螢幕預覽()
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
