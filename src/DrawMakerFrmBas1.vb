@@ -25,16 +25,16 @@ Public Class DrawMakerFrmBas1
     End Sub
 
     ''' <summary>
-    ''' frmBase 關閉時已叫出主選單;要回到哪裡由 ColseingExitSub 決定。
+    ''' frmBase 關閉時已叫出主選單;要回到哪裡由 ClosingExitSub 決定。
     ''' </summary>
     Private Sub DrawMakerFrmBas1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         My.Settings.UnitSet = Me.comPaperUnit.Text
         A000_IconMain.Hide()
-        Call ColseingExitSub()
+        Call ClosingExitSub()
     End Sub
 
     ''' <summary>關閉表單後顯示的選單;GA001 改回它的子選單。</summary>
-    Public Overridable Sub ColseingExitSub()
+    Public Overridable Sub ClosingExitSub()
         A000_IconMain.Show()
     End Sub
 

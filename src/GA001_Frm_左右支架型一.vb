@@ -820,11 +820,11 @@ Public Class GA001_Frm_左右支架型一
         分析()
     End Sub
     Public Overrides Sub ExitSub()
-        Call ColseingExitSub()
+        Call ClosingExitSub()
         BA001_緩衝包材1.Show()
         Me.Close()
     End Sub
-    Public Overrides Sub ColseingExitSub()
+    Public Overrides Sub ClosingExitSub()
         BA001_緩衝包材1.Show()
     End Sub
     Public Overrides Sub 開始繪製()
