@@ -109,40 +109,31 @@ Public Class BA001_Frm_雙蓋盒
     ''' checked, the image stays as it was.
     ''' </summary>
     Public Overrides Sub ShowPicture()
-        Dim showMod As Integer = 0
         If PastLeft_Check.Checked Then
             If RadioButton5.Checked Then
                 If TongBuckChkBox.Checked Then
-                    showMod = 4
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子不同邊左糊加舌扣平面圖
                 Else
-                    showMod = 1
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子不同邊左糊不加舌扣平面圖
                 End If
             Else
                 If TongBuckChkBox.Checked Then
-                    showMod = 2
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子同邊左糊加舌扣平面圖
                 Else
-                    showMod = 3
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子同邊左糊不加舌扣平面圖
                 End If
             End If
         ElseIf PastRight_Check.Checked Then
             If RadioButton5.Checked Then
                 If TongBuckChkBox.Checked Then
-                    showMod = 0
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子不同邊右糊舌扣平面圖
                 Else
-                    showMod = 5
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子不同邊右糊無舌扣平面圖
                 End If
             Else
                 If TongBuckChkBox.Checked Then
-                    showMod = 6
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子同邊右糊舌扣平面圖
                 Else
-                    showMod = 7
                     PictureBox1.Image = My.Resources.雙蓋盒蓋子同邊右糊無舌扣平面圖
                 End If
             End If
