@@ -79,10 +79,6 @@ Public Class BA031_屋頂盒7
             Dim Ht As Single = (HD - Mh) / 2
             Dim Wt As Single = Math.Abs(Ht / Math.Tan(90))
             InsertSize = 取得糊邊尺寸(SW)
-            Dim EarSize As Single = (SW / 2)
-            ' This clamp runs before A_Size is set from the radio buttons below, so it sees the
-            ' value left by the previous call. The clamp is repeated after A_Size is set.
-            If EarSize > SH - A_Size Then EarSize = SH - A_Size
             '---塊蓋耳A1設定---------------------
             If RadioButton1.Checked = True Then '薄
                 A_Size = 0
@@ -127,8 +123,6 @@ Public Class BA031_屋頂盒7
             AppraiseNumber = Val(txtAppraiseNumber.Text)
             '-------------------------------
             Ply = 0.1
-            EarSize = (SW / 2)
-            If EarSize > SH - A_Size Then EarSize = SH - A_Size
             W1 = (SD - SW) / 2
             R1 = W1 / SH
             R2 = R1 * 2
