@@ -174,9 +174,7 @@ Public Class BA026_開放盒
     Public Overrides Function 計算A(ByVal Model_W1 As Single, ByVal Model_H1 As Single, _
                                     ByRef pmw As Single, ByRef pmh As Single, _
                                     ByRef LIN1 As Single, ByRef PAPER1 As Single, isPicture As Boolean) As Integer
-        Dim 單位 As String
         Dim tmp As Single
-        Dim Myunit As String
         Dim 張數 As Double
 
 
@@ -217,14 +215,13 @@ Public Class BA026_開放盒
 
         Paper_Gap = Val(txtPaper_Gap.Text) / 10
 
-        單位 = bLabPrintUnit
 
         ' Grip_Size ends up in centimetres. For any other unit it keeps its previous value.
-        If 單位 = My.Resources.公分 Then
+        If bLabPrintUnit = My.Resources.公分 Then
             Grip_Size = Val(txtGrip_Size.Text)
-        ElseIf 單位 = My.Resources.吋 Then
+        ElseIf bLabPrintUnit = My.Resources.吋 Then
             Grip_Size = DrawMakerEx.英吋轉公分(Val(txtGrip_Size.Text), 3)
-        ElseIf 單位 = My.Resources.寸 Then
+        ElseIf bLabPrintUnit = My.Resources.寸 Then
             Grip_Size = DrawMakerEx.台寸轉公分(Val(txtGrip_Size.Text), 3)
         End If
 
@@ -277,15 +274,14 @@ Public Class BA026_開放盒
         pmw = Wid_Size
         pmh = Heig_size
 
-        Myunit = bLabPrintUnit
 
-        If Myunit = My.Resources.公分 Then
+        If bLabPrintUnit = My.Resources.公分 Then
             pmw = Wid_Size
             pmh = Heig_size
-        ElseIf Myunit = My.Resources.吋 Then
+        ElseIf bLabPrintUnit = My.Resources.吋 Then
             pmw = DrawMakerEx.公分轉英吋(Wid_Size, 3)
             pmh = DrawMakerEx.公分轉英吋(Heig_size, 3)
-        ElseIf Myunit = My.Resources.寸 Then
+        ElseIf bLabPrintUnit = My.Resources.寸 Then
             pmw = DrawMakerEx.公分轉台寸(Wid_Size, 3)
             pmh = DrawMakerEx.公分轉台寸(Heig_size, 3)
         Else
