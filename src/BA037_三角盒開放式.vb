@@ -28,7 +28,7 @@ Public Class BA037_三角盒開放式
         GroupBoxTon1.Visible = False
         GroupBoxEarStyle.Visible = False '印刷模型類別_榫部型式分類
         txt_SizeDep.Text = 60 '深度
-        txt_SizeRL.Text = 200 '長度
+        txt_SizeRL.Text = 200 '寬度
         txt_SizeHieght.Visible = False '高度
         Label6.Visible = False
         Label3.Visible = False
