@@ -9,7 +9,7 @@ Public Class BA013_Frm_開窗蓋盒
 
     Dim W1 As Single  '全寬
     Dim W2 As Single
-    Dim Ld As Single  '舌扣及插孔長 (SL 三分之一)
+    Dim Ld As Single  '舌扣及插孔長 (SL 三分之一取整數)
     Dim Ld2 As Single '舌扣兩側各餘長
     Dim Ax(60) As Single
     Dim Ay(60) As Single
