@@ -393,7 +393,7 @@ Module mainModule
         Dim py() As Single = {y + h - r, y + h, y + h, y + h - r, y + r, y, y, y + r}
         crv = Draw.ActiveDocument.CreateCurve
         For c As Integer = 0 To 3
-            LeftRadianNew(px(c * 2), py(c * 2), r, r, c, 1)
+            標準圓弧(px(c * 2), py(c * 2), r, c)
             crv.CreateSubPath(px(c * 2 + 1), py(c * 2 + 1)).AppendLineSegment(px((c * 2 + 2) Mod 8), py((c * 2 + 2) Mod 8))
         Next
         圓角方框 = 成形(crv)
